@@ -1,0 +1,229 @@
+Imports System.ComponentModel
+Imports App.Holders
+
+Partial Public Class MainForm
+    Inherits System.Windows.Forms.Form
+
+#Region "Private Data Members"
+' Database Manager
+
+#End Region
+
+#Region "Private Methods"
+
+Private Sub HandleFormLoad2(sender As Object, e As EventArgs)
+    If _selectedMode = ResourceReader.ReadInt32(4964) Then
+        If _selectedCertificate IsNot Nothing Then
+            ' The certificate record is written only when the first call returns False.
+            If Not InstanceHolder091.Invoke(_dbManager, InstanceHolder121.Invoke(_productionStatus), IntToStringProxy.InvokeStatic(StatusValueProxy.Invoke(_productionStatus)), _selectedProduct.ProductId) Then
+                CertificateRecordProxy.Invoke(_dbManager, InstanceHolder121.Invoke(_productionStatus), IntToStringProxy.InvokeStatic(StatusValueProxy.Invoke(_productionStatus)), _selectedProduct.ProductId, _selectedCertificate)
+            End If
+        End If
+        Holder030.Invoke(PrintButton2, ResourceReader.ReadInt32(4968) <> 0)
+        Holder030.Invoke(ExportButton, ResourceReader.ReadInt32(4972) <> 0)
+        Holder030.Invoke(ConnectButton, ResourceReader.ReadInt32(4976) <> 0)
+        Holder030.Invoke(BrowseButton, ResourceReader.ReadInt32(4980) <> 0)
+        Holder030.Invoke(PrintButton, ResourceReader.ReadInt32(4984) <> 0)
+        Holder030.Invoke(ResetButton, ResourceReader.ReadInt32(4988) <> 0)
+        Holder030.Invoke(SaveButton, ResourceReader.ReadInt32(4992) <> 0)
+        ' Both counters are reset before the worker starts, because the print loops begin from
+        ' them.
+        PrintedCount = ResourceReader.ReadInt32(4996)
+        PendingCount = ResourceReader.ReadInt32(5000)
+        WorkerProgressProxy.Invoke(LabelWorker, ResourceReader.ReadInt32(5004) <> 0)
+        Holder053.Invoke(LabelWorker, ResourceReader.ReadInt32(5008) <> 0)
+        _selectedMode = CType(ResourceReader.ReadInt32(5012), ControlState)
+        _lastCheckedAt = CurrentTimeProxy.InvokeStatic()
+        ' The worker starts last, after the buttons and worker flags are set.
+        InstanceHolder021.Invoke(LabelWorker)
+    End If
+End Sub
+
+Private Sub HandleStateAdvance(sender As Object, e As EventArgs)
+    ' The mode is compared as an offset from a base value, so these two cases switch between two
+    ' neighbouring states. The mode is set before the worker is cancelled or restarted, so the
+    ' completion handler sees the new state.
+    Select Case _selectedMode - ResourceReader.ReadInt32(5016)
+        Case 0
+            _selectedMode = CType(ResourceReader.ReadInt32(5020), ControlState)
+            WorkerCancelProxy.Invoke(LabelWorker)
+            SingletonHolder085.Invoke(ExportButton, StringResourceReader.ReadString(27693))
+        Case 1
+            _selectedMode = CType(ResourceReader.ReadInt32(5024), ControlState)
+            InstanceHolder021.Invoke(LabelWorker)
+            SingletonHolder085.Invoke(ExportButton, StringResourceReader.ReadString(25024))
+    End Select
+End Sub
+
+Private Sub HandleStepTransition(sender As Object, e As EventArgs)
+    Select Case _selectedMode - ResourceReader.ReadInt32(5028)
+        Case 0
+            _selectedMode = CType(ResourceReader.ReadInt32(5032), ControlState)
+            WorkerCancelProxy.Invoke(LabelWorker)
+        ' This case has no body, so this mode also goes on to the save and prompt below. Every
+        ' other mode leaves at once.
+        Case 1
+        Case Else
+            Return
+    End Select
+    WriteLabelData()
+    ' The prompt can appear while a cancelled worker is still finishing its current label.
+    If MessageBoxProxy.InvokeStatic(StringResourceReader.ReadString(27708), StringResourceReader.ReadString(27811), CType(ResourceReader.ReadInt32(5036), MessageBoxButtons), CType(ResourceReader.ReadInt32(5040), MessageBoxIcon), CType(ResourceReader.ReadInt32(5044), MessageBoxDefaultButton)) = ResourceReader.ReadInt32(5048) Then
+        _selectedMode = CType(ResourceReader.ReadInt32(5056), ControlState)
+        Holder030.Invoke(ExportButton, ResourceReader.ReadInt32(5060) <> 0)
+        Holder030.Invoke(ConnectButton, ResourceReader.ReadInt32(5064) <> 0)
+        SetControlStates()
+    ElseIf _selectedMode = ResourceReader.ReadInt32(5068) Then
+        _selectedMode = CType(ResourceReader.ReadInt32(5072), ControlState)
+        InstanceHolder021.Invoke(LabelWorker)
+    End If
+End Sub
+
+''' <summary>
+''' This method performs the backgroundworker operation.
+''' Note: Do not update the GUI in this method.
+''' </summary>
+''' <param name="sender"></param>
+''' <param name="e"></param>
+''' <remarks></remarks>
+Private Sub PrintLabelsWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
+    Holder055.Invoke(_printerControl, GetLabelTemplateName())
+    Dim job As LabelJob
+    ' The serial text is built once per run, so every lot record in this run gets the same value.
+    Dim serialText As String = MessageFormatter2.InvokeStatic(GetSerialNumber(), StringResourceReader.ReadString(2575))
+    Dim queueLimit As Integer = IntegerParseProxy.Invoke(SingletonHolder072.InvokeStatic())
+    ' One template replaces the printer-derived queue limit with a fixed one.
+    If _activeTemplate = ResourceReader.ReadInt32(5076) Then
+        queueLimit = ResourceReader.ReadInt32(5080)
+    End If
+
+    job = _currentJob
+    Dim labelText As String
+    Dim labelText2 As String
+    ' The loop resumes one step past PrintedCount, so a run that was stopped and restarted carries
+    ' on after the last label already recorded instead of printing it again.
+    For printed As Integer = PrintedCount + ResourceReader.ReadInt32(5084) To _firstStart Step ResourceReader.ReadInt32(5104)
+        ' This wait holds back sending while the printer queue is at queueLimit, and it is the
+        ' only place the loop checks for cancellation.
+        Do While QueueCountProxy.Invoke(_printerControl) >= queueLimit
+            If CancellationProxy.Invoke(LabelWorker) Then
+                Holder062.Invoke(e, ResourceReader.ReadInt32(5088) <> 0)
+                Return
+            End If
+            Holder131.InvokeStatic(ResourceReader.ReadInt32(5092))
+        Loop
+
+        If job.CertInfo IsNot Nothing Then
+            labelText = SingletonHolder074.InvokeStatic(job.Product, job.IssueDate, job.Tag, job.CertInfo)
+        Else
+            labelText = LabelFormatProxy.InvokeStatic(job.Product, job.FormattedSerial, job.Tag)
+        End If
+        Holder055.Invoke(_printerControl, labelText)
+        StatusUpdateProxy.Invoke(_dbManager, job.Tag, _currentStatusText, _lastErrorText, Nothing)
+        If _activeTemplate = ResourceReader.ReadInt32(5096) Then
+            job.ExpiryDate = CurrentTimeProxy.InvokeStatic()
+            job.LotNumber = SingletonHolder052.InvokeStatic(job.ExpiryDate, StringResourceReader.ReadString(1573))
+            LotRecordProxy.Invoke(_dbManager, job.Tag, serialText)
+            StatusUpdateProxy.Invoke(_dbManager, job.Tag, "", serialText, job.LotNumber)
+        End If
+        ' The offset moves on only after the status update, so the tag stored in the database is
+        ' the tag on the label just sent.
+        job.AdvanceOffset()
+        ' PrintedCount changes only after the label is sent and its status stored, so on
+        ' cancellation it counts only labels that reached the printer.
+        PrintedCount = printed
+        ProgressReportProxy.Invoke(LabelWorker, ResourceReader.ReadInt32(5100))
+    Next
+
+    job = _nextJob
+    ' The second batch starts only after the first loop has finished, and it resumes from
+    ' PendingCount in the same way.
+    For pending As Integer = PendingCount + ResourceReader.ReadInt32(5108) To _columnLimit Step ResourceReader.ReadInt32(5120)
+        Do While QueueCountProxy.Invoke(_printerControl) >= queueLimit
+            If CancellationProxy.Invoke(LabelWorker) Then
+                Holder062.Invoke(e, ResourceReader.ReadInt32(5112) <> 0)
+                Return
+            End If
+        Loop
+
+        labelText2 = SingletonHolder141.InvokeStatic(job.Product, job.Tag, _copyCount)
+        Holder055.Invoke(_printerControl, labelText2)
+        StatusUpdateProxy.Invoke(_dbManager, job.Tag, _currentStatusText, _lastErrorText, Nothing)
+        job.AdvanceOffset()
+        PendingCount = pending
+        ProgressReportProxy.Invoke(LabelWorker, ResourceReader.ReadInt32(5116))
+    Next
+End Sub
+
+Private Sub ReportPrintProgress(sender As Object, e As ProgressChangedEventArgs)
+    ' Progress events are raised on the UI thread, so the display can be refreshed here.
+    WriteLabelData()
+End Sub
+
+''' <summary>
+''' This method handles the completion of the background worker thread.
+''' </summary>
+''' <param name="sender"></param>
+''' <param name="e"></param>
+''' <remarks></remarks>
+Private Sub FinishPrintWork(sender As Object, e As RunWorkerCompletedEventArgs)
+    ' When the completion check on e fails, the mode moves on. Otherwise the mode set by the
+    ' handler that stopped the worker is kept.
+    If Not Holder058.Invoke(e) Then
+        _selectedMode = CType(ResourceReader.ReadInt32(5124), ControlState)
+    End If
+    WriteLabelData()
+    If _selectedMode = ResourceReader.ReadInt32(5128) Then
+        Holder030.Invoke(PrintButton2, ResourceReader.ReadInt32(5132) <> 0)
+        Holder030.Invoke(ExportButton, ResourceReader.ReadInt32(5136) <> 0)
+        Holder030.Invoke(ConnectButton, ResourceReader.ReadInt32(5140) <> 0)
+    End If
+    SetControlStates()
+End Sub
+
+''' <summary>
+''' Method to reset the appplication to the beginning of the state machine.
+''' </summary>
+''' <remarks></remarks>
+Private Sub ResetForm()
+
+    ' Reset the GUI
+    InstanceHolder006.Invoke(RadioButtonOne, ResourceReader.ReadInt32(5144) <> 0)
+    InstanceHolder006.Invoke(RadioButtonTwo, ResourceReader.ReadInt32(5148) <> 0)
+    _activeTemplate = CType(ResourceReader.ReadInt32(5152), DisplayMode)
+    Holder095.Invoke(ContentPanel, ResourceReader.ReadInt32(5156) <> 0)
+    Holder095.Invoke(ButtonPanel, ResourceReader.ReadInt32(5160) <> 0)
+    Holder095.Invoke(ListPanel, ResourceReader.ReadInt32(5164) <> 0)
+    Holder095.Invoke(FooterPanel, ResourceReader.ReadInt32(5168) <> 0)
+    _panelState = CType(ResourceReader.ReadInt32(5172), DisplayMode2)
+    ' SetControlStates runs while _panelState holds this temporary value, and the state is changed
+    ' again straight after.
+    SetControlStates()
+    _panelState = CType(ResourceReader.ReadInt32(5176), DisplayMode2)
+
+    ' Set states to initial conditions
+    _products = Nothing
+    _selectedProduct = Nothing
+    _selectedCertificate = Nothing
+    _productionStatus = Nothing
+    _currentJob = Nothing
+    _nextJob = Nothing
+    _firstLabelCount = ResourceReader.ReadInt32(5180)
+    _endSerial = ResourceReader.ReadInt32(5184)
+    _firstStart = ResourceReader.ReadInt32(5188)
+    _columnLimit = ResourceReader.ReadInt32(5192)
+    _selectedMode = CType(ResourceReader.ReadInt32(5196), ControlState)
+    _pageIndex = ResourceReader.ReadInt32(5200)
+    _errorCount = ResourceReader.ReadInt32(5204)
+
+    ' The product list is enabled and filled only when the check on the database manager passes.
+    If Holder117.Invoke(_dbManager) Then
+        Holder030.Invoke(ProductListView, ResourceReader.ReadInt32(5208) <> 0)
+        PopulateProductList()
+    End If
+    SetControlStates()
+End Sub
+
+#End Region
+
+End Class

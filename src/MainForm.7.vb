@@ -1,0 +1,241 @@
+Imports App.Holders
+
+Partial Public Class MainForm
+	Inherits System.Windows.Forms.Form
+
+#Region "Progress and control state handling"
+
+    ''' <summary>
+    ''' Printed progress is measured against _firstStart and pending progress against _columnLimit.
+    ''' Each bar gets the same count that was used to build its text.
+    ''' </summary>
+    Private Sub WriteLabelData()
+        Dim count As Integer = PrintedCount
+        Select Case _selectedMode
+            Case ControlState.First, ControlState.Second
+                If count = ResourceReader.ReadInt32(5392) Then
+                    SingletonHolder056.Invoke(ProgressTextLabel, MessageFormatter2.Execute(NumberFormatter.Execute(_columnLimit), StringResourceReader.ReadString(27932)))
+                ElseIf count < _firstStart Then
+                    SingletonHolder056.Invoke(FooterLabel, MessageFormatter4.Execute(StringResourceReader.ReadString(28139), NumberFormatter.Execute(count), StringResourceReader.ReadString(28186), NumberFormatter.Execute(_firstStart)))
+                Else
+                    SingletonHolder056.Invoke(FooterLabel, MessageFormatter2.Execute(NumberFormatter.Execute(_firstStart), StringResourceReader.ReadString(28195)))
+                End If
+            Case ControlState.Third, ControlState.Fourth, ControlState.Fifth, ControlState.Sixth
+                If count > ResourceReader.ReadInt32(5396) Then
+                    SingletonHolder056.Invoke(FooterLabel, MessageFormatter4.Execute(NumberFormatter.Execute(count), StringResourceReader.ReadString(28186), NumberFormatter.Execute(_firstStart), StringResourceReader.ReadString(28195)))
+                Else
+                    SingletonHolder056.Invoke(FooterLabel, StringResourceReader.ReadString(28242))
+                End If
+        End Select
+        InstanceHolder090.Invoke(FirstProgressBar, count)
+
+        ' The same local is reused for the pending count, so the printed count is no longer
+        ' available below.
+        count = PendingCount
+        Select Case _selectedMode
+            Case ControlState.First, ControlState.Second
+                If count = ResourceReader.ReadInt32(5400) Then
+                    SingletonHolder056.Invoke(ProgressTextLabel, MessageFormatter2.Execute(NumberFormatter.Execute(_columnLimit), StringResourceReader.ReadString(28082)))
+                ElseIf count < _columnLimit Then
+                    SingletonHolder056.Invoke(ProgressTextLabel, MessageFormatter4.Execute(StringResourceReader.ReadString(28293), NumberFormatter.Execute(count), StringResourceReader.ReadString(28186), NumberFormatter.Execute(_columnLimit)))
+                Else
+                    SingletonHolder056.Invoke(ProgressTextLabel, MessageFormatter2.Execute(NumberFormatter.Execute(_columnLimit), StringResourceReader.ReadString(28338)))
+                End If
+            Case ControlState.Third, ControlState.Fourth, ControlState.Fifth, ControlState.Sixth
+                If count > ResourceReader.ReadInt32(5404) Then
+                    SingletonHolder056.Invoke(ProgressTextLabel, MessageFormatter4.Execute(NumberFormatter.Execute(count), StringResourceReader.ReadString(28186), NumberFormatter.Execute(_columnLimit), StringResourceReader.ReadString(28338)))
+                Else
+                    SingletonHolder056.Invoke(ProgressTextLabel, StringResourceReader.ReadString(28383))
+                End If
+        End Select
+        InstanceHolder090.Invoke(SecondProgressBar, count)
+    End Sub
+
+    ''' <summary>
+    ''' The refresh timer is switched before and after the dialog so it does not tick while the
+    ''' options are open.
+    ''' </summary>
+    Private Sub ApplyPrinterOptions()
+        Dim dialog As OptionsDialog = OptionsDialogFactory.Execute(_printerControl, ResourceReader.ReadInt32(5408) <> 0)
+        Try
+            SingletonHolder027.Invoke(RefreshTimer, ResourceReader.ReadInt32(5412) <> 0)
+            ' The database, the timer and the button states are refreshed only when the dialog
+            ' returns the expected result. Otherwise the options are left as they were.
+            If CInt(DialogRunner.Invoke(dialog)) = ResourceReader.ReadInt32(5416) Then
+                Holder089.Invoke(_dbManager)
+                SingletonHolder010.Invoke(RefreshTimer, ResourceReader.ReadInt32(5420))
+                SetControlStates()
+            End If
+            SingletonHolder027.Invoke(RefreshTimer, ResourceReader.ReadInt32(5424) <> 0)
+        Finally
+            If dialog IsNot Nothing Then
+                SingletonHolder115.Invoke(dialog)
+            End If
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Sets button visibility and enabled states for the current panel step. Steps not listed here
+    ''' leave the buttons unchanged.
+    ''' </summary>
+    Private Sub SetControlStates()
+        Select Case _panelState
+            Case DisplayMode2.Step0
+                Holder095.Invoke(PrintButton, ResourceReader.ReadInt32(5428) <> 0)
+                Holder030.Invoke(PrintButton, ResourceReader.ReadInt32(5432) <> 0)
+                Holder095.Invoke(ResetButton, ResourceReader.ReadInt32(5436) <> 0)
+                Holder030.Invoke(ResetButton, ResourceReader.ReadInt32(5440) <> 0)
+                Holder095.Invoke(SaveButton, ResourceReader.ReadInt32(5444) <> 0)
+                Holder030.Invoke(SaveButton, ResourceReader.ReadInt32(5448) <> 0)
+                FormButtonBinder.Invoke(Me, SaveButton)
+                Holder095.Invoke(CancelButton, ResourceReader.ReadInt32(5452) <> 0)
+                Holder095.Invoke(PreviewButton, ResourceReader.ReadInt32(5456) <> 0)
+
+            Case DisplayMode2.Step1
+                Holder030.Invoke(PrintButton, ResourceReader.ReadInt32(5460) <> 0)
+                Holder030.Invoke(ResetButton, ResourceReader.ReadInt32(5464) <> 0)
+                Holder030.Invoke(ResetButton, CInt(_activeTemplate) = ResourceReader.ReadInt32(5468))
+
+            Case DisplayMode2.Step2
+                Holder030.Invoke(PrintButton, ResourceReader.ReadInt32(5472) <> 0)
+                Dim listFlag As Integer
+                ' AndAlso skips reading the list count when the first check on the list fails.
+                If Holder135.Invoke(ProductListView) AndAlso SingletonHolder127.Invoke(InstanceHolder020.Invoke(ProductListView)) > ResourceReader.ReadInt32(5476) Then
+                    listFlag = ResourceReader.ReadInt32(5484)
+                Else
+                    listFlag = ResourceReader.ReadInt32(5480)
+                End If
+                Holder030.Invoke(ResetButton, listFlag <> 0)
+
+            Case DisplayMode2.Step3
+                Holder030.Invoke(PrintButton, ResourceReader.ReadInt32(5488) <> 0)
+                Dim inputFlag As Integer
+                ' AndAlso means the input box is checked only when the EPC box passes, and the sum
+                ' only when both boxes pass.
+                If IsValidNumericInput(TextValueReader.Invoke(EpcTextBox), ResourceReader.ReadInt32(5492), ResourceReader.ReadInt32(5496), ResourceReader.ReadInt32(5500) <> 0) AndAlso _
+                   IsValidNumericInput(TextValueReader.Invoke(InputTextBox), ResourceReader.ReadInt32(5504), ResourceReader.ReadInt32(5508), ResourceReader.ReadInt32(5512) <> 0) AndAlso _
+                   _firstStart + _columnLimit > ResourceReader.ReadInt32(5516) Then
+                    inputFlag = ResourceReader.ReadInt32(5524)
+                Else
+                    inputFlag = ResourceReader.ReadInt32(5520)
+                End If
+                Holder030.Invoke(ResetButton, inputFlag <> 0)
+
+            Case DisplayMode2.Step4
+                Holder030.Invoke(PrintButton, ResourceReader.ReadInt32(5528) <> 0)
+                Holder030.Invoke(ResetButton, ResourceReader.ReadInt32(5532) <> 0)
+                ' The mode is offset so that only the first two modes in this step get the extra
+                ' button changes. Other modes keep their current states.
+                Select Case CInt(_selectedMode) - ResourceReader.ReadInt32(5536)
+                    Case 0, 1
+                        Holder030.Invoke(BrowseButton, ResourceReader.ReadInt32(5540) <> 0)
+                        Holder095.Invoke(PrintButton, ResourceReader.ReadInt32(5544) <> 0)
+                        Holder095.Invoke(ResetButton, ResourceReader.ReadInt32(5548) <> 0)
+                        Holder095.Invoke(SaveButton, ResourceReader.ReadInt32(5552) <> 0)
+                        Holder095.Invoke(CancelButton, ResourceReader.ReadInt32(5556) <> 0)
+                        Holder095.Invoke(PreviewButton, ResourceReader.ReadInt32(5560) <> 0)
+                        FormButtonBinder.Invoke(Me, PreviewButton)
+                End Select
+        End Select
+    End Sub
+
+#End Region
+
+#Region "Printer handling"
+
+    Private Function GetLabelTemplateName() As String
+        Return StringResourceReader.ReadString(28432)
+    End Function
+
+    ''' <summary>
+    ''' Runs on the UI thread. A call from another thread is re-posted to the form, and the rest of
+    ''' the body runs only in that posted call.
+    ''' </summary>
+    Private Sub OnPrinterStatusChanged(ByVal printer As PrinterControl, ByVal isReady As Boolean)
+        Try
+            If InvokeChecker.Invoke(Me) Then
+                Dim handler As PrinterControl.StatusChangedDelegate = New PrinterControl.StatusChangedDelegate(AddressOf OnPrinterStatusChanged)
+                ' The argument array must match the delegate's parameter order, printer then
+                ' isReady, or the posted call will fail.
+                Dim args(ResourceReader.ReadInt32(5564) - 1) As Object
+                args(ResourceReader.ReadInt32(5568)) = printer
+                args(ResourceReader.ReadInt32(5572)) = isReady
+                ' The posted call finishes later on the UI thread, so return here rather than
+                ' running the printer logic twice.
+                Dim result As IAsyncResult = InstanceHolder100.Invoke(Me, handler, args)
+                Return
+            End If
+
+            ' A Static local keeps its value between calls on this form, so the flag is
+            ' initialised only on the first call.
+            Static _isWizardBusy As Boolean = ResourceReader.ReadInt32(5584) <> 0
+
+            ' "And" does not short-circuit, so the printer state is always read even when the flag
+            ' already fails the check.
+            If PrinterStateReader.Invoke(_printerControl) And (If(_isWizardBusy, 1, 0) = ResourceReader.ReadInt32(5596)) Then
+                InstanceHolder111.Invoke(_printerControl, SingletonHolder017.Execute())
+                _isWizardBusy = ResourceReader.ReadInt32(5600) <> 0
+            End If
+        Catch ex As Exception
+            DesktopApplication.WriteLog(MessageFormatter2.Execute(StringResourceReader.ReadString(31430), ExceptionMessage.Invoke(ex)), New Object(ResourceReader.ReadInt32(5604) - 1) {})
+        End Try
+    End Sub
+
+#End Region
+
+#Region "Input validation"
+
+    ''' <summary>
+    ''' Checks run in order: empty, pattern, parse, then range. The first one that fails decides the
+    ''' result.
+    ''' </summary>
+    Private Function IsValidNumericInput(ByVal text As String, ByVal minimum As Integer, ByVal maximum As Integer, ByVal allowEmpty As Boolean) As Boolean
+        If TextEmptyCheck.Execute(text) Then
+            ' Empty text is judged only by allowEmpty, and the range is not checked.
+            Return If(allowEmpty, 1, 0) = ResourceReader.ReadInt32(5608)
+        End If
+
+        If Not SingletonHolder119.Execute(text, StringResourceReader.ReadString(31531)) Then
+            Return ResourceReader.ReadInt32(5612) <> 0
+        End If
+
+        Dim value As Integer
+        ' Parsing is guarded so that text which passes the pattern but cannot convert, for example
+        ' because it is too large, is rejected instead of throwing.
+        Try
+            value = SingletonHolder035.Execute(text)
+        Catch ex As Exception
+            Return ResourceReader.ReadInt32(5616) <> 0
+        End Try
+
+        ' Both bounds are inclusive. With minimum 1 and maximum 10, both 1 and 10 pass and 11
+        ' fails.
+        If value < minimum Or maximum < value Then
+            Return ResourceReader.ReadInt32(5620) <> 0
+        End If
+        Return ResourceReader.ReadInt32(5624) <> 0
+    End Function
+
+    Private Sub OnLayoutChanged()
+    End Sub
+
+#End Region
+
+#Region "Serial numbers"
+
+    Private Function BuildSerialNumber() As String
+        Dim prefix As String = StringResourceReader.ReadString(2551)
+        Dim number As Integer = NumberReader.Invoke(SingletonHolder072.Execute())
+        Return MessageFormatter2.Execute(prefix, Holder099.Execute(number, StringResourceReader.ReadString(1755)))
+    End Function
+
+    ''' <summary>
+    ''' Returns a freshly built value on every call, with no caching.
+    ''' </summary>
+    Private Function GetSerialNumber() As String
+        Return BuildSerialNumber()
+    End Function
+
+#End Region
+
+End Class

@@ -1,0 +1,246 @@
+Imports RFID_Label_Generator.FormatChecker
+
+Partial Public Class OptionsDialog
+    Inherits System.Windows.Forms.Form
+
+#Region "Attributes"
+
+#End Region
+
+#Region "Events"
+
+    Private Sub ApplyFirstNumber(ByVal sender As System.Object, ByVal e As System.EventArgs)
+
+        With Me
+            If (.IsIntegerInRange(Trim(PrefixTextBox.Text), C_TAG_MIN_LENGTH, C_TAG_MAX_LENGTH)) Then
+                ' Rewrites a valid entry in plain form, e.g. " 007" becomes "7".
+                PrefixTextBox.Text = CInt(Trim(PrefixTextBox.Text)).ToString("")
+            End If
+        End With
+
+    End Sub
+
+    Private Sub ResetSecondNumber(ByVal sender As System.Object, ByVal e As System.EventArgs)
+
+        With Me
+            ' Text outside the single allowed value gets the default start ID, valid text gets the
+            ' next one.
+            If Not (.IsIntegerInRange(Trim(ColorTextBox.Text), C_ID_LENGTH, C_ID_LENGTH)) Then
+                ColorTextBox.Text = DefaultStartIdText()
+            Else
+                ColorTextBox.Text = NextStartIdText()
+            End If
+        End With
+
+    End Sub
+
+    Private Sub ApplySecondNumber(ByVal sender As System.Object, ByVal e As System.EventArgs)
+
+        With Me
+            If (.IsIntegerInRange(Trim(ColorTextBox.Text), C_ID_LENGTH, C_ID_LENGTH)) Then
+                ColorTextBox.Text = CStr(CInt(Trim(ColorTextBox.Text)))
+            End If
+        End With
+
+    End Sub
+
+    Private Sub UpdateAddButton(ByVal sender As System.Object, ByVal e As System.EventArgs)
+
+        BrowseButton.Enabled = False
+        TestConnection()
+        BrowseButton.Enabled = True
+
+    End Sub
+
+    Private Sub UpdateRemoveButton(ByVal sender As System.Object, ByVal e As System.EventArgs)
+
+        ResetButton.Enabled = False
+        RefreshPrinterStatus()
+        ResetButton.Enabled = True
+
+    End Sub
+
+    Private Sub ConfirmOptions(ByVal sender As System.Object, ByVal e As System.EventArgs)
+
+        ' Settings are written only after every check passes; a failed check leaves the dialog
+        ' open.
+        If (ValidateInputs()) Then
+            SaveSettings()
+            Me.DialogResult = System.Windows.Forms.DialogResult.OK
+            Me.Close()
+        End If
+
+    End Sub
+
+    Private Sub CancelOptions(ByVal sender As System.Object, ByVal e As System.EventArgs)
+
+        Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.Close()
+
+    End Sub
+
+#End Region
+
+#Region "Methods"
+
+    Private Sub LoadSettings()
+        'init values on load event
+        PrefixTextBox.Text = CStr(My.Settings.TAG_LENGTH)
+        EnableCheckBox.Checked = My.Settings.TAG_KEEP_SWITCH
+        TagTextBox.Text = Trim(My.Settings.LABEL_SIZE_STRING)
+        ColorTextBox.Text = CStr(My.Settings.START_ID)
+
+        ConnectionStringTextBox.Text = Trim(My.Settings.DEFAULT_LABEL_FILE)
+        ' Trimmed value from load time; a changed label file is detected against this, and
+        ' surrounding spaces alone don't count as a change.
+        _connectionString = Trim(ConnectionStringTextBox.Text)
+
+        ' Non-string items are skipped; the first matching printer is selected, and with no match
+        ' the selection is left unchanged.
+        For Each item As Object In ChoiceComboBox.Items
+            Dim printerName As String = TryCast(item, String)
+            If (printerName IsNot Nothing) Then
+                If (printerName = My.Settings.DEFAULT_LABEL_PRINTER) Then
+                    ChoiceComboBox.SelectedItem = item
+                    Exit Sub
+                End If
+            End If
+        Next
+
+    End Sub
+
+    Private Function ValidateInputs() As Boolean
+        ' verify input
+        With Me
+            If Not (.IsIntegerInRange(Trim(PrefixTextBox.Text), C_TAG_MIN_LENGTH, C_TAG_MAX_LENGTH)) Then
+                Dim reply As MsgBoxResult = MsgBox(My.Resources.Options_ErrPar_MsgBox_Length, MsgBoxStyle.Exclamation)
+                CategoryTree.SelectedNode = CategoryTree.Nodes("TreeView_Options_Tab_General")
+                PrefixTextBox.Select()
+                Return (False)
+            End If
+        End With
+        With Me
+            If Not (.IsIntegerInRange(Trim(ColorTextBox.Text), C_ID_LENGTH, C_ID_LENGTH)) Then
+                Dim reply As MsgBoxResult = MsgBox(My.Resources.Options_ErrPar_MsgBox_StartID, MsgBoxStyle.Exclamation)
+                CategoryTree.SelectedNode = CategoryTree.Nodes("TreeView_Options_Tab_General")
+                ColorTextBox.Select()
+                Return (False)
+            End If
+        End With
+
+        ' ask for confirmation when the value was changed
+        If (Trim(ConnectionStringTextBox.Text) <> _connectionString) Then
+            ' Any answer other than No keeps the dialog open on the label file field, so only No
+            ' lets the changed file be saved.
+            If (CInt(MsgBox(My.Resources.Options_ErrPar_MsgBox_PrefixCount, MsgBoxStyle.YesNo, My.Resources.Options_ErrPar_MsgBox_PrefixCount_Title)) <> MsgBoxResult.No) Then
+                CategoryTree.SelectedNode = CategoryTree.Nodes("TreeView_Options_Tab_General")
+                ConnectionStringTextBox.Select()
+                Return (False)
+            End If
+        End If
+
+        Return (True)
+
+    End Function
+
+    Private Sub SaveSettings()
+
+        My.Settings.TAG_LENGTH = CInt(Trim(PrefixTextBox.Text))
+        My.Settings.TAG_KEEP_SWITCH = EnableCheckBox.Checked
+
+        My.Settings.LABEL_SIZE_STRING = TagTextBox.Text
+        My.Settings.START_ID = CInt(ColorTextBox.Text)
+
+        My.Settings.DEFAULT_LABEL_FILE = Trim(ConnectionStringTextBox.Text)
+        ' With no printer selected the stored default printer is cleared.
+        If (ChoiceComboBox.SelectedItem IsNot Nothing) Then
+            My.Settings.DEFAULT_LABEL_PRINTER = CStr(ChoiceComboBox.SelectedItem)
+        Else
+            My.Settings.DEFAULT_LABEL_PRINTER = Nothing
+        End If
+
+        My.Settings.Save()
+
+    End Sub
+
+    Private Sub ShowPanelForNode(ByVal node As System.Windows.Forms.TreeNode)
+
+        ' Mid is 1-based, so the first 8 characters are dropped: "TreeView_Options_Tab_General"
+        ' becomes "_Options_Tab_General", which is appended to the category prefix to form the
+        ' panel name.
+        Dim panelName As String = My.Resources.Options_Category & Mid(node.Name, 9)
+
+        Dim panel As Panel = TryCast(Me.FindControlByName(OptionsPanel2, panelName), Panel)
+        If (panel IsNot Nothing) Then
+            ' Re-selecting the node of the visible panel changes nothing; otherwise the old panel
+            ' is hidden before the new one is shown, so only one panel is visible.
+            If Not (panel.Equals(_currentPanel)) Then
+                If (_currentPanel IsNot Nothing) Then
+                    _currentPanel.Hide()
+                End If
+                panel.Show()
+                _currentPanel = panel
+
+                HintLabel.Text = node.Text & ""
+            End If
+        End If
+
+    End Sub
+
+    ''' <summary>
+    ''' Direct children are checked before any nested level, so a shallow match wins; returns
+    ''' Nothing when no control has that name.
+    ''' </summary>
+    Private Function FindControlByName(ByVal parent As Control, ByVal name As String) As Control
+        ' Recursive search by name
+        For Each child As Control In parent.Controls
+            If (child.Name = name) Then
+                Return child
+            End If
+        Next
+
+        For Each child As Control In parent.Controls
+            Dim found As Control = FindControlByName(child, name)
+            If (found IsNot Nothing) Then
+                Return found
+            End If
+        Next
+
+        Return Nothing
+
+    End Function
+
+    ''' <summary>
+    ''' Empty or null text counts as in range, so callers see blank fields as valid; non-numeric
+    ''' text and values beyond Integer are rejected.
+    ''' </summary>
+    Private Function IsIntegerInRange(ByVal value As String, ByVal minValue As Integer, ByVal maxValue As Integer) As Boolean
+        ' check for empty string
+        If (String.IsNullOrEmpty(value)) Then
+            Return (C_ENABLED)
+        End If
+        ' check for actual string
+        If Not (IsNumericText(value, My.Resources.Verify_MsgBox)) Then
+            Return (C_DISABLED)
+        End If
+
+        ' try/catch overflow situations
+        Dim number As Integer
+        Try
+            number = CInt(value)
+        Catch ex As Exception
+            Return (C_DISABLED)
+        End Try
+        ' check if its between boundaries
+        If (number < minValue Or maxValue < number) Then
+            Return (C_DISABLED)
+        End If
+
+        Return (C_ENABLED)
+
+    End Function
+
+#End Region
+
+
+End Class

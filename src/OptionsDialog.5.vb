@@ -1,0 +1,115 @@
+Imports System.Data.SqlClient
+
+Partial Public Class OptionsDialog
+    Inherits System.Windows.Forms.Form
+
+#Region " Windows Form Designer generated code "
+
+#End Region
+
+#Region " The Label Template drop down "
+
+    Private Sub TestConnection()
+        Dim Host As String = Trim(ConnectionStringTextBox.Text)
+        Try
+            Using objConn As SqlConnection = dbConnect()
+                dbLoadBatchList(objConn, Host)
+                dbGetLatestLabelAndBoxVersions(objConn)
+                dbDisconnect(objConn)
+            End Using
+            ' Stored only after every call above succeeded; on any exception the previous
+            ' connection string is kept.
+            _connectionString = Host
+            Dim myResult As MsgBoxResult = MsgBox("Label Template list refreshed", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "Refresh Label List")
+        Catch ex1 As System.Data.SqlClient.SqlException
+            MsgBox(ex1.Message, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "Switch Tracking Host")
+        Catch ex2 As System.Exception
+            Dim myResult As MsgBoxResult = MsgBox(ex2.Message, MsgBoxStyle.Exclamation, "Connect")
+        End Try
+    End Sub
+
+    Private Sub RefreshPrinterStatus()
+
+        ' Reset first so no earlier template's result stays on screen.
+        SizeLabel.Text = ""
+        SizeLabel.ForeColor = SystemColors.ControlText
+        DetailLabel.Text = ""
+
+        ' With nothing selected the labels stay blank but are still shown below.
+        If Not ChoiceComboBox.SelectedItem Is Nothing Then
+
+            Try
+                Dim SQLPattern As String = Trim(CStr(ChoiceComboBox.SelectedItem))
+                Dim labelTemplateName As String = Nothing
+                Dim labelSchemaVersion As String = Nothing
+
+                If dbLabelVersionCheck(_printerControl, SQLPattern, labelTemplateName, labelSchemaVersion) Then
+                    SizeLabel.Text = "Label Template ''{0}'' for host ''{1}''"
+                    SizeLabel.ForeColor = SystemColors.ControlText
+                    DetailLabel.Text = labelTemplateName & "uLabel v{0}" & labelSchemaVersion
+                Else
+                    SizeLabel.Text = "Label Template not found"
+                    SizeLabel.ForeColor = Color.Red
+                    DetailLabel.Text = ""
+                End If
+
+            Catch ex1 As System.Exception
+                SizeLabel.Text = "Connect"
+                SizeLabel.ForeColor = Color.Red
+                DetailLabel.Text = ex1.Message
+            End Try
+
+        End If
+
+        SizeLabel.Visible = True
+        DetailLabel.Visible = True
+
+    End Sub
+
+#End Region
+
+#Region " The stuff for the list box comparer "
+
+#Region " List box comparer "
+
+    Private NotInheritable Class NaturalOrderComparer
+        Implements IComparer
+
+        Public Function Compare(ByVal x As Object, ByVal y As Object) As Integer Implements IComparer.Compare
+            ' Static, so built once per comparer instance, not per call.
+            Static digits() As Char = {"0"c, "1"c, "2"c, "3"c, "4"c, "5"c, "6"c, "7"c, "8"c, "9"c}
+            Dim s1 As String
+            Dim s2 As String
+            Dim i1 As Integer
+            Dim i2 As Integer
+
+            s1 = TryCast(x, String)
+            s2 = TryCast(y, String)
+            If s1 IsNot Nothing Then
+                If s2 IsNot Nothing Then
+                    i1 = s1.IndexOfAny(digits)
+                    i2 = s2.IndexOfAny(digits)
+                    ' Numbers are compared only when both first digits sit at the same position.
+                    If (i1 < 0) = False And i1 = i2 Then
+                        If s1.Substring(0, i1) = s2.Substring(0, i2) Then
+                            ' Val reads the leading number, so "Tag10" vs "Tag9" gives 10 - 9 = 1
+                            ' and Tag9 sorts first. CInt rounds fractional differences and throws
+                            ' OverflowException beyond Integer range.
+                            Return CInt(Val(s1.Substring(i1)) - Val(s2.Substring(i2)))
+                        End If
+                    End If
+                    ' No digit, different digit positions or different prefixes fall back to
+                    ' ordinal order.
+                    Return String.CompareOrdinal(s1, s2)
+                End If
+            End If
+            ' A non-string or Nothing on either side compares equal.
+            Return 0
+        End Function
+    End Class
+
+#End Region
+
+#End Region
+
+End Class

@@ -318,9 +318,9 @@ Public Class DBManager
         End Try
         If CommandCompleted = False Then
             Try
-                ' VALUES without a column list depends on the table's column order. Adding or
-                ' reordering columns in the table breaks this insert and the others like it.
-                sResults = String.Format("INSERT INTO RFID.tblShippingStatus VALUES ({0}, NULL, {1}, '{2}')", LineNum, Count, DateTime.Now.ToString())
+                ' The table has more columns than these four (product, line name, pallet, tag),
+                ' so they are named; the others stay NULL.
+                sResults = String.Format("INSERT INTO RFID.tblShippingStatus (LineId, ShipDate, NextShipCount, UpdateTime) VALUES ({0}, NULL, {1}, '{2}')", LineNum, Count, DateTime.Now.ToString())
                 Dim res As Int32 = Me.ExecuteSqlNonQuery(sResults)
             Catch ex As Exception
                 EventLogger.LogEvent("DB UpdateShippingStatus error: " & ex.Message)
@@ -332,7 +332,7 @@ Public Class DBManager
         Dim sResults As String
         Try
             sResults = "INSERT INTO RFID.tblTagActivity VALUES (@p0,@p1,@p2,@p3,@p4,@p5)"
-            Dim res As Int32 = ExecuteSqlNonQuery(sResults, SGTIN96Value.ToString(), SGTIN96Value.ProductId.ToString(), SensorId, ReaderId, ObsId, DateTime.Now.ToString())
+            Dim res As Int32 = ExecuteSqlNonQuery(sResults, SGTIN96Value.ToString(), SGTIN96Value.GTINValue.ToString(), SensorId, ReaderId, ObsId, DateTime.Now.ToString())
         Catch ex As Exception
             EventLogger.LogEvent("DB Error logging tag activity: " & ex.Message)
         End Try
@@ -356,7 +356,7 @@ Public Class DBManager
                 sResults = "INSERT INTO RFID.tblTagStatus VALUES (@p0, @p1, @p2, NULL, @p3)"
                 ' UpdateTime is written as DateTime.Now.ToString() in the current culture, and
                 ' LookupTagStatus parses it back the same way.
-                Dim res As Int32 = Me.ExecuteSqlNonQuery(sResults, SGTIN96Value.ToString(), SGTIN96Value.ProductId.ToString(), ReaderId, DateTime.Now.ToString())
+                Dim res As Int32 = Me.ExecuteSqlNonQuery(sResults, SGTIN96Value.ToString(), SGTIN96Value.GTINValue.ToString(), ReaderId, DateTime.Now.ToString())
             Catch ex As Exception
                 EventLogger.LogEvent("DB UpdateTagStatus error: " & ex.Message)
             End Try
@@ -375,7 +375,7 @@ Public Class DBManager
         If CommandCompleted = False Then
             Try
                 sResults = "INSERT INTO RFID.tblTagStatus VALUES (@p0, @p1, @p2, @p3, @p4)"
-                Dim res As Int32 = Me.ExecuteSqlNonQuery(sResults, SGTIN96Value.ToString(), SGTIN96Value.ProductId.ToString(), ReaderId, PalletId, DateTime.Now.ToString())
+                Dim res As Int32 = Me.ExecuteSqlNonQuery(sResults, SGTIN96Value.ToString(), SGTIN96Value.GTINValue.ToString(), ReaderId, PalletId, DateTime.Now.ToString())
             Catch ex As Exception
                 EventLogger.LogEvent("DB UpdateTagStatus error: " & ex.Message)
             End Try
@@ -478,7 +478,7 @@ Public Class DBManager
                                       ReplyInfo.ReaderId, _
                                       ReplyInfo.Id, _
                                       ReplyInfo.TimeStamp, _
-                                      ReplyInfo.Data, _
+                                      EncInstanceData, _
                                       ReplyInfo.MessageNum, _
                                       ReplyInfo.ExtCmd)
             Catch ex As Exception

@@ -179,7 +179,7 @@ Public Module DataTypes
       Me._Product = Product
       ' The GTIN is built once from the GTIN14 at this moment. Product is kept as a reference, so
       ' a later change to its GTIN14 is not reflected in GTINValue.
-      Me._GTINValue = New GTIN(Me._Product.GTIN14)
+      Me._GTINValue = New GTIN(Me._Product.GTIN14, PelvaTixEPCCompanyPrefixLength)
       Me._RunDate = Date.Today
       Me._ProductLabelCount = 0
       Me._PalletLabelCount = 0
@@ -199,7 +199,7 @@ Public Module DataTypes
                    ByVal PalletCount As Integer)
       Me._LineNum = LineNum
       Me._Product = Product
-      Me._GTINValue = New GTIN(Me._Product.GTIN14)
+      Me._GTINValue = New GTIN(Me._Product.GTIN14, PelvaTixEPCCompanyPrefixLength)
       Me._RunDate = RunDate
       Me._ProductLabelCount = ProductLabelCount
       Me._PalletLabelCount = PalletLabelCount
@@ -362,7 +362,7 @@ Public Module DataTypes
 
     Public ReadOnly Property GTIN14() As String
       Get
-        Return DataConversion.GetGTIN14FromUPC(SGTIN96Value.GTIN)
+        Return DataConversion.GetGTIN14FromUPC(SGTIN96Value.UPCString)
       End Get
     End Property
 
@@ -374,6 +374,7 @@ Public Module DataTypes
     Public Contact As String
     Public CertIssuedBy As String
     Public TestedBy As String
+    Public MfrLocation As String
     Public DateTested As Date
     Public Const DATE_TESTED_STRING_FORMAT As String = "MMMM d, yyyy"
 

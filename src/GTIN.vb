@@ -26,13 +26,13 @@ Public Class GTIN
             ' Shorter forms are left-padded to 14 digits so the indicator is always at index 0 and
             ' the check digit at index 13.
             TextWithCheckDigit = Text.PadLeft(14, "0"c)
-            ' Only the 12 digits after the indicator feed the check digit.
-            If GTIN.CalcCheckDigit(TextWithCheckDigit.Substring(1, 12)) <> TextWithCheckDigit.Chars(13) Then
+            ' The indicator and the 12 digits after it feed the check digit.
+            If GTIN.CalcCheckDigit(TextWithCheckDigit.Substring(0, 13)) <> TextWithCheckDigit.Chars(13) Then
                 Throw New ArgumentException("check digit is invalid", "Text")
             End If
         Else
             TextWithCheckDigit = Text.PadLeft(13, "0"c)
-            TextWithCheckDigit &= GTIN.CalcCheckDigit(TextWithCheckDigit.Substring(1, 12))
+            TextWithCheckDigit &= GTIN.CalcCheckDigit(TextWithCheckDigit.Substring(0, 13))
         End If
         _CompanyPrefixLength = CompanyPrefixLength
         _Text = TextWithCheckDigit
@@ -80,25 +80,25 @@ Public Class GTIN
     End Function
 
     ''' <summary>
-    ''' Digits in even positions are weighted 3 and digits in odd positions 1. The check digit is
-    ''' whatever raises the sum to the next multiple of 10. For "629104150021" the sum is 18 + 39 =
-    ''' 57, which rounds up to 60, giving '3'. A sum already divisible by 10 gives '0'.
+    ''' Of the 13 digits, those in odd positions are weighted 3 and those in even positions 1. The
+    ''' check digit is whatever raises the sum to the next multiple of 10. For "0629104150021" the sum
+    ''' is 39 + 18 = 57, which rounds up to 60, giving '3'. A sum already divisible by 10 gives '0'.
     ''' </summary>
     Public Shared Function CalcCheckDigit(ByVal GTINBaseStr As String) As Char
-        If GTINBaseStr.Length <> 12 Then
+        If GTINBaseStr.Length <> 13 Then
             Throw New ArgumentException
         End If
         Dim iCheckDigit As Integer
         Dim iCheckDigitFreeSum As Integer = 0
-        For iCntr As Integer = 1 To 12
+        For iCntr As Integer = 1 To 13
             Dim iIntDigit As Integer = AscW(GTINBaseStr.Chars(iCntr - 1)) - AscW("0"c)
-            If (iCntr And 1) = 0 Then
+            If (iCntr And 1) = 1 Then
                 iIntDigit *= 3
             End If
             iCheckDigitFreeSum += iIntDigit
         Next
         ' Rounding up to next multiple of 10
-        Dim iSum10 As Integer = (iCheckDigitFreeSum + 9) \ 10 * 10
+        Dim iSum10 As Integer = ((iCheckDigitFreeSum + 9) \ 10) * 10
         iCheckDigit = iSum10 - iCheckDigitFreeSum
         Return ChrW(AscW("0"c) + iCheckDigit)
     End Function

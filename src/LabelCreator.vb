@@ -75,14 +75,14 @@ Public Class LabelCreator
             Dim DataEntryPoint As String = "^FO20,240^A0N,20,20^FD"
             Dim callValidationFunction As String = "^FS^FO300,240^A0N,20,20^FD"
 
-            ' UPC and product name become part of the format string itself, so a brace in either
+            ' UPC and tag hex become part of the format string itself, so a brace in either
             ' makes String.Format throw and the function return Nothing.
             labelData = String.Concat(DataEntryPoint, Product.UPC)
-            labelData = String.Concat(labelData, String.Concat(callValidationFunction, SGTIN96Value.ProductName))
+            labelData = String.Concat(labelData, String.Concat(callValidationFunction, SGTIN96Value.HexString))
 
             Dim FormatString As String = String.Concat(New String() {"^XA", startLabel, endLabel, textLines, barCodeLine, labelData, "^XZ"})
 
-            BuildProductLabelFormat = String.Format(FormatString, New Object() {msProductWidth, msLabelHeight, SGTIN96Value.FormatWithFNC1AsFD, Product.ProductId, DateCode, Product.Description, SGTIN96Value.ProductName})
+            BuildProductLabelFormat = String.Format(FormatString, New Object() {msProductWidth, msLabelHeight, SGTIN96Value.FormatWithFNC1AsFD, Product.ProductId, DateCode, Product.Description, SGTIN96Value.HexString})
         Catch Ex As Exception
             DesktopApplication.WriteLog("Error in LabelCreator.BuildProductLabelFormat() = {0}", New Object() {Ex})
             BuildProductLabelFormat = Nothing
@@ -115,9 +115,9 @@ Public Class LabelCreator
 
             Dim FormatString As String = String.Concat(New String() {"^XA", startLabel, mfrLine, textLines, endLabel, "^XZ"})
 
-            ' Pallet placeholders: {3} quantity, {4} product id, {5} description, {6} product
-            ' name.
-            BuildPalletLabelFormat = String.Format(FormatString, New Object() {msProductWidth, msLabelHeight, SGTIN96Value.FormatWithFNC1AsFD, PrintedPalletQty, Product.ProductId, Product.Description, SGTIN96Value.ProductName})
+            ' Pallet placeholders: {3} quantity, {4} product id, {5} description, {6} tag
+            ' hex.
+            BuildPalletLabelFormat = String.Format(FormatString, New Object() {msProductWidth, msLabelHeight, SGTIN96Value.FormatWithFNC1AsFD, PrintedPalletQty, Product.ProductId, Product.Description, SGTIN96Value.HexString})
         Catch Ex As Exception
             DesktopApplication.WriteLog("Error in LabelCreator.BuildPalletLabelFormat() = {0}", New Object() {Ex})
             BuildPalletLabelFormat = Nothing
@@ -136,10 +136,10 @@ Public Class LabelCreator
             ' The order must match msCertOfCompLineTitles and miCertOfCompFontSizes, one entry per
             ' row. A Nothing field on a trimmed value throws and yields Nothing. The "/" in the
             ' date pattern is the current culture's date separator.
-            Dim DescriptionLines() As String = New String() {Product.Description.Trim, Product.ProductId, CertOfComp.CompliesWith.Trim, CertOfComp.Manufacturer.Trim, CertOfComp.CertIssuedBy.Trim, CertOfComp.Contact.Trim, MfrDate.ToString("MM/dd/yyyy"), CertOfComp.TestedBy.Trim, CertOfComp.MfrLocation, SGTIN96Value.ProductName}
+            Dim DescriptionLines() As String = New String() {Product.Description.Trim, Product.ProductId, CertOfComp.CompliesWith.Trim, CertOfComp.Manufacturer.Trim, CertOfComp.CertIssuedBy.Trim, CertOfComp.Contact.Trim, MfrDate.ToString("MM/dd/yyyy"), CertOfComp.TestedBy.Trim, CertOfComp.MfrLocation, SGTIN96Value.HexString}
             Dim invert As Boolean = Product.InvertLabel Xor ApplicationSettings.GetInstance.IsWindowsCEPrinter
 
-            Return CertificateOfComplianceFormat(invert, SGTIN96Value.FormatWithFNC1AsFD, DescriptionLines, Product.UPC, SGTIN96Value.ProductName)
+            Return CertificateOfComplianceFormat(invert, SGTIN96Value.FormatWithFNC1AsFD, DescriptionLines, Product.UPC, SGTIN96Value.HexString)
         Catch Ex As Exception
             DesktopApplication.WriteLog("Error in LabelCreator.BuildCertOfCompLabel() = {0}", New Object() {Ex})
             BuildCertOfCompLabel = Nothing

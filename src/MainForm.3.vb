@@ -70,6 +70,118 @@ Partial Public Class MainForm
         ResetForm()
     End Sub
 
+    Private Sub HandleFormLoad(ByVal sender As Object, ByVal e As System.EventArgs)
+        _dbManager = DBManager.GetInstance()
+        _dbManager.OpenDatabase()
+        _printerControl = New PrinterControl()
+        AddHandler _printerControl.StatusChanged, AddressOf OnPrinterStatusChanged
+        _printerControl.SetCommPort(My.Settings.AppSerialPortName)
+        _printerControl.Start()
+        Dim sap As SAPAIIControl = SAPAIIControl.GetInstance()
+        AddHandler sap.ObservationSentToSAP, AddressOf _dbManager.LogSAPPost
+        AddHandler sap.ReplyReceivedFromSAP, AddressOf _dbManager.LogSAPReply
+        AddHandler sap.ObservationSentToSAP, AddressOf OnSAPPostSent
+        AddHandler sap.ReplyReceivedFromSAP, AddressOf OnSAPReplyReceived
+        sap.StartBELMEDEXListener()
+        AddHandler SAPPingControl.GetInstance().StatusChanged, AddressOf OnSAPStatusChanged
+        SAPPingControl.GetInstance().Start()
+        OnSAPStatusChanged(SAPPingControl.GetInstance().Status)
+        ResetForm()
+        RefreshTimer.Enabled = True
+    End Sub
+
+    Private Sub HandleFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+        _printerControl.Stop()
+        SAPPingControl.GetInstance().Stop()
+        SAPAIIControl.GetInstance().StopBELMEDEXListener()
+        _dbManager.CloseDatabase()
+    End Sub
+
+    ''' <summary>
+    ''' Reopens a closed database; when it comes back the product list is filled again, and the
+    ''' error label shows while it stays closed.
+    ''' </summary>
+    Private Sub HandleRefreshTick(ByVal sender As Object, ByVal e As System.EventArgs)
+        If Not _dbManager.IsOpen Then
+            _dbManager.OpenDatabase()
+        End If
+        If _dbManager.IsOpen And StatusLabel.Visible Then
+            ProductListView.Enabled = True
+            PopulateProductList()
+        End If
+        StatusLabel.Visible = Not _dbManager.IsOpen
+    End Sub
+
+    ''' <summary>
+    ''' Each step's panel is left and the next one entered; the step is set first, because the
+    ''' entering methods end in SetControlStates.
+    ''' </summary>
+    Private Sub HandleNext(ByVal sender As Object, ByVal e As System.EventArgs)
+        Select Case _panelState
+            Case DisplayMode2.Step1
+                SetSearchPanelVisible()
+                _panelState = DisplayMode2.Step2
+                RefreshProductList()
+            Case DisplayMode2.Step2
+                SelectProductByIndex()
+                _panelState = DisplayMode2.Step3
+                UpdateLabelDisplay()
+            Case DisplayMode2.Step3
+                ListPanel.Visible = False
+                _panelState = DisplayMode2.Step4
+                UpdateProgressDisplay()
+        End Select
+    End Sub
+
+    Private Sub HandleBack(ByVal sender As Object, ByVal e As System.EventArgs)
+        Select Case _panelState
+            Case DisplayMode2.Step2
+                ButtonPanel.Visible = False
+                ContentPanel.Visible = True
+                _panelState = DisplayMode2.Step1
+                SetControlStates()
+            Case DisplayMode2.Step3
+                ListPanel.Visible = False
+                _panelState = DisplayMode2.Step2
+                RefreshProductList()
+        End Select
+    End Sub
+
+    Private Sub HandleClose(ByVal sender As Object, ByVal e As System.EventArgs)
+        Me.Close()
+    End Sub
+
+    ''' <summary>
+    ''' The SAP events come on the ping, print and listener threads, so each handler re-posts
+    ''' itself to the form before touching a control.
+    ''' </summary>
+    Private Sub OnSAPStatusChanged(ByVal NewStatus As Boolean)
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New SAPPingControl.StatusChangedDelegate(AddressOf OnSAPStatusChanged), NewStatus)
+            Return
+        End If
+        RadioButtonTwo.Visible = NewStatus
+        CountLabel.Visible = Not NewStatus
+        SettingsPanel.Visible = NewStatus
+    End Sub
+
+    Private Sub OnSAPPostSent(ByVal PostInfo As SAPAIIControl.SAPPostInfo)
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New SAPAIIControl.ObservationSentToSAPDelegate(AddressOf OnSAPPostSent), PostInfo)
+            Return
+        End If
+        UnitLabel.Text = PostInfo.ObsId & " " & PostInfo.StatusCode
+    End Sub
+
+    Private Sub OnSAPReplyReceived(ByVal ReplyInfo As SAPAIIControl.SAPReplyInfo)
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New SAPAIIControl.ReplyReceivedFromSAPDelegate(AddressOf OnSAPReplyReceived), ReplyInfo)
+            Return
+        End If
+        MessageLabel.Text = ReplyInfo.Id
+        ValueTextBox.Text = ReplyInfo.ToString()
+    End Sub
+
 #End Region
 
 End Class

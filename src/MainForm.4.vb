@@ -50,8 +50,8 @@ Partial Public Class MainForm
             EpcTextBox.BackColor = Color.White
         End If
 
-        Dim isDefaultCount As Boolean = (If(CInt(CLng(EpcTextBox.Text)) = My.Settings.DefaultQuantity, 1, 0) = ResourceReader.ReadInt32(4840))
-        TagCountLabel.Text = StringResourceReader.ReadString(27510) & My.Settings.DefaultQuantity.ToString(StringResourceReader.ReadString(1755)) & StringResourceReader.ReadString(27551)
+        Dim isDefaultCount As Boolean = (If(CInt(CLng(EpcTextBox.Text)) = My.Settings.LineNum, 1, 0) = ResourceReader.ReadInt32(4840))
+        TagCountLabel.Text = StringResourceReader.ReadString(27510) & My.Settings.LineNum.ToString(StringResourceReader.ReadString(1755)) & StringResourceReader.ReadString(27551)
         TagCountLabel.Visible = isDefaultCount
         ' Counts are refreshed even when the entry is invalid, so they always follow the latest
         ' edit.
@@ -174,10 +174,10 @@ Partial Public Class MainForm
         ' The label text is refreshed only when the labels become visible. Hidden labels keep
         ' their last text.
         If _isSapEnabled Then
-            CopiesLabel.Text = StringResourceReader.ReadString(27554) & CStr(_printerControl.Copies)
-            TypeLabel.Text = Trim(Replace(_printerControl.LabelType, StringResourceReader.ReadString(27575), StringResourceReader.ReadString(27588)))
-            WidthLabel.Text = Trim(Replace(_printerControl.LabelWidth, StringResourceReader.ReadString(27609), StringResourceReader.ReadString(27628)))
-            HeightLabel.Text = Trim(Replace(_printerControl.LabelHeight, StringResourceReader.ReadString(27649), StringResourceReader.ReadString(27670)))
+            CopiesLabel.Text = StringResourceReader.ReadString(27554) & CStr(_printerControl.QueueCount)
+            TypeLabel.Text = Trim(Replace(_printerControl.PauseFlag, StringResourceReader.ReadString(27575), StringResourceReader.ReadString(27588)))
+            WidthLabel.Text = Trim(Replace(_printerControl.PaperOutFlag, StringResourceReader.ReadString(27609), StringResourceReader.ReadString(27628)))
+            HeightLabel.Text = Trim(Replace(_printerControl.RibbonOutFlag, StringResourceReader.ReadString(27649), StringResourceReader.ReadString(27670)))
         End If
         CopiesLabel.Visible = _isSapEnabled
         TypeLabel.Visible = _isSapEnabled

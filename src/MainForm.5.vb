@@ -125,6 +125,7 @@ Private Sub PrintLabelsWork(sender As Object, e As System.ComponentModel.DoWorkE
             job.LotNumber = SingletonHolder052.InvokeStatic(job.ExpiryDate, StringResourceReader.ReadString(1573))
             LotRecordProxy.Invoke(_dbManager, job.Tag, serialText)
             StatusUpdateProxy.Invoke(_dbManager, job.Tag, "", serialText, job.LotNumber)
+            SAPAIIControl.GetInstance().SendTagToSAP("", serialText, job.LotNumber, job.Tag.ToString())
         End If
         ' The offset moves on only after the status update, so the tag stored in the database is
         ' the tag on the label just sent.

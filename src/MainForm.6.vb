@@ -112,11 +112,11 @@ Partial Public Class MainForm
         ' pallet serial and one from the last case serial, so _productionStatus must be set before
         ' this runs.
         _currentJob = New LabelJob(CType(ResourceReader.ReadInt32(5284), LabelKind), _selectedProduct, _selectedCertificate, _
-            _productionStatus.Location, _productionStatus.ProductionDate, _
-            _productionStatus.LastPalletSerial + ResourceReader.ReadInt32(5288))
+            _productionStatus.RunDate, _productionStatus.BaseSerialNumber, _
+            _productionStatus.PalletLabelCount + ResourceReader.ReadInt32(5288))
         _nextJob = New LabelJob(CType(ResourceReader.ReadInt32(5292), LabelKind), _selectedProduct, _selectedCertificate, _
-            _productionStatus.Location, _productionStatus.ProductionDate, _
-            _productionStatus.LastCaseSerial + ResourceReader.ReadInt32(5296))
+            _productionStatus.RunDate, _productionStatus.BaseSerialNumber, _
+            _productionStatus.ProductLabelCount + ResourceReader.ReadInt32(5296))
         ' The remainder is always below a divisor that came from an Int32, so CInt cannot overflow
         ' here.
         _firstLabelCount = ResourceReader.ReadInt32(5300) - CInt(_currentJob.CurrentSerial Mod CULng(ResourceReader.ReadInt32(5304)))

@@ -14,7 +14,7 @@ Partial Public Class MainForm
         Select Case _selectedMode
             Case ControlState.First, ControlState.Second
                 If count = ResourceReader.ReadInt32(5392) Then
-                    SingletonHolder056.Invoke(ProgressTextLabel, MessageFormatter2.Execute(NumberFormatter.Execute(_columnLimit), StringResourceReader.ReadString(27932)))
+                    SingletonHolder056.Invoke(FooterLabel, MessageFormatter2.Execute(NumberFormatter.Execute(_firstStart), StringResourceReader.ReadString(27932)))
                 ElseIf count < _firstStart Then
                     SingletonHolder056.Invoke(FooterLabel, MessageFormatter4.Execute(StringResourceReader.ReadString(28139), NumberFormatter.Execute(count), StringResourceReader.ReadString(28186), NumberFormatter.Execute(_firstStart)))
                 Else

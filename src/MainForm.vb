@@ -85,6 +85,8 @@ Partial Public Class MainForm
 
     Private _currentStatusText As String
     Private _lastErrorText As String
+    Private _defaultPrinterName As String
+    Private _statusMessage As String
 
     ''' <summary>
     ''' CType does not check the enum value, so a number with no matching member is kept as is and
@@ -140,6 +142,34 @@ Partial Public Class MainForm
 
         'This call is required by the Windows Form Designer.
         InitializeComponent()
+
+        AddHandler Me.Load, AddressOf HandleFormLoad
+        AddHandler Me.FormClosing, AddressOf HandleFormClosing
+        AddHandler RefreshTimer.Tick, AddressOf HandleRefreshTick
+        AddHandler ResetButton.Click, AddressOf HandleNext
+        AddHandler PrintButton.Click, AddressOf HandleBack
+        AddHandler SaveButton.Click, AddressOf HandleClose
+        AddHandler PreviewButton.Click, AddressOf HandleClose
+        AddHandler BrowseButton.Click, AddressOf HandleLabelTypeChanged
+        AddHandler CancelButton.Click, AddressOf HandleRefreshView
+        AddHandler RadioButtonOne.CheckedChanged, AddressOf SetPrintModeOne
+        AddHandler RadioButtonTwo.CheckedChanged, AddressOf SetPrintModeTwo
+        AddHandler ProductListView.ItemSelectionChanged, AddressOf HandlePalletSelectionChanged
+        AddHandler EpcTextBox.TextChanged, AddressOf UpdateLabelPreview
+        AddHandler EpcTextBox.Leave, AddressOf IncrementSerialValue
+        AddHandler InputTextBox.TextChanged, AddressOf RefreshPalletQuantityFields
+        AddHandler InputTextBox.Leave, AddressOf FormatStartSerialBox
+        AddHandler FirstQuantityTextBox.TextChanged, AddressOf ValidateQuantityEntry
+        AddHandler FirstQuantityTextBox.Leave, AddressOf FormatQuantityBox
+        AddHandler LocationTextBox.TextChanged, AddressOf ValidateEndSerialEntry
+        AddHandler LocationTextBox.Leave, AddressOf FormatEndSerialBox
+        AddHandler ErrorLabel.DoubleClick, AddressOf ToggleOptionGroupVisibility
+        AddHandler PrintButton2.Click, AddressOf HandleFormLoad2
+        AddHandler ExportButton.Click, AddressOf HandleStateAdvance
+        AddHandler ConnectButton.Click, AddressOf HandleStepTransition
+        AddHandler LabelWorker.DoWork, AddressOf PrintLabelsWork
+        AddHandler LabelWorker.ProgressChanged, AddressOf ReportPrintProgress
+        AddHandler LabelWorker.RunWorkerCompleted, AddressOf FinishPrintWork
 
     End Sub
 

@@ -50,7 +50,7 @@ Partial Public Class OptionsDialog
     ''' Sets up the dialog: locks panels in view-only mode, lists serial ports, shows the first
     ''' category's panel, then loads settings.
     ''' </summary>
-    Private Sub InitializeOptions(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub InitializeOptions(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' A disabled panel also disables its child controls, so view-only mode blocks editing
         ' without touching each field.
         FormatPanel.Enabled = Not _viewOnly
@@ -58,7 +58,7 @@ Partial Public Class OptionsDialog
         LabelPanel.Enabled = Not _viewOnly
         ImagePanel.Enabled = Not _viewOnly
         ButtonPanel.Enabled = Not _viewOnly
-        PreviewLabel.Text = My.Settings.ConnectionString
+        PreviewLabel.Text = My.Settings.CertOfCompDBConnectionString
         PreviewValueLabel.Text = PreviewLabel.Text
 
         ' GetPortNames returns ports in no set order, so they are sorted before being listed for
@@ -90,8 +90,8 @@ Partial Public Class OptionsDialog
     ''' <summary>
     ''' Saves printer settings under the stored printer name every time the dialog closes.
     ''' </summary>
-    Private Sub ValidateOnClose(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
-        Dim saved As Boolean = _printerControl.SaveSettings(My.Settings.PrinterName)
+    Private Sub ValidateOnClose(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
+        Dim saved As Boolean = _printerControl.SetCommPort(My.Settings.AppSerialPortName)
     End Sub
 
     Private Sub ShowSelectedCategory(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles CategoryTree.AfterSelect

@@ -9,7 +9,7 @@ Partial Public Class OptionsDialog
 
 #Region "Events"
 
-    Private Sub ApplyFirstNumber(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ApplyFirstNumber(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrefixTextBox.Leave
 
         With Me
             If (.IsIntegerInRange(Trim(PrefixTextBox.Text), C_TAG_MIN_LENGTH, C_TAG_MAX_LENGTH)) Then
@@ -20,7 +20,7 @@ Partial Public Class OptionsDialog
 
     End Sub
 
-    Private Sub ResetSecondNumber(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ResetSecondNumber(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ColorTextBox.DoubleClick
 
         With Me
             ' Text outside the single allowed value gets the default start ID, valid text gets the
@@ -34,7 +34,7 @@ Partial Public Class OptionsDialog
 
     End Sub
 
-    Private Sub ApplySecondNumber(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ApplySecondNumber(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ColorTextBox.Leave
 
         With Me
             If (.IsIntegerInRange(Trim(ColorTextBox.Text), C_ID_LENGTH, C_ID_LENGTH)) Then
@@ -44,7 +44,7 @@ Partial Public Class OptionsDialog
 
     End Sub
 
-    Private Sub UpdateAddButton(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub UpdateAddButton(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BrowseButton.Click
 
         BrowseButton.Enabled = False
         TestConnection()
@@ -52,7 +52,7 @@ Partial Public Class OptionsDialog
 
     End Sub
 
-    Private Sub UpdateRemoveButton(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub UpdateRemoveButton(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ResetButton.Click
 
         ResetButton.Enabled = False
         RefreshPrinterStatus()
@@ -60,7 +60,7 @@ Partial Public Class OptionsDialog
 
     End Sub
 
-    Private Sub ConfirmOptions(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ConfirmOptions(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DefaultsButton.Click
 
         ' Settings are written only after every check passes; a failed check leaves the dialog
         ' open.
@@ -72,7 +72,7 @@ Partial Public Class OptionsDialog
 
     End Sub
 
-    Private Sub CancelOptions(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CancelOptions(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HelpButton.Click
 
         Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.Close()
@@ -85,12 +85,12 @@ Partial Public Class OptionsDialog
 
     Private Sub LoadSettings()
         'init values on load event
-        PrefixTextBox.Text = CStr(My.Settings.TAG_LENGTH)
-        EnableCheckBox.Checked = My.Settings.TAG_KEEP_SWITCH
-        TagTextBox.Text = Trim(My.Settings.LABEL_SIZE_STRING)
-        ColorTextBox.Text = CStr(My.Settings.START_ID)
+        PrefixTextBox.Text = CStr(My.Settings.LineNum)
+        EnableCheckBox.Checked = My.Settings.InvertLabel
+        TagTextBox.Text = Trim(My.Settings.SAPAIIServer)
+        ColorTextBox.Text = CStr(My.Settings.SAPAIIPort)
 
-        ConnectionStringTextBox.Text = Trim(My.Settings.DEFAULT_LABEL_FILE)
+        ConnectionStringTextBox.Text = Trim(My.Settings.DBConnectionString)
         ' Trimmed value from load time; a changed label file is detected against this, and
         ' surrounding spaces alone don't count as a change.
         _connectionString = Trim(ConnectionStringTextBox.Text)
@@ -100,7 +100,7 @@ Partial Public Class OptionsDialog
         For Each item As Object In ChoiceComboBox.Items
             Dim printerName As String = TryCast(item, String)
             If (printerName IsNot Nothing) Then
-                If (printerName = My.Settings.DEFAULT_LABEL_PRINTER) Then
+                If (printerName = My.Settings.AppSerialPortName) Then
                     ChoiceComboBox.SelectedItem = item
                     Exit Sub
                 End If
@@ -145,18 +145,18 @@ Partial Public Class OptionsDialog
 
     Private Sub SaveSettings()
 
-        My.Settings.TAG_LENGTH = CInt(Trim(PrefixTextBox.Text))
-        My.Settings.TAG_KEEP_SWITCH = EnableCheckBox.Checked
+        My.Settings.LineNum = CInt(Trim(PrefixTextBox.Text))
+        My.Settings.InvertLabel = EnableCheckBox.Checked
 
-        My.Settings.LABEL_SIZE_STRING = TagTextBox.Text
-        My.Settings.START_ID = CInt(ColorTextBox.Text)
+        My.Settings.SAPAIIServer = TagTextBox.Text
+        My.Settings.SAPAIIPort = CInt(ColorTextBox.Text)
 
-        My.Settings.DEFAULT_LABEL_FILE = Trim(ConnectionStringTextBox.Text)
+        My.Settings.DBConnectionString = Trim(ConnectionStringTextBox.Text)
         ' With no printer selected the stored default printer is cleared.
         If (ChoiceComboBox.SelectedItem IsNot Nothing) Then
-            My.Settings.DEFAULT_LABEL_PRINTER = CStr(ChoiceComboBox.SelectedItem)
+            My.Settings.AppSerialPortName = CStr(ChoiceComboBox.SelectedItem)
         Else
-            My.Settings.DEFAULT_LABEL_PRINTER = Nothing
+            My.Settings.AppSerialPortName = Nothing
         End If
 
         My.Settings.Save()

@@ -28,6 +28,25 @@ Partial Public Class OptionsDialog
         End Try
     End Sub
 
+    Private Function dbConnect() As SqlConnection
+        Return New SqlConnection()
+    End Function
+
+    Private Sub dbLoadBatchList(ByVal objConn As SqlConnection, ByVal ConnectionString As String)
+        objConn.ConnectionString = ConnectionString
+        objConn.Open()
+    End Sub
+
+    Private Sub dbGetLatestLabelAndBoxVersions(ByVal objConn As SqlConnection)
+        Using objCmd As New SqlCommand("SELECT COUNT(*) FROM RFID.tblProducts", objConn)
+            objCmd.ExecuteScalar()
+        End Using
+    End Sub
+
+    Private Sub dbDisconnect(ByVal objConn As SqlConnection)
+        objConn.Close()
+    End Sub
+
     Private Sub RefreshPrinterStatus()
 
         ' Reset first so no earlier template's result stays on screen.
@@ -43,7 +62,7 @@ Partial Public Class OptionsDialog
                 Dim labelTemplateName As String = Nothing
                 Dim labelSchemaVersion As String = Nothing
 
-                If dbLabelVersionCheck(_printerControl, SQLPattern, labelTemplateName, labelSchemaVersion) Then
+                If _printerControl.TestCommPort(SQLPattern, labelTemplateName, labelSchemaVersion) Then
                     SizeLabel.Text = "Label Template ''{0}'' for host ''{1}''"
                     SizeLabel.ForeColor = SystemColors.ControlText
                     DetailLabel.Text = labelTemplateName & "uLabel v{0}" & labelSchemaVersion

@@ -86,6 +86,8 @@ Partial Public Class OptionsDialog
         MyBase.Dispose(disposing)
     End Sub
 
+    Private Const PRODUCT_NAME As String = "RFID Label Generator"
+
     ''' <summary>
     ''' Field initializers run right after MyBase.New, so the ViewOnly argument assigned in New
     ''' replaces this registry value. The stored value applies only until then.

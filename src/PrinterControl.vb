@@ -33,7 +33,7 @@ Public Class PrinterControl
     End Property
     Public ReadOnly Property IsPortOpen() As Boolean
         Get
-            Return (m_zebraComm.IsPortOpen())
+            Return (m_zebraComm.IsOpen)
         End Get
     End Property
     Public ReadOnly Property IsConnected() As Boolean
@@ -71,8 +71,8 @@ Public Class PrinterControl
     Public Function SetCommPort(ByVal PortName As String, ByVal BaudRate As Integer, ByVal Parity As Parity, ByVal DataBits As Integer, ByVal StopBits As StopBits, ByVal Handshake As Handshake) As Boolean
         ' The lock keeps port reconfiguration from overlapping a poll or a send.
         SyncLock m_lockObj
-            m_zebraComm.SetCommPort(PortName, BaudRate, Parity, DataBits, StopBits, Handshake)
-            SetCommPort = m_zebraComm.IsPortOpen()
+            m_zebraComm.Open(PortName, BaudRate, Parity, DataBits, StopBits, Handshake)
+            SetCommPort = m_zebraComm.IsOpen
         End SyncLock
     End Function
     Public Function SetCommPort(ByVal PortName As String, ByVal BaudRate As Integer) As Boolean
@@ -84,8 +84,8 @@ Public Class PrinterControl
 
     Private Function RetrieveStatus(ByVal ZComm As ZebraComm, ByRef HostId As String, ByRef HostStatus As String) As Boolean
         RetrieveStatus = (ResourceReader.ReadInt32(7164) <> 0)
-        If ZComm.IsPortOpen() = True Then
-            HostId = ZComm.GetHostInfo()
+        If ZComm.IsOpen = True Then
+            HostId = ZComm.GetHostId()
             If HostId IsNot Nothing Then
                 HostStatus = ZComm.GetHostStatus()
                 If HostStatus IsNot Nothing Then
@@ -127,13 +127,13 @@ Public Class PrinterControl
     Public Sub SendZPLII(ByVal ZPLII As String)
         SyncLock m_lockObj
             ' Unlike SendLabelFormat, this does not change the queue count.
-            m_zebraComm.SendString(ZPLII, Nothing)
+            m_zebraComm.SendData(ZPLII, Nothing)
         End SyncLock
     End Sub
 
     Public Sub SendLabelFormat(ByVal LabelFormat As String)
         SyncLock m_lockObj
-            m_zebraComm.SendString(LabelFormat, Nothing)
+            m_zebraComm.SendData(LabelFormat, Nothing)
             ' Local estimate only; the next successful poll overwrites it with the count the
             ' printer reports.
             m_queueCount += ResourceReader.ReadInt32(7180)
@@ -154,7 +154,7 @@ Public Class PrinterControl
                 prevQueueCount = m_queueCount
 
                 SyncLock m_lockObj
-                    If m_zebraComm.IsPortOpen = True Then
+                    If m_zebraComm.IsOpen = True Then
                         Dim s As String
                         Dim splitval() As Char
                         ' The separator set for Split is rebuilt on every poll.
@@ -196,7 +196,7 @@ Public Class PrinterControl
                         ' Open failures are ignored; the next poll retries after its sleep.
                         Try
                             'Try to open the port
-                            m_zebraComm.OpenPort()
+                            m_zebraComm.Open()
                         Catch ex As Exception
                             'Do nothing, just catches errors.
                         End Try
@@ -241,9 +241,9 @@ Public Class PrinterControl
 
         ' A temporary connection, used only for this test and disposed afterwards.
         sc = New ZebraComm()
-        sc.SetCommPort(PortName, BaudRate, Parity, DataBits, StopBits, Handshake)
+        sc.Open(PortName, BaudRate, Parity, DataBits, StopBits, Handshake)
         TestCommPort = RetrieveStatus(sc, HostId, HostStatus)
-        sc.Dispose()
+        sc.Close()
     End Function
     Public Function TestCommPort(ByVal PortName As String, ByVal BaudRate As Integer, ByRef HostId As String, ByRef HostStatus As String) As Boolean
         TestCommPort = TestCommPort(PortName, BaudRate, CType(ResourceReader.ReadInt32(7332), Parity), ResourceReader.ReadInt32(7336), CType(ResourceReader.ReadInt32(7340), StopBits), CType(ResourceReader.ReadInt32(7344), Handshake), HostId, HostStatus)

@@ -182,8 +182,8 @@ Public Class SAPAIIControl
         Dim SGTIN96List As List(Of String) = New List(Of String)
         Dim SSCCList As List(Of String) = New List(Of String)
 
-        SGTIN96List.Add(SGTIN96Value)
-        SSCCList.Add(SSCC96Value)
+        SGTIN96List.Add(SGTIN96Value.ToString())
+        SSCCList.Add(SSCC96Value.ToString())
 
         Return SendLoadToSAP(PMLCommand, PMLReaderId, ObsId, DocumentNum, SGTIN96List, SSCCList)
 
@@ -457,6 +457,7 @@ Public Class SAPAIIControl
 
         ' Cleared however the thread ends, including when Start() fails because the prefix cannot
         ' be registered.
+        g_ListenerStopRequest = False
         g_ListenerInit = False
     End Sub
 

@@ -70,7 +70,7 @@ Public Class SAPPingControl
                 Dim Reply As String = Nothing
                 Try
                     Dim IdocCount As Integer = GetIdocCount()
-                    Reply = PingHelper.rfc_BELMEDEX_STATUS_PING_IN( _
+                    Reply = PingHelper.StatusPingIn( _
                         "CONN", "CP03600600_INT01", Now.ToString("yyyyMMdd"), CStr(IdocCount))
                 Catch ex As Exception
                     ' Any failure of the count or the service call ends the application.

@@ -188,7 +188,7 @@
             ' The first digit of the zero-padded item reference is the indicator digit, which goes
             ' in front of the company prefix. With partition 5, item reference 012345 becomes "0"
             ' & prefix & "12345".
-            Return GTIN.Create(ItemRef.Substring(0, 1) & CompPref & ItemRef.Substring(1), CompPrefLength, False)
+            Return New GTIN(ItemRef.Substring(0, 1) & CompPref & ItemRef.Substring(1), CompPrefLength, False)
         End Get
         Set(ByVal value As GTIN)
             Me.CompanyPrefix = CULng(value.CompanyPrefix)
@@ -294,8 +294,8 @@
 
     Public ReadOnly Property ItemReferenceNumBits() As Integer
         Get
-            ' For example, partition 5 leaves 44 - 27 = 17 bits, so the largest item reference is
-            ' 131,071.
+            ' For example, partition 5 leaves 44 - 24 = 20 bits, so the largest item reference is
+            ' 1,048,575.
             Return CompanyPrefixAndItemReferenceNumBits - CompanyPrefixNumBitsTable(m_PartitionValue)
         End Get
     End Property
@@ -309,7 +309,7 @@
     Public ReadOnly Property ByteArray() As Byte()
         Get
             Dim bits As BitSet = CreateBitSet()
-            Dim bytes As Byte() = BitSet.RawSubArray(bits)
+            Dim bytes As Byte() = bits.ByteArray
 
             ' This mirrors the reversal in the byte-array constructor, so a byte array read from
             ' here can be passed back to that constructor.
@@ -321,7 +321,7 @@
     Public ReadOnly Property HexString() As String
         Get
             Dim bits As BitSet = CreateBitSet()
-            Return BitSet.ToHexString(bits)
+            Return bits.HexString
         End Get
     End Property
 
@@ -369,6 +369,22 @@
                    Me.CompanyPrefix.ToString("D" & CompPrefLength.ToString) & "." & _
                    Me.ItemReference.ToString("D" & ItemRefLength.ToString) & "." & _
                    Me.SerialNumber.ToString
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' The tag as ZPL field data for a GS1-128 bar code
+    ''' </summary>
+    ''' <returns>&gt;;&gt;8, 01 and the GTIN-14, 21 and the serial number</returns>
+    ''' <remarks>Subset C start (&gt;;), FNC1 (&gt;8), AI 01 with the GTIN-14 and AI 21 with the serial number.
+    ''' Subset C takes digit pairs, so an odd last digit is put in subset B (&gt;6).</remarks>
+    Public ReadOnly Property FormatWithFNC1AsFD() As String
+        Get
+            Dim Data As String = "01" & Me.GTINValue.ToString & "21" & Me.SerialNumber.ToString
+            If Data.Length Mod 2 = 1 Then
+                Data = Data.Insert(Data.Length - 1, ">6")
+            End If
+            Return ">;>8" & Data
         End Get
     End Property
 #End Region
@@ -534,21 +550,21 @@
     Private Function CreateBitSet() As BitSet
         Dim bits As BitSet = New BitSet(96)
         ' 8-bit Header
-        BitSet.Write(bits, SGTIN96.Header, 95, 88)
+        bits.SetBits(SGTIN96.Header, 95, 88)
         ' 3-bit Filter
-        BitSet.Write(bits, Me.FilterValue, 87, 85)
+        bits.SetBits(Me.FilterValue, 87, 85)
         ' 3-bit Partition
-        BitSet.Write(bits, Me.PartitionValue, 84, 82)
+        bits.SetBits(Me.PartitionValue, 84, 82)
         ' Variable number of bits allocated to the CompanyPrefix
         Dim w As Integer = Me.CompanyPrefixNumBits
         ' Bits 81 to 38 hold the prefix and item reference, 44 bits in all. With partition 5, w is
-        ' 27, so the prefix occupies bits 81 to 55 and the item reference bits 54 to 38, which is
-        ' 17 bits.
-        BitSet.Write(bits, Me.CompanyPrefix, 81, 82 - w)
+        ' 24, so the prefix occupies bits 81 to 58 and the item reference bits 57 to 38, which is
+        ' 20 bits.
+        bits.SetBits(Me.CompanyPrefix, 81, 82 - w)
         ' The rest of the 44 bits are allocated to the item reference
-        BitSet.Write(bits, Me.ItemReference, 81 - w, 38)
+        bits.SetBits(Me.ItemReference, 81 - w, 38)
         ' 38-bit Serial Number
-        BitSet.Write(bits, Me.SerialNumber, 37, 0)
+        bits.SetBits(Me.SerialNumber, 37, 0)
         Return bits
     End Function
 
@@ -559,26 +575,26 @@
     ''' <remarks></remarks>
     Private Sub ConvertFromBitSet(ByVal Bits As BitSet)
         ' Verify the Header value
-        If BitSet.Read(Bits, 95, 88) <> SGTIN96.Header Then
+        If Bits.GetBits(95, 88) <> SGTIN96.Header Then
             ' The header is checked first, so any 96-bit value that is not SGTIN-96 fails before
             ' its other fields are read.
             Throw New ArgumentException("BitSet did not read header value correctly")
         End If
 
         ' Read the 3-bit Filter Value
-        Me.FilterValue = CByte(BitSet.Read(Bits, 87, 85))
+        Me.FilterValue = CByte(Bits.GetBits(87, 85))
         ' Read the 3-bit Partition Value
-        Me.PartitionValue = CByte(BitSet.Read(Bits, 84, 82))
+        Me.PartitionValue = CByte(Bits.GetBits(84, 82))
 
         ' The width is read only after the partition has been set from the bits. Reading the
         ' prefix before that would cut the field at the wrong bit.
         Dim w As Integer = Me.CompanyPrefixNumBits
         ' Read the company prefix
-        Me.CompanyPrefix = BitSet.Read(Bits, 81, 82 - w)
+        Me.CompanyPrefix = Bits.GetBits(81, 82 - w)
         ' Read the item reference
-        Me.ItemReference = BitSet.Read(Bits, 81 - w, 38)
+        Me.ItemReference = Bits.GetBits(81 - w, 38)
         ' Read the serial number
-        Me.SerialNumber = BitSet.Read(Bits, 37, 0)
+        Me.SerialNumber = Bits.GetBits(37, 0)
     End Sub
 
     Public Overrides Function Equals(ByVal obj As Object) As Boolean

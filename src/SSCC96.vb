@@ -99,7 +99,9 @@ Public Class SSCC96
             Throw New ArgumentException("Invalid byte array length for a GTIN-96 tag. Array passed in must be 72 bits in length. A 9 byte array is expected.")
         End If
         SystemUtils.CheckFor72Bits(ByteArray)
-        Init(New BitSet(ByteArray))
+        Dim Bytes As Byte() = CType(ByteArray.Clone(), Byte())
+        Array.Reverse(Bytes)
+        Init(New BitSet(Bytes))
     End Sub
 
     Public Property FilterValue() As Byte
@@ -151,13 +153,13 @@ Public Class SSCC96
             SerialText = SerialReference.ToString("D" + SerialLength.ToString())
             ' The serial's first digit is the extension digit, which leads the rebuilt
             ' 17-digit code ahead of the prefix.
-            Return New SerialShippingContainerCode(SerialText.Substring(0, 1) + CompanyPrefixText + SerialText.Substring(1), CPLength, True)
+            Return New SerialShippingContainerCode(SerialText.Substring(0, 1) + CompanyPrefixText + SerialText.Substring(1), CPLength, False)
         End Get
         Set(ByVal value As SerialShippingContainerCode)
             CompanyPrefix = SystemUtils.TextToULong(value.CompanyPrefix)
             ' The extension digit is prepended to the serial reference, so the stored serial
             ' includes it as its leading digit.
-            SerialReference = SystemUtils.TextToULong(value.ExtensionDigit + value.SerialReference)
+            SerialReference = SystemUtils.TextToULong(value.ExtensionDigit + value.SerialNumber)
         End Set
     End Property
 
@@ -230,7 +232,8 @@ Public Class SSCC96
     Public ReadOnly Property ByteArray() As Byte()
         Get
             Dim bitSet As BitSet = BitsValue()
-            Dim returnVal As Byte() = bitSet.AsByteArray
+            Dim returnVal As Byte() = bitSet.ByteArray
+            Array.Reverse(returnVal)
             SystemUtils.CheckFor72Bits(returnVal)
             Return returnVal
         End Get
@@ -239,7 +242,7 @@ Public Class SSCC96
     Public ReadOnly Property HexString() As String
         Get
             Dim bitSet As BitSet = BitsValue()
-            Return bitSet.AsString
+            Return bitSet.HexString
         End Get
     End Property
 
@@ -274,7 +277,7 @@ Public Class SSCC96
     ''' </summary>
     ''' <remarks>Encodes the tag criteria into a raw value passed in "as is". Does not reduce the bit set when details can be abstracted.</remarks>
     Public Function EPCRawString() As String
-        Return URIRawPrefix + HexString
+        Return URIRawPrefix + "72.x" + HexString
     End Function
 
     ''' <summary>
@@ -293,33 +296,33 @@ Public Class SSCC96
             Throw New ArgumentException("Invalid SSCC 96-bit Binary Encoding length.", "URI")
         End If
 
-        If URIParts(0) <> URIPureIdPrefix Then
+        If URIParts(0) <> "urn" Then
             Throw New ArgumentException("Invalid SSCC 96-bit Binary Encoding length.", "URI")
         End If
 
-        If URIParts(1) <> URITagPrefix Then
+        If URIParts(1) <> "epc" Then
             Throw New ArgumentException("Invalid SSCC 96-bit Binary Encoding length.", "URI")
         End If
 
-        If URIParts(2) = URITagPrefix Then
+        If URIParts(2) = "id" Then
             Throw New ArgumentException("Invalid SSCC 96-bit URI type.", "URI")
         End If
 
-        If URIParts(2) = URIRawPrefix Then
-            If URIParts(3) <> URIRawPrefix Then
+        If URIParts(2) = "tag" Then
+            If URIParts(3) <> "sscc-96" Then
                 Throw New ArgumentException("Invalid SSCC 96-bit URI header: " + URIParts(3), "URI")
             End If
             Return ParseURITagData(URIParts(4))
         End If
 
-        If URIParts(2) = URIPureIdPrefix Then
+        If URIParts(2) = "raw" Then
             Dim IdText As String = URIParts(3)
             RawParts = IdText.Split(New Char() {CChar(".")})
             If RawParts.Length <> 2 Then
                 Throw New ArgumentException("Invalid SSCC 96-bit URI.", "URI")
             End If
-            If BitSet.BitsRequiredFor(RawParts(0)) <> 1 Then
-                Throw New ArgumentException("Invalid SSCC 96-bit URI - the second element must be one.", "URI")
+            If CInt(RawParts(0)) <> 72 Then
+                Throw New ArgumentException("Invalid SSCC 96-bit URI - the bit count must be 72.", "URI")
             End If
             If CStr(LCase(RawParts(1).Chars(0))) <> "x" Then
                 Throw New ArgumentException("Invalid SSCC 96-bit URI - the third element must be seven.", "URI")
@@ -384,32 +387,32 @@ Public Class SSCC96
     Private Function BitsValue() As BitSet
         ' The tag is laid out as 8 header bits, 3 filter bits, 3 partition bits, then 58 bits
         ' for prefix and serial.
-        Dim returnVal As BitSet = BitSet.NewSet(72)
+        Dim returnVal As BitSet = New BitSet(72)
 
-        BitSet.Append(returnVal, Header, 0, 8)
-        BitSet.Append(returnVal, FilterValue, 8, 11)
-        BitSet.Append(returnVal, PartitionValue, 11, 14)
+        returnVal.SetBits(Header, 71, 64)
+        returnVal.SetBits(FilterValue, 63, 61)
+        returnVal.SetBits(PartitionValue, 60, 58)
         Dim numBits As Integer = CompanyPrefixNumBits
         ' These boundaries must match those in Init so that a tag built here reads back to the
         ' same values.
-        BitSet.Append(returnVal, CompanyPrefix, 14, 72 - numBits)
-        BitSet.Append(returnVal, SerialReference, 72 - numBits, 72)
+        returnVal.SetBits(CompanyPrefix, 57, 58 - numBits)
+        returnVal.SetBits(SerialReference, 57 - numBits, 0)
         Return returnVal
     End Function
 
     Private Sub Init(ByVal bs As BitSet)
         ' The header byte must be &H31. Anything else is rejected before any field is read.
-        If BitSet.ValueAsLongFrom(bs, 0, 8) <> Header Then
+        If bs.GetBits(71, 64) <> Header Then
             Throw New ArithmeticException("Invalid Bit Header for an SSCC96 Tag.")
         End If
-        FilterValue = CType(BitSet.ValueAsLongFrom(bs, 8, 11), Byte)
+        FilterValue = CType(bs.GetBits(63, 61), Byte)
         ' Partition is read before the prefix and serial because their bit boundaries depend
         ' on it.
-        PartitionValue = CType(BitSet.ValueAsLongFrom(bs, 11, 14), Byte)
+        PartitionValue = CType(bs.GetBits(60, 58), Byte)
         Dim numBits As Integer = CompanyPrefixNumBits
         ' These boundaries must stay identical to those in BitsValue.
-        CompanyPrefix = BitSet.ValueAsLongFrom(bs, 14, 72 - numBits)
-        SerialReference = BitSet.ValueAsLongFrom(bs, 72 - numBits, 72)
+        CompanyPrefix = bs.GetBits(57, 58 - numBits)
+        SerialReference = bs.GetBits(57 - numBits, 0)
     End Sub
 
     ''' <summary>

@@ -61,23 +61,23 @@ Namespace BELMEDEX_Ping
         Public Event StatusPingInCompleted As StatusPingInCompletedEventHandler
 
         <System.Web.Services.Protocols.SoapDocumentMethodAttribute("", RequestElementName:="statusPing", RequestNamespace:="urn:sap.rfid.pelrebex.com", ResponseElementName:="statusPingResponse", ResponseNamespace:="urn:sap.rfid.pelrebex.com", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
-        Public Function StatusPingIn() As String
-            ' The operation takes no parameters, so an empty argument array is sent. The single
-            ' result is the status text.
-            Dim results() As Object = Me.Invoke("StatusPingIn", New Object(-1) {})
+        Public Function StatusPingIn(ByVal pingType As String, ByVal systemId As String, ByVal pingDate As String, ByVal idocCount As String) As String
+            ' The four values are sent as the request's parameters. The single result is the
+            ' status text.
+            Dim results() As Object = Me.Invoke("StatusPingIn", New Object() {pingType, systemId, pingDate, idocCount})
             Return CType(results(0),String)
         End Function
 
-        Public Overloads Sub StatusPingInAsync()
-            Me.StatusPingInAsync(Nothing)
+        Public Overloads Sub StatusPingInAsync(ByVal pingType As String, ByVal systemId As String, ByVal pingDate As String, ByVal idocCount As String)
+            Me.StatusPingInAsync(pingType, systemId, pingDate, idocCount, Nothing)
         End Sub
 
-        Public Overloads Sub StatusPingInAsync(ByVal userState As Object)
+        Public Overloads Sub StatusPingInAsync(ByVal pingType As String, ByVal systemId As String, ByVal pingDate As String, ByVal idocCount As String, ByVal userState As Object)
             ' The callback delegate is created once and reused for every asynchronous ping.
             If (Me.statusPingInOperationCompleted Is Nothing) Then
                 Me.statusPingInOperationCompleted = AddressOf Me.OnStatusPingInOperationCompleted
             End If
-            Me.InvokeAsync("StatusPingIn", New Object(-1) {}, Me.statusPingInOperationCompleted, userState)
+            Me.InvokeAsync("StatusPingIn", New Object() {pingType, systemId, pingDate, idocCount}, Me.statusPingInOperationCompleted, userState)
         End Sub
 
         Private Sub OnStatusPingInOperationCompleted(ByVal arg As Object)

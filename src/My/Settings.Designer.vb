@@ -150,10 +150,130 @@ Namespace My
                 Me("CertOfCompDBConnectionString") = value
             End Set
         End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("60000")>  _
+        Public Property SAPPingThread_PollInterval() As Integer
+            Get
+                Return CType(Me("SAPPingThread_PollInterval"),Integer)
+            End Get
+            Set
+                Me("SAPPingThread_PollInterval") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("1")>  _
+        Public Property IdocPackageCount() As Integer
+            Get
+                Return CType(Me("IdocPackageCount"),Integer)
+            End Get
+            Set
+                Me("IdocPackageCount") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("200")>  _
+        Public Property BELMEDEXPostResultOK() As Integer
+            Get
+                Return CType(Me("BELMEDEXPostResultOK"),Integer)
+            End Get
+            Set
+                Me("BELMEDEXPostResultOK") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("-1")>  _
+        Public Property InvalidPostStatusCode() As Integer
+            Get
+                Return CType(Me("InvalidPostStatusCode"),Integer)
+            End Get
+            Set
+                Me("InvalidPostStatusCode") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("False")>  _
+        Public Property BelmedexListenerKeepAlive() As Boolean
+            Get
+                Return CType(Me("BelmedexListenerKeepAlive"),Boolean)
+            End Get
+            Set
+                Me("BelmedexListenerKeepAlive") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("POST")>  _
+        Public Property BelmedexListenerPostMethod() As String
+            Get
+                Return CType(Me("BelmedexListenerPostMethod"),String)
+            End Get
+            Set
+                Me("BelmedexListenerPostMethod") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("text/xml")>  _
+        Public Property BelmedexListenerAccept() As String
+            Get
+                Return CType(Me("BelmedexListenerAccept"),String)
+            End Get
+            Set
+                Me("BelmedexListenerAccept") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("text/xml")>  _
+        Public Property BelmedexListenerContentType() As String
+            Get
+                Return CType(Me("BelmedexListenerContentType"),String)
+            End Get
+            Set
+                Me("BelmedexListenerContentType") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("30000")>  _
+        Public Property BelmedexListenerTimeout() As Integer
+            Get
+                Return CType(Me("BelmedexListenerTimeout"),Integer)
+            End Get
+            Set
+                Me("BelmedexListenerTimeout") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("True")>  _
+        Public Property SAPBelmedexListenerCreateParam() As Boolean
+            Get
+                Return CType(Me("SAPBelmedexListenerCreateParam"),Boolean)
+            End Get
+            Set
+                Me("SAPBelmedexListenerCreateParam") = value
+            End Set
+        End Property
     End Class
 End Namespace
 
-Namespace Global.App.Holders
+Namespace My
     
     <Global.Microsoft.VisualBasic.HideModuleNameAttribute(),  _
      Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _

@@ -32,7 +32,7 @@ Friend NotInheritable Class DesktopApplication
     Protected Overrides Sub OnCreateMainForm()
         WriteLog("DoCmd: OnCreateMainForm")
 
-        Me.MainForm = My.Forms.Form1
+        Me.MainForm = My.Forms.MainForm
 
         WriteLog("DoCmd: OnCreateMainForm")
     End Sub

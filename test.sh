@@ -9,7 +9,7 @@ start_services
 trap stop_services EXIT
 runner="$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 cd tests/bin/Release/net48
-mono "$runner" RFIDLabelGenerator.Tests.dll -parallel none -xml ../results.xml
+xvfb-run -a mono "$runner" RFIDLabelGenerator.Tests.dll -parallel none -xml ../results.xml
 python3 - <<'PY'
 import xml.etree.ElementTree as ET
 a = ET.parse('../results.xml').getroot().find('assembly')

@@ -173,7 +173,7 @@ Namespace My.Resources
         End Property
 
         '''<summary>
-        '''  Looks up a localized string similar to The tag length is not a valid number within the allowed range..
+        '''  Looks up a localized string similar to The line number is not a valid number within the allowed range..
         '''</summary>
         Friend ReadOnly Property Options_ErrPar_MsgBox_Length() As String
             Get
@@ -200,7 +200,7 @@ Namespace My.Resources
         End Property
 
         '''<summary>
-        '''  Looks up a localized string similar to The start ID is not a valid number of the required length..
+        '''  Looks up a localized string similar to The SAP port is not the port allowed..
         '''</summary>
         Friend ReadOnly Property Options_ErrPar_MsgBox_StartID() As String
             Get

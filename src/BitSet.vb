@@ -126,11 +126,11 @@ Public Class BitSet
         Next
         Data = CByte(1 << (m_BitSetSize Mod 8))
         If Data = 1 Then
-            Data = 0
+            Data = 255
         Else
             Data = CByte(Data - 1)
         End If
-        m_DataBytes(m_DataBytes.Length - 1) = CByte(m_DataBytes(m_DataBytes.Length - 1) Xor Data)
+        m_DataBytes(m_DataBytes.Length - 1) = CByte(m_DataBytes(m_DataBytes.Length - 1) And Data)
     End Sub
 
     ' Flip - Toggles the state of the specified bit
@@ -179,7 +179,7 @@ Public Class BitSet
         Next
         Data = CByte(1 << (m_BitSetSize Mod 8))
         If Data = 1 Then
-            Data = 0
+            Data = 255
         Else
             Data = CByte(Data - 1)
         End If

@@ -18,7 +18,7 @@ Public Class GTIN
             Case Else
                 Throw New ArgumentException("length is invalid", "Text")
         End Select
-        If Not IsNumeric(Text) Then
+        If Text Like "*[!0-9]*" Then
             Throw New ArgumentException("must be numerical only", "Text")
         End If
         Dim TextWithCheckDigit As String = Nothing
@@ -74,6 +74,9 @@ Public Class GTIN
     Public Overrides Function Equals(ByVal obj As Object) As Boolean
         Dim other As GTIN = TryCast(obj, GTIN)
         Return other IsNot Nothing AndAlso Equals(Text, other.Text) AndAlso _CompanyPrefixLength = other._CompanyPrefixLength
+    End Function
+    Public Overrides Function GetHashCode() As Integer
+        Return _Text.GetHashCode()
     End Function
     Public Overrides Function ToString() As String
         Return _Text

@@ -75,14 +75,13 @@ Public Class LabelCreator
             Dim DataEntryPoint As String = "^FO20,240^A0N,20,20^FD"
             Dim callValidationFunction As String = "^FS^FO300,240^A0N,20,20^FD"
 
-            ' UPC and tag hex become part of the format string itself, so a brace in either
-            ' makes String.Format throw and the function return Nothing.
-            labelData = String.Concat(DataEntryPoint, Product.UPC)
-            labelData = String.Concat(labelData, String.Concat(callValidationFunction, SGTIN96Value.HexString))
+            ' UPC and tag hex fill {7} and {6}, so a brace in either is printed as it is.
+            labelData = String.Concat(DataEntryPoint, "{7}")
+            labelData = String.Concat(labelData, String.Concat(callValidationFunction, "{6}"))
 
             Dim FormatString As String = String.Concat(New String() {"^XA", startLabel, endLabel, textLines, barCodeLine, labelData, "^XZ"})
 
-            BuildProductLabelFormat = String.Format(FormatString, New Object() {msProductWidth, msLabelHeight, SGTIN96Value.FormatWithFNC1AsFD, Product.ProductId, DateCode, Product.Description, SGTIN96Value.HexString})
+            BuildProductLabelFormat = String.Format(FormatString, New Object() {msProductWidth, msLabelHeight, SGTIN96Value.FormatWithFNC1AsFD, Product.ProductId, DateCode, Product.Description, SGTIN96Value.HexString, Product.UPC})
         Catch Ex As Exception
             DesktopApplication.WriteLog("Error in LabelCreator.BuildProductLabelFormat() = {0}", New Object() {Ex})
             BuildProductLabelFormat = Nothing
@@ -134,9 +133,9 @@ Public Class LabelCreator
     Public Shared Function BuildCertOfCompLabel(ByVal Product As DataTypes.ProductInfo, ByVal MfrDate As Date, ByVal SGTIN96Value As SGTIN96, ByVal CertOfComp As DataTypes.CertOfCompInfo) As String
         Try
             ' The order must match msCertOfCompLineTitles and miCertOfCompFontSizes, one entry per
-            ' row. A Nothing field on a trimmed value throws and yields Nothing. The "/" in the
-            ' date pattern is the current culture's date separator.
-            Dim DescriptionLines() As String = New String() {Product.Description.Trim, Product.ProductId, CertOfComp.CompliesWith.Trim, CertOfComp.Manufacturer.Trim, CertOfComp.CertIssuedBy.Trim, CertOfComp.Contact.Trim, MfrDate.ToString("MM/dd/yyyy"), CertOfComp.TestedBy.Trim, CertOfComp.MfrLocation, SGTIN96Value.HexString}
+            ' row. A Nothing field on a trimmed value throws and yields Nothing. The date is
+            ' written with slashes whatever the culture.
+            Dim DescriptionLines() As String = New String() {Product.Description.Trim, Product.ProductId, CertOfComp.CompliesWith.Trim, CertOfComp.Manufacturer.Trim, CertOfComp.CertIssuedBy.Trim, CertOfComp.Contact.Trim, MfrDate.ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture), CertOfComp.TestedBy.Trim, CertOfComp.MfrLocation, SGTIN96Value.HexString}
             Dim invert As Boolean = Product.InvertLabel Xor ApplicationSettings.GetInstance.IsWindowsCEPrinter
 
             Return CertificateOfComplianceFormat(invert, SGTIN96Value.FormatWithFNC1AsFD, DescriptionLines, Product.UPC, SGTIN96Value.HexString)
@@ -193,9 +192,9 @@ Public Class LabelCreator
         defaultTitles = String.Concat(defaultTitles, String.Format("^GB{3},{4},{0},{1},{2}", New Object() {"2", "B", "0", 552, 460}))
         defaultTitles = String.Concat(defaultTitles, String.Format("^FS^FO{0},{1}", 20, 20))
         defaultTitles = String.Concat(defaultTitles, String.Format("^A0N,{1},{1}^FB{0},{2},0,{3},0", New Object() {miDefaultProductTitleWidth, 24, 2, "C"c}))
-        ' ^FH\ makes backslash the hex escape character in the following field data. ^CI28 selects
-        ' UTF-8.
-        defaultTitles = String.Concat(defaultTitles, String.Format("^FH{0}^CI{1}", "\"c, 28))
+        ' ^FH_ makes underscore the hex escape character in the following field data, so the
+        ' title's \& line break stays a line break. ^CI28 selects UTF-8.
+        defaultTitles = String.Concat(defaultTitles, String.Format("^FH{0}^CI{1}", "_"c, 28))
         defaultTitles = String.Concat(defaultTitles, String.Concat("^FD", msCertOfCompTitle1))
 
         ' Row heights are 16 to 36, 17 to 40 and 20 to 44. Each row advances by height minus 2, so

@@ -48,11 +48,12 @@ Partial Public Class MainForm
             EpcTextBox.BackColor = Color.Pink
         Else
             EpcTextBox.BackColor = Color.White
+            ' Only a valid entry is converted; an invalid one leaves the label as it was.
+            Dim isDefaultCount As Boolean = (If(CInt(CLng(EpcTextBox.Text)) = My.Settings.LineNum, 1, 0) = ResourceReader.ReadInt32(4840))
+            TagCountLabel.Text = StringResourceReader.ReadString(27510) & My.Settings.LineNum.ToString(StringResourceReader.ReadString(1755)) & StringResourceReader.ReadString(27551)
+            TagCountLabel.Visible = isDefaultCount
         End If
 
-        Dim isDefaultCount As Boolean = (If(CInt(CLng(EpcTextBox.Text)) = My.Settings.LineNum, 1, 0) = ResourceReader.ReadInt32(4840))
-        TagCountLabel.Text = StringResourceReader.ReadString(27510) & My.Settings.LineNum.ToString(StringResourceReader.ReadString(1755)) & StringResourceReader.ReadString(27551)
-        TagCountLabel.Visible = isDefaultCount
         ' Counts are refreshed even when the entry is invalid, so they always follow the latest
         ' edit.
         UpdateLabelCounts()

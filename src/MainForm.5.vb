@@ -74,6 +74,10 @@ Private Sub HandleStepTransition(sender As Object, e As EventArgs)
         Holder030.Invoke(ConnectButton, ResourceReader.ReadInt32(5064) <> 0)
         SetControlStates()
     ElseIf _selectedMode = ResourceReader.ReadInt32(5068) Then
+        ' A worker cancelled above must finish its label before it can be started again.
+        Do While LabelWorker.IsBusy
+            Application.DoEvents()
+        Loop
         _selectedMode = CType(ResourceReader.ReadInt32(5072), ControlState)
         InstanceHolder021.Invoke(LabelWorker)
     End If
@@ -103,9 +107,9 @@ Private Sub PrintLabelsWork(sender As Object, e As System.ComponentModel.DoWorkE
     ' The loop resumes one step past PrintedCount, so a run that was stopped and restarted carries
     ' on after the last label already recorded instead of printing it again.
     For printed As Integer = PrintedCount + ResourceReader.ReadInt32(5084) To _firstStart Step ResourceReader.ReadInt32(5104)
-        ' This wait holds back sending while the printer queue is at queueLimit, and it is the
-        ' only place the loop checks for cancellation.
-        Do While QueueCountProxy.Invoke(_printerControl) >= queueLimit
+        ' This wait holds back sending while the printer queue is at queueLimit, and it is
+        ' entered on a stop request too, which is checked here before every label.
+        Do While QueueCountProxy.Invoke(_printerControl) >= queueLimit OrElse CancellationProxy.Invoke(LabelWorker)
             If CancellationProxy.Invoke(LabelWorker) Then
                 Holder062.Invoke(e, ResourceReader.ReadInt32(5088) <> 0)
                 Return
@@ -140,7 +144,7 @@ Private Sub PrintLabelsWork(sender As Object, e As System.ComponentModel.DoWorkE
     ' The second batch starts only after the first loop has finished, and it resumes from
     ' PendingCount in the same way.
     For pending As Integer = PendingCount + ResourceReader.ReadInt32(5108) To _columnLimit Step ResourceReader.ReadInt32(5120)
-        Do While QueueCountProxy.Invoke(_printerControl) >= queueLimit
+        Do While QueueCountProxy.Invoke(_printerControl) >= queueLimit OrElse CancellationProxy.Invoke(LabelWorker)
             If CancellationProxy.Invoke(LabelWorker) Then
                 Holder062.Invoke(e, ResourceReader.ReadInt32(5112) <> 0)
                 Return

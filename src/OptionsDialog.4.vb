@@ -211,13 +211,13 @@ Partial Public Class OptionsDialog
     End Function
 
     ''' <summary>
-    ''' Empty or null text counts as in range, so callers see blank fields as valid; non-numeric
-    ''' text and values beyond Integer are rejected.
+    ''' Empty or null text is out of range, as a blank field has no number to save; non-numeric
+    ''' text and values beyond Integer are rejected too.
     ''' </summary>
     Private Function IsIntegerInRange(ByVal value As String, ByVal minValue As Integer, ByVal maxValue As Integer) As Boolean
         ' check for empty string
         If (String.IsNullOrEmpty(value)) Then
-            Return (C_ENABLED)
+            Return (C_DISABLED)
         End If
         ' check for actual string
         If Not (IsNumericText(value, My.Resources.Verify_MsgBox)) Then

@@ -99,6 +99,8 @@ Public Class PrinterControl
     End Function
 
     Public Sub Start()
+        ' A poll thread that was asked to stop is waited for, so that a new one can start.
+        If m_terminateFlag = True Then m_pollThread.Join()
         If m_isRunning = True Then
             Exit Sub
         End If
@@ -216,13 +218,12 @@ Public Class PrinterControl
                     RaisePrintQueueEmpty()
                 End If
             End While
-            ' Reached only when the loop exits normally; if an exception escapes the loop, it is
-            ' logged and these two flags are left as they were.
-            m_isRunning = (ResourceReader.ReadInt32(7308) <> 0)
-            m_terminateFlag = (ResourceReader.ReadInt32(7312) <> 0)
         Catch ex As Exception
             DesktopApplication.WriteLog("RFID_Label_Generator.PrinterControl.PollThread exception." & vbCrLf & ex.ToString(), New Object(ResourceReader.ReadInt32(7316) - 1) {})
         End Try
+        ' Reached however the loop ends, so IsRunning follows the thread and Start can begin again.
+        m_isRunning = (ResourceReader.ReadInt32(7308) <> 0)
+        m_terminateFlag = (ResourceReader.ReadInt32(7312) <> 0)
     End Sub
 
     Public Function TestCommPort(ByVal PortName As String, ByVal BaudRate As Integer, ByVal Parity As Parity, ByVal DataBits As Integer, ByVal StopBits As StopBits, ByVal Handshake As Handshake, ByRef HostId As String, ByRef HostStatus As String) As Boolean

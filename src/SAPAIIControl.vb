@@ -85,10 +85,12 @@ Public Class SAPAIIControl
 
     ''' <summary>
     ''' Only one listener thread is ever created while g_ListenerInit is set. The flag is tested and
-    ''' set under the lock, so concurrent calls cannot both start a thread.
+    ''' set under the lock, so concurrent calls cannot both start a thread. A thread that was asked
+    ''' to stop is waited for first, so a Start straight after Stop starts a new one.
     ''' </summary>
     Public Sub StartBELMEDEXListener()
         SyncLock g_GlobalMutex
+            If g_ListenerStopRequest Then g_ListenerJob.Join()
             If g_ListenerInit Then
                 Exit Sub
             End If
@@ -114,7 +116,7 @@ Public Class SAPAIIControl
             ' the flag is already set.
             g_ListenerStopRequest = True
 
-            g_HttpListener.Stop()
+            If g_HttpListener IsNot Nothing Then g_HttpListener.Stop()
         End SyncLock
     End Sub
 
@@ -457,8 +459,8 @@ Public Class SAPAIIControl
 
         ' Cleared however the thread ends, including when Start() fails because the prefix cannot
         ' be registered.
-        g_ListenerStopRequest = False
         g_ListenerInit = False
+        g_ListenerStopRequest = False
     End Sub
 
     ''' <summary>

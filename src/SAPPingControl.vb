@@ -32,11 +32,12 @@ Public Class SAPPingControl
 
 
     ''' <summary>
-    ''' A second Start while the thread is still running, or still winding down after Stop, is
-    ''' ignored, because only the thread itself clears IsActive.
+    ''' A second Start while the thread is still running is ignored, because only the thread itself
+    ''' clears IsActive. A thread still winding down after Stop is waited for, then a new one starts.
     ''' </summary>
     Public Sub Start()
         SyncLock PingLock
+            If DoStop Then PingThread.Join()
             If IsActive Then
                 Exit Sub
             End If

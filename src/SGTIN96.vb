@@ -118,10 +118,11 @@
         If ByteArray.Length <> 12 Then
             Throw New ArgumentException("Byte length of the byte array must equal 12")
         End If
-        ' Array.Reverse reverses the caller's array in place. The ByteArray property reverses its
-        ' result the same way, so the two steps mirror each other.
-        Array.Reverse(ByteArray)
-        ConvertFromBitSet(New BitSet(ByteArray))
+        ' A reversed copy is read, so the caller's array is left as it was. The ByteArray property
+        ' reverses its result the same way, so the two steps mirror each other.
+        Dim Bytes As Byte() = CType(ByteArray.Clone(), Byte())
+        Array.Reverse(Bytes)
+        ConvertFromBitSet(New BitSet(Bytes))
     End Sub
 
     ''' <summary>
@@ -613,6 +614,10 @@
         Return True
     End Function
 
+    Public Overrides Function GetHashCode() As Integer
+        Return HexString.GetHashCode()
+    End Function
+
     Public Overrides Function ToString() As String
         ' The 24-digit hex text returned here can be passed to the string constructor or to
         ' ConvertHexString.
@@ -675,10 +680,10 @@
         Dim eoc As Integer
         Dim obj2 As SGTIN96 = CType(obj, SGTIN96)
 
-        ' Compare filter, then company prefix, then item reference, then serial number
+        ' Compare filter, then company prefix, then item reference, then serial number, then partition
         eoc = 0
-        ' The order runs from filter to prefix to item reference to serial, and the first
-        ' difference decides the result.
+        ' The order runs from filter to prefix to item reference to serial, then partition, and
+        ' the first difference decides the result.
         eoc = Me.FilterValue.CompareTo(obj2.FilterValue)
         If eoc = 0 Then
             eoc = Me.CompanyPrefix.CompareTo(obj2.CompanyPrefix)
@@ -686,6 +691,9 @@
                 eoc = Me.ItemReference.CompareTo(obj2.ItemReference)
                 If eoc = 0 Then
                     eoc = Me.SerialNumber.CompareTo(obj2.SerialNumber)
+                    If eoc = 0 Then
+                        eoc = Me.PartitionValue.CompareTo(obj2.PartitionValue)
+                    End If
                 End If
             End If
         End If

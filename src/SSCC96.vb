@@ -434,6 +434,10 @@ Public Class SSCC96
         Return True
     End Function
 
+    Public Overrides Function GetHashCode() As Integer
+        Return HexString.GetHashCode()
+    End Function
+
     ''' <summary>
     ''' Returns the tag encoded as a hex string.
     ''' </summary>

@@ -17,7 +17,7 @@ Public Class SerialShippingContainerCode
         ' Count the missing check digit so both forms must reach 18.
         If Not HasCheckDigit Then NumOfDigits += 1
         If 18 <> NumOfDigits Then Throw New ArgumentException("SSCC should be 18 chars long", "Text")
-        If Not IsNumeric(Text) Then
+        If Text Like "*[!0-9]*" Then
             Throw New ArgumentException("SSCC should be consist of digits only", "Text")
         End If
         Dim newText As String = Nothing
@@ -83,6 +83,10 @@ Public Class SerialShippingContainerCode
         ' lengths do not match.
         If SerialNumber <> o.SerialNumber Then Return False
         Return True
+    End Function
+
+    Public Overrides Function GetHashCode() As Integer
+        Return _Text.GetHashCode()
     End Function
 
     Public Overrides Function ToString() As String

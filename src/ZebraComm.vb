@@ -135,7 +135,9 @@ Public Class ZebraComm
 
             ' Stale replies are cleared first so an earlier unsolicited message is not returned as
             ' the answer to this command.
-            mQueue.Clear()
+            SyncLock mQueue
+                mQueue.Clear()
+            End SyncLock
             Me.SendData("~HI", Nothing)
             HostId = Me.GetReply(ResourceReader.ReadInt32(9520))
         Catch ex As Exception
@@ -157,7 +159,9 @@ Public Class ZebraComm
         End If
 
         Try
-            mQueue.Clear()
+            SyncLock mQueue
+                mQueue.Clear()
+            End SyncLock
 
             Me.SendData("~HS", Nothing)
 
@@ -203,7 +207,9 @@ Public Class ZebraComm
 
         Try
 
-            mQueue.Clear()
+            SyncLock mQueue
+                mQueue.Clear()
+            End SyncLock
 
             Me.SendData("^XA~WC^XZ", Nothing)
 
@@ -291,7 +297,9 @@ Public Class ZebraComm
 
         Timer.Dispose()
 
-        Return mQueue.Dequeue()
+        SyncLock mQueue
+            Return mQueue.Dequeue()
+        End SyncLock
 
     End Function
 
@@ -407,12 +415,14 @@ Public Class ZebraComm
     Private Sub ProcessMessage(message As String)
 
         ' The reply queue is bounded. When it is full, the oldest reply is dropped so the newest
-        ' one is always kept.
-        If (mQueue.Count >= ResourceReader.ReadInt32(9676)) Then
-            Dim discarded = mQueue.Dequeue()
-        End If
+        ' one is always kept. The queue is locked, as the caller's thread clears and reads it.
+        SyncLock mQueue
+            If (mQueue.Count >= ResourceReader.ReadInt32(9676)) Then
+                Dim discarded = mQueue.Dequeue()
+            End If
 
-        mQueue.Enqueue(message)
+            mQueue.Enqueue(message)
+        End SyncLock
 
     End Sub
 

@@ -53,6 +53,8 @@ Public Class LabelTests
         Dim zpl As String = LabelCreator.BuildCertOfCompLabel(p, New Date(2024, 3, 5), Tag(p, 1234567UL), Cert())
         AssertInOrder(zpl, "^FDBaby Gate", "^FDRT-1001", "^FD16 CFR 1239", "^FDAcme Mfg", "^FDLab Inc", "^FDJ. Doe",
                       "^FDT. Lab", "^FD" & Hex1234567, "^FD016337000019", "^FD" & Hex1234567 & "^XZ")
+        ' the title's \& line break is not taken for a hex escape
+        Assert.Contains("^FH_^CI28^FDCHILDREN'S PRODUCT CERTIFICATE / \&CERTIFICAT", zpl)
         ' row 4 (Manufacturer, font 17, 40 dots high, from y 184): title box 200 wide, text box 334 wide, text 4 dots in
         Assert.Contains("^FS^FO20,184^GB200,40,2^FS^FO24,188^A0N,17,17^FB192,2,0,R,0^FH\^CI28^FDManufacturer / Fabricant:" &
                         "^FS^FO218,184^GB334,40,2^FS^FO222,188^A0N,17,17^FB326,2,0,L,0^FH\^CI28^FDAcme Mfg", zpl)

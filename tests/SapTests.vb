@@ -123,9 +123,8 @@ Public Class SapTests
             Assert.Equal(1, r.MessageNum)
             Assert.Contains("ADD", r.Message)
             Assert.False(String.IsNullOrEmpty(r.MessageId))
-            Assert.True(WaitFor(Function() Not Listening(8001)))
-            Thread.Sleep(300)
         Next
+        Assert.True(WaitFor(Function() Not Listening(8001)))
         Sap.SendTagToSAP("ADD", "R7", "OBS-L3", Tag1)
         Thread.Sleep(1000)
         Assert.Equal(2, Replies.Count)

@@ -123,6 +123,7 @@ Public Class CodeTests
     <InlineData("8061414112")>
     <InlineData("806141411234A8")>
     <InlineData("80614141123452")>
+    <InlineData("+0614141123457")>
     Public Sub GTINRejectsBadText(ByVal text As String)
         Assert.Throws(Of ArgumentException)(Function() New GTIN(text, 7))
     End Sub
@@ -131,8 +132,19 @@ Public Class CodeTests
     <InlineData("10614141234567890")>
     <InlineData("1061414123456789A8")>
     <InlineData("106141412345678907")>
+    <InlineData("+10614141234567899")>
     Public Sub SSCCRejectsBadText(ByVal text As String)
         Assert.Throws(Of ArgumentException)(Function() New SerialShippingContainerCode(text, 7))
+    End Sub
+
+    <Fact>
+    Public Sub EqualCodesAndTagsAreOneKey()
+        Dim keys As New HashSet(Of Object) From {
+            New GTIN("80614141123458", 7), New GTIN("8061414112345", 7, False),
+            New SerialShippingContainerCode("106141412345678908", 7), New SerialShippingContainerCode("10614141234567890", 7, False),
+            New SGTIN96("3074257BF7194E4000001A85"), New SGTIN96("3074257BF7194E4000001A85"),
+            New SSCC96("3174257BF4499602D2"), New SSCC96("3174257BF4499602D2")}
+        Assert.Equal(4, keys.Count)
     End Sub
 End Class
 
@@ -155,5 +167,16 @@ Public Class BitSetTests
         Assert.Equal(&H1A2UL, b.GetBits(11, 0))
         Assert.Equal(New Byte() {&HA2, &H1}, b.ByteArray)
         Assert.Throws(Of ArithmeticException)(Function() New BitSet("3G"))
+    End Sub
+
+    <Fact>
+    Public Sub SetAndFlipChangeOnlyTheBitsOfTheSet()
+        Dim whole As New BitSet(New Byte() {0, 0})
+        whole.Set()
+        Assert.Equal("FFFF", whole.HexString)
+        Dim part As New BitSet("1A2")
+        part.Flip()
+        Assert.Equal("0E5D", part.HexString)
+        Assert.Equal(8, part.Count)
     End Sub
 End Class

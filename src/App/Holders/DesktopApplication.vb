@@ -136,9 +136,9 @@ Friend NotInheritable Class DesktopApplication
 
         Dim Notes As String
 
-        ' The note is a format string, so a literal brace in it must be doubled or String.Format
-        ' throws.
-        Notes = String.Format(LogEntryNote, ProcArgs)
+        ' The note is a format string only when values are given for it, so a note without them,
+        ' such as an exception message, is written as it is, braces included.
+        Notes = If(ProcArgs.Length = 0, LogEntryNote, String.Format(LogEntryNote, ProcArgs))
 
         If Notes.EndsWith("Exit") Then
             Last = Mid(Last, 1, Len(Last) - 1)

@@ -3,21 +3,6 @@ Partial Public Class MainForm
 
 #Region " Windows Form Designer generated code "
 
-    Friend WithEvents FirstColumnHeader As System.Windows.Forms.ColumnHeader
-    Friend WithEvents SecondColumnHeader As System.Windows.Forms.ColumnHeader
-    Friend WithEvents HeaderLabel As System.Windows.Forms.Label
-    Friend WithEvents InputTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents InfoLabel As System.Windows.Forms.Label
-    Friend WithEvents ContentPanel As System.Windows.Forms.Panel
-    Friend WithEvents TitleLabel2 As System.Windows.Forms.Label
-    Friend WithEvents RadioButtonOne As System.Windows.Forms.RadioButton
-    Friend WithEvents RadioButtonTwo As System.Windows.Forms.RadioButton
-    Friend WithEvents CountLabel As System.Windows.Forms.Label
-    Friend WithEvents SettingsPanel As System.Windows.Forms.Panel
-    Friend WithEvents DescriptionLabel2 As System.Windows.Forms.Label
-    Friend WithEvents ValueTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents UnitLabel As System.Windows.Forms.Label
-    Friend WithEvents MessageLabel As System.Windows.Forms.Label
     ''' <summary>
     ''' Each get and set takes _syncRoot, so a single read or write is atomic. An increment such as
     ''' PrintedCount += 1 takes the lock twice, so concurrent increments can still lose counts.
@@ -87,7 +72,7 @@ Partial Public Class MainForm
         SAPPingControl.GetInstance().Start()
         OnSAPStatusChanged(SAPPingControl.GetInstance().Status)
         ResetForm()
-        RefreshTimer.Enabled = True
+        tmrCheckDB.Enabled = True
     End Sub
 
     Private Sub HandleFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
@@ -105,11 +90,11 @@ Partial Public Class MainForm
         If Not _dbManager.IsOpen Then
             _dbManager.OpenDatabase()
         End If
-        If _dbManager.IsOpen And StatusLabel.Visible Then
-            ProductListView.Enabled = True
+        If _dbManager.IsOpen And lblDBError.Visible Then
+            lsvProducts.Enabled = True
             PopulateProductList()
         End If
-        StatusLabel.Visible = Not _dbManager.IsOpen
+        lblDBError.Visible = Not _dbManager.IsOpen
     End Sub
 
     ''' <summary>
@@ -127,7 +112,7 @@ Partial Public Class MainForm
                 _panelState = DisplayMode2.Step3
                 UpdateLabelDisplay()
             Case DisplayMode2.Step3
-                ListPanel.Visible = False
+                pnlEnterQuantities.Visible = False
                 _panelState = DisplayMode2.Step4
                 UpdateProgressDisplay()
         End Select
@@ -136,12 +121,12 @@ Partial Public Class MainForm
     Private Sub HandleBack(ByVal sender As Object, ByVal e As System.EventArgs)
         Select Case _panelState
             Case DisplayMode2.Step2
-                ButtonPanel.Visible = False
-                ContentPanel.Visible = True
+                pnlSelectProduct.Visible = False
+                pnlSelectMode.Visible = True
                 _panelState = DisplayMode2.Step1
                 SetControlStates()
             Case DisplayMode2.Step3
-                ListPanel.Visible = False
+                pnlEnterQuantities.Visible = False
                 _panelState = DisplayMode2.Step2
                 RefreshProductList()
         End Select
@@ -160,9 +145,9 @@ Partial Public Class MainForm
             Me.BeginInvoke(New SAPPingControl.StatusChangedDelegate(AddressOf OnSAPStatusChanged), NewStatus)
             Return
         End If
-        RadioButtonTwo.Visible = NewStatus
-        CountLabel.Visible = Not NewStatus
-        SettingsPanel.Visible = NewStatus
+        radPrintLabelAndUpdateSAP.Visible = NewStatus
+        lblSAPIsOffLine.Visible = Not NewStatus
+        pnlSAPStatus.Visible = NewStatus
     End Sub
 
     Private Sub OnSAPPostSent(ByVal PostInfo As SAPAIIControl.SAPPostInfo)
@@ -170,7 +155,7 @@ Partial Public Class MainForm
             Me.BeginInvoke(New SAPAIIControl.ObservationSentToSAPDelegate(AddressOf OnSAPPostSent), PostInfo)
             Return
         End If
-        UnitLabel.Text = PostInfo.ObsId & " " & PostInfo.StatusCode
+        lblSAPTx.Text = PostInfo.ObsId & " " & PostInfo.StatusCode
     End Sub
 
     Private Sub OnSAPReplyReceived(ByVal ReplyInfo As SAPAIIControl.SAPReplyInfo)
@@ -178,8 +163,8 @@ Partial Public Class MainForm
             Me.BeginInvoke(New SAPAIIControl.ReplyReceivedFromSAPDelegate(AddressOf OnSAPReplyReceived), ReplyInfo)
             Return
         End If
-        MessageLabel.Text = ReplyInfo.Id
-        ValueTextBox.Text = ReplyInfo.ToString()
+        lblSAPRx.Text = ReplyInfo.Id
+        txtSAPLastReply.Text = ReplyInfo.ToString()
     End Sub
 
 #End Region

@@ -10,7 +10,7 @@ Partial Public Class MainForm
 
         ' Both branches assign the template, so the last state of the radio button decides it
         ' whether the event came from checking or unchecking.
-        If RadioButtonOne.Checked Then
+        If radPrintLabelOnly.Checked Then
             _activeTemplate = CType(ResourceReader.ReadInt32(4808), DisplayMode)
         Else
             _activeTemplate = CType(ResourceReader.ReadInt32(4812), DisplayMode)
@@ -22,7 +22,7 @@ Partial Public Class MainForm
 
     Private Sub SetPrintModeTwo(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
-        If RadioButtonTwo.Checked Then
+        If radPrintLabelAndUpdateSAP.Checked Then
             _activeTemplate = CType(ResourceReader.ReadInt32(4816), DisplayMode)
         Else
             _activeTemplate = CType(ResourceReader.ReadInt32(4820), DisplayMode)
@@ -44,14 +44,14 @@ Partial Public Class MainForm
 
     Private Sub UpdateLabelPreview(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        If Not IsValidNumericInput(Trim(EpcTextBox.Text), ResourceReader.ReadInt32(4828), ResourceReader.ReadInt32(4832), ResourceReader.ReadInt32(4836) <> 0) Then
-            EpcTextBox.BackColor = Color.Pink
+        If Not IsValidNumericInput(Trim(txtProductionLineNum.Text), ResourceReader.ReadInt32(4828), ResourceReader.ReadInt32(4832), ResourceReader.ReadInt32(4836) <> 0) Then
+            txtProductionLineNum.BackColor = Color.Pink
         Else
-            EpcTextBox.BackColor = Color.White
+            txtProductionLineNum.BackColor = Color.White
             ' Only a valid entry is converted; an invalid one leaves the label as it was.
-            Dim isDefaultCount As Boolean = (If(CInt(CLng(EpcTextBox.Text)) = My.Settings.LineNum, 1, 0) = ResourceReader.ReadInt32(4840))
-            TagCountLabel.Text = StringResourceReader.ReadString(27510) & My.Settings.LineNum.ToString(StringResourceReader.ReadString(1755)) & StringResourceReader.ReadString(27551)
-            TagCountLabel.Visible = isDefaultCount
+            Dim isDefaultCount As Boolean = (If(CInt(CLng(txtProductionLineNum.Text)) = My.Settings.LineNum, 1, 0) = ResourceReader.ReadInt32(4840))
+            lblProductionLineNumChanged.Text = StringResourceReader.ReadString(27510) & My.Settings.LineNum.ToString(StringResourceReader.ReadString(1755)) & StringResourceReader.ReadString(27551)
+            lblProductionLineNumChanged.Visible = isDefaultCount
         End If
 
         ' Counts are refreshed even when the entry is invalid, so they always follow the latest
@@ -62,10 +62,10 @@ Partial Public Class MainForm
 
     Private Sub IncrementSerialValue(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        If IsValidNumericInput(Trim(EpcTextBox.Text), ResourceReader.ReadInt32(4844), ResourceReader.ReadInt32(4848), ResourceReader.ReadInt32(4852) <> 0) Then
+        If IsValidNumericInput(Trim(txtProductionLineNum.Text), ResourceReader.ReadInt32(4844), ResourceReader.ReadInt32(4848), ResourceReader.ReadInt32(4852) <> 0) Then
             ' Reformatting runs only for valid input, so CInt here sees text that has already
             ' passed the check.
-            EpcTextBox.Text = CInt(Trim(EpcTextBox.Text)).ToString(StringResourceReader.ReadString(1755))
+            txtProductionLineNum.Text = CInt(Trim(txtProductionLineNum.Text)).ToString(StringResourceReader.ReadString(1755))
         End If
 
         UpdateLabelCounts()
@@ -74,36 +74,36 @@ Partial Public Class MainForm
 
     Private Sub RefreshPalletQuantityFields(ByVal sender As Object, ByVal e As EventArgs)
 
-        If Not IsValidNumericInput(Trim(InputTextBox.Text), ResourceReader.ReadInt32(4856), ResourceReader.ReadInt32(4860), ResourceReader.ReadInt32(4864) <> 0) Then
-            InputTextBox.BackColor = Color.Pink
+        If Not IsValidNumericInput(Trim(txtPrintedPalletQty.Text), ResourceReader.ReadInt32(4856), ResourceReader.ReadInt32(4860), ResourceReader.ReadInt32(4864) <> 0) Then
+            txtPrintedPalletQty.BackColor = Color.Pink
             ' Invalid input sets a fallback count instead of keeping the last good one, so the
             ' full-pallet check never uses a stale number.
             _copyCount = ResourceReader.ReadInt32(4868)
         Else
-            InputTextBox.BackColor = Color.White
-            _copyCount = CInt(CLng(InputTextBox.Text))
+            txtPrintedPalletQty.BackColor = Color.White
+            _copyCount = CInt(CLng(txtPrintedPalletQty.Text))
         End If
 
         ' The match is turned into 1 or 0 and compared with a stored value, so whether a match
         ' counts as a full pallet depends on that value.
         Dim isFullPallet As Boolean = (If(_copyCount = _selectedProduct.MaxPerPallet, 1, 0) = ResourceReader.ReadInt32(4872))
-        InfoLabel.Text = StringResourceReader.ReadString(27510) & _selectedProduct.MaxPerPallet.ToString() & StringResourceReader.ReadString(27551)
-        InfoLabel.Visible = isFullPallet
+        lblPrintedPalletQtyChanged.Text = StringResourceReader.ReadString(27510) & _selectedProduct.MaxPerPallet.ToString() & StringResourceReader.ReadString(27551)
+        lblPrintedPalletQtyChanged.Visible = isFullPallet
 
         ' Save the current range text before it is overwritten, so the branch below can put it
         ' back. Swapping these steps would save the replacement values instead.
-        If isFullPallet And FirstQuantityTextBox.Enabled Then
-            _defaultPrinterName = FirstQuantityTextBox.Text
-            _statusMessage = LocationTextBox.Text
-            FirstQuantityTextBox.Text = ResourceReader.ReadInt32(4876).ToString()
-            FirstQuantityTextBox.Enabled = ResourceReader.ReadInt32(4880) <> 0
-            LocationTextBox.Text = ResourceReader.ReadInt32(4884).ToString()
-            LocationTextBox.Enabled = ResourceReader.ReadInt32(4888) <> 0
-        ElseIf If(isFullPallet, 1, 0) = ResourceReader.ReadInt32(4892) And If(FirstQuantityTextBox.Enabled, 1, 0) = ResourceReader.ReadInt32(4896) Then
-            FirstQuantityTextBox.Text = _defaultPrinterName
-            FirstQuantityTextBox.Enabled = ResourceReader.ReadInt32(4900) <> 0
-            LocationTextBox.Text = _statusMessage
-            LocationTextBox.Enabled = ResourceReader.ReadInt32(4904) <> 0
+        If isFullPallet And txtProductLabelQty.Enabled Then
+            _defaultPrinterName = txtProductLabelQty.Text
+            _statusMessage = txtPalletLabelQty.Text
+            txtProductLabelQty.Text = ResourceReader.ReadInt32(4876).ToString()
+            txtProductLabelQty.Enabled = ResourceReader.ReadInt32(4880) <> 0
+            txtPalletLabelQty.Text = ResourceReader.ReadInt32(4884).ToString()
+            txtPalletLabelQty.Enabled = ResourceReader.ReadInt32(4888) <> 0
+        ElseIf If(isFullPallet, 1, 0) = ResourceReader.ReadInt32(4892) And If(txtProductLabelQty.Enabled, 1, 0) = ResourceReader.ReadInt32(4896) Then
+            txtProductLabelQty.Text = _defaultPrinterName
+            txtProductLabelQty.Enabled = ResourceReader.ReadInt32(4900) <> 0
+            txtPalletLabelQty.Text = _statusMessage
+            txtPalletLabelQty.Enabled = ResourceReader.ReadInt32(4904) <> 0
         End If
 
         UpdateLabelCounts()
@@ -112,8 +112,8 @@ Partial Public Class MainForm
 
     Private Sub FormatStartSerialBox(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        If IsValidNumericInput(Trim(InputTextBox.Text), ResourceReader.ReadInt32(4908), ResourceReader.ReadInt32(4912), ResourceReader.ReadInt32(4916) <> 0) Then
-            InputTextBox.Text = CInt(Trim(InputTextBox.Text)).ToString()
+        If IsValidNumericInput(Trim(txtPrintedPalletQty.Text), ResourceReader.ReadInt32(4908), ResourceReader.ReadInt32(4912), ResourceReader.ReadInt32(4916) <> 0) Then
+            txtPrintedPalletQty.Text = CInt(Trim(txtPrintedPalletQty.Text)).ToString()
         End If
 
         UpdateLabelCounts()
@@ -124,12 +124,12 @@ Partial Public Class MainForm
 
         ' The upper bound here is _firstLabelCount, not a stored limit, so a change to that field
         ' changes what counts as valid.
-        If Not IsValidNumericInput(Trim(FirstQuantityTextBox.Text), ResourceReader.ReadInt32(4920), _firstLabelCount, ResourceReader.ReadInt32(4924) <> 0) Then
-            FirstQuantityTextBox.BackColor = Color.Pink
+        If Not IsValidNumericInput(Trim(txtProductLabelQty.Text), ResourceReader.ReadInt32(4920), _firstLabelCount, ResourceReader.ReadInt32(4924) <> 0) Then
+            txtProductLabelQty.BackColor = Color.Pink
             _firstStart = ResourceReader.ReadInt32(4928)
         Else
-            FirstQuantityTextBox.BackColor = Color.White
-            _firstStart = CInt(CLng(FirstQuantityTextBox.Text))
+            txtProductLabelQty.BackColor = Color.White
+            _firstStart = CInt(CLng(txtProductLabelQty.Text))
         End If
         UpdateLabelCounts()
 
@@ -137,8 +137,8 @@ Partial Public Class MainForm
 
     Private Sub FormatQuantityBox(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        If IsValidNumericInput(Trim(FirstQuantityTextBox.Text), ResourceReader.ReadInt32(4932), _firstLabelCount, ResourceReader.ReadInt32(4936) <> 0) Then
-            FirstQuantityTextBox.Text = CInt(CLng(Trim(FirstQuantityTextBox.Text))).ToString()
+        If IsValidNumericInput(Trim(txtProductLabelQty.Text), ResourceReader.ReadInt32(4932), _firstLabelCount, ResourceReader.ReadInt32(4936) <> 0) Then
+            txtProductLabelQty.Text = CInt(CLng(Trim(txtProductLabelQty.Text))).ToString()
         End If
         UpdateLabelCounts()
 
@@ -147,12 +147,12 @@ Partial Public Class MainForm
     Private Sub ValidateEndSerialEntry(ByVal sender As Object, ByVal e As System.EventArgs)
 
         ' The upper bound is _endSerial.
-        If Not IsValidNumericInput(Trim(LocationTextBox.Text), ResourceReader.ReadInt32(4940), _endSerial, ResourceReader.ReadInt32(4944) <> 0) Then
-            LocationTextBox.BackColor = Color.Pink
+        If Not IsValidNumericInput(Trim(txtPalletLabelQty.Text), ResourceReader.ReadInt32(4940), _endSerial, ResourceReader.ReadInt32(4944) <> 0) Then
+            txtPalletLabelQty.BackColor = Color.Pink
             _columnLimit = ResourceReader.ReadInt32(4948)
         Else
-            LocationTextBox.BackColor = Color.White
-            _columnLimit = CInt(CLng(LocationTextBox.Text))
+            txtPalletLabelQty.BackColor = Color.White
+            _columnLimit = CInt(CLng(txtPalletLabelQty.Text))
         End If
         UpdateLabelCounts()
 
@@ -160,8 +160,8 @@ Partial Public Class MainForm
 
     Private Sub FormatEndSerialBox(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        If IsValidNumericInput(Trim(LocationTextBox.Text), ResourceReader.ReadInt32(4952), _endSerial, ResourceReader.ReadInt32(4956) <> 0) Then
-            LocationTextBox.Text = CInt(CLng(Trim(LocationTextBox.Text))).ToString()
+        If IsValidNumericInput(Trim(txtPalletLabelQty.Text), ResourceReader.ReadInt32(4952), _endSerial, ResourceReader.ReadInt32(4956) <> 0) Then
+            txtPalletLabelQty.Text = CInt(CLng(Trim(txtPalletLabelQty.Text))).ToString()
         End If
         UpdateLabelCounts()
 
@@ -175,15 +175,15 @@ Partial Public Class MainForm
         ' The label text is refreshed only when the labels become visible. Hidden labels keep
         ' their last text.
         If _isSapEnabled Then
-            CopiesLabel.Text = StringResourceReader.ReadString(27554) & CStr(_printerControl.QueueCount)
-            TypeLabel.Text = Trim(Replace(_printerControl.PauseFlag, StringResourceReader.ReadString(27575), StringResourceReader.ReadString(27588)))
-            WidthLabel.Text = Trim(Replace(_printerControl.PaperOutFlag, StringResourceReader.ReadString(27609), StringResourceReader.ReadString(27628)))
-            HeightLabel.Text = Trim(Replace(_printerControl.RibbonOutFlag, StringResourceReader.ReadString(27649), StringResourceReader.ReadString(27670)))
+            lblPrinterQueueCount.Text = StringResourceReader.ReadString(27554) & CStr(_printerControl.QueueCount)
+            lblPrinterPauseState.Text = Trim(Replace(_printerControl.PauseFlag, StringResourceReader.ReadString(27575), StringResourceReader.ReadString(27588)))
+            lblPrinterMediaState.Text = Trim(Replace(_printerControl.PaperOutFlag, StringResourceReader.ReadString(27609), StringResourceReader.ReadString(27628)))
+            lblPrinterRibbonState.Text = Trim(Replace(_printerControl.RibbonOutFlag, StringResourceReader.ReadString(27649), StringResourceReader.ReadString(27670)))
         End If
-        CopiesLabel.Visible = _isSapEnabled
-        TypeLabel.Visible = _isSapEnabled
-        WidthLabel.Visible = _isSapEnabled
-        HeightLabel.Visible = _isSapEnabled
+        lblPrinterQueueCount.Visible = _isSapEnabled
+        lblPrinterPauseState.Visible = _isSapEnabled
+        lblPrinterMediaState.Visible = _isSapEnabled
+        lblPrinterRibbonState.Visible = _isSapEnabled
 
     End Sub
 End Class

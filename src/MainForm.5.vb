@@ -19,23 +19,23 @@ Private Sub HandleFormLoad2(sender As Object, e As EventArgs)
                 CertificateRecordProxy.Invoke(_dbManager, InstanceHolder121.Invoke(_productionStatus), IntToStringProxy.InvokeStatic(StatusValueProxy.Invoke(_productionStatus)), _selectedProduct.ProductId, _selectedCertificate)
             End If
         End If
-        Holder030.Invoke(PrintButton2, ResourceReader.ReadInt32(4968) <> 0)
-        Holder030.Invoke(ExportButton, ResourceReader.ReadInt32(4972) <> 0)
-        Holder030.Invoke(ConnectButton, ResourceReader.ReadInt32(4976) <> 0)
-        Holder030.Invoke(BrowseButton, ResourceReader.ReadInt32(4980) <> 0)
-        Holder030.Invoke(PrintButton, ResourceReader.ReadInt32(4984) <> 0)
-        Holder030.Invoke(ResetButton, ResourceReader.ReadInt32(4988) <> 0)
-        Holder030.Invoke(SaveButton, ResourceReader.ReadInt32(4992) <> 0)
+        Holder030.Invoke(btnStart, ResourceReader.ReadInt32(4968) <> 0)
+        Holder030.Invoke(btnPause, ResourceReader.ReadInt32(4972) <> 0)
+        Holder030.Invoke(btnCancelPrinting, ResourceReader.ReadInt32(4976) <> 0)
+        Holder030.Invoke(btnOptions, ResourceReader.ReadInt32(4980) <> 0)
+        Holder030.Invoke(btnBack, ResourceReader.ReadInt32(4984) <> 0)
+        Holder030.Invoke(btnNext, ResourceReader.ReadInt32(4988) <> 0)
+        Holder030.Invoke(btnCancel, ResourceReader.ReadInt32(4992) <> 0)
         ' Both counters are reset before the worker starts, because the print loops begin from
         ' them.
         PrintedCount = ResourceReader.ReadInt32(4996)
         PendingCount = ResourceReader.ReadInt32(5000)
-        WorkerProgressProxy.Invoke(LabelWorker, ResourceReader.ReadInt32(5004) <> 0)
-        Holder053.Invoke(LabelWorker, ResourceReader.ReadInt32(5008) <> 0)
+        WorkerProgressProxy.Invoke(bgwPrintLabels, ResourceReader.ReadInt32(5004) <> 0)
+        Holder053.Invoke(bgwPrintLabels, ResourceReader.ReadInt32(5008) <> 0)
         _selectedMode = CType(ResourceReader.ReadInt32(5012), ControlState)
         _lastCheckedAt = CurrentTimeProxy.InvokeStatic()
         ' The worker starts last, after the buttons and worker flags are set.
-        InstanceHolder021.Invoke(LabelWorker)
+        InstanceHolder021.Invoke(bgwPrintLabels)
     End If
 End Sub
 
@@ -46,12 +46,12 @@ Private Sub HandleStateAdvance(sender As Object, e As EventArgs)
     Select Case _selectedMode - ResourceReader.ReadInt32(5016)
         Case 0
             _selectedMode = CType(ResourceReader.ReadInt32(5020), ControlState)
-            WorkerCancelProxy.Invoke(LabelWorker)
-            SingletonHolder085.Invoke(ExportButton, StringResourceReader.ReadString(27693))
+            WorkerCancelProxy.Invoke(bgwPrintLabels)
+            SingletonHolder085.Invoke(btnPause, StringResourceReader.ReadString(27693))
         Case 1
             _selectedMode = CType(ResourceReader.ReadInt32(5024), ControlState)
-            InstanceHolder021.Invoke(LabelWorker)
-            SingletonHolder085.Invoke(ExportButton, StringResourceReader.ReadString(25024))
+            InstanceHolder021.Invoke(bgwPrintLabels)
+            SingletonHolder085.Invoke(btnPause, StringResourceReader.ReadString(25024))
     End Select
 End Sub
 
@@ -59,7 +59,7 @@ Private Sub HandleStepTransition(sender As Object, e As EventArgs)
     Select Case _selectedMode - ResourceReader.ReadInt32(5028)
         Case 0
             _selectedMode = CType(ResourceReader.ReadInt32(5032), ControlState)
-            WorkerCancelProxy.Invoke(LabelWorker)
+            WorkerCancelProxy.Invoke(bgwPrintLabels)
         ' This case has no body, so this mode also goes on to the save and prompt below. Every
         ' other mode leaves at once.
         Case 1
@@ -70,16 +70,16 @@ Private Sub HandleStepTransition(sender As Object, e As EventArgs)
     ' The prompt can appear while a cancelled worker is still finishing its current label.
     If MessageBoxProxy.InvokeStatic(StringResourceReader.ReadString(27708), StringResourceReader.ReadString(27811), CType(ResourceReader.ReadInt32(5036), MessageBoxButtons), CType(ResourceReader.ReadInt32(5040), MessageBoxIcon), CType(ResourceReader.ReadInt32(5044), MessageBoxDefaultButton)) = ResourceReader.ReadInt32(5048) Then
         _selectedMode = CType(ResourceReader.ReadInt32(5056), ControlState)
-        Holder030.Invoke(ExportButton, ResourceReader.ReadInt32(5060) <> 0)
-        Holder030.Invoke(ConnectButton, ResourceReader.ReadInt32(5064) <> 0)
+        Holder030.Invoke(btnPause, ResourceReader.ReadInt32(5060) <> 0)
+        Holder030.Invoke(btnCancelPrinting, ResourceReader.ReadInt32(5064) <> 0)
         SetControlStates()
     ElseIf _selectedMode = ResourceReader.ReadInt32(5068) Then
         ' A worker cancelled above must finish its label before it can be started again.
-        Do While LabelWorker.IsBusy
+        Do While bgwPrintLabels.IsBusy
             Application.DoEvents()
         Loop
         _selectedMode = CType(ResourceReader.ReadInt32(5072), ControlState)
-        InstanceHolder021.Invoke(LabelWorker)
+        InstanceHolder021.Invoke(bgwPrintLabels)
     End If
 End Sub
 
@@ -109,8 +109,8 @@ Private Sub PrintLabelsWork(sender As Object, e As System.ComponentModel.DoWorkE
     For printed As Integer = PrintedCount + ResourceReader.ReadInt32(5084) To _firstStart Step ResourceReader.ReadInt32(5104)
         ' This wait holds back sending while the printer queue is at queueLimit, and it is
         ' entered on a stop request too, which is checked here before every label.
-        Do While QueueCountProxy.Invoke(_printerControl) >= queueLimit OrElse CancellationProxy.Invoke(LabelWorker)
-            If CancellationProxy.Invoke(LabelWorker) Then
+        Do While QueueCountProxy.Invoke(_printerControl) >= queueLimit OrElse CancellationProxy.Invoke(bgwPrintLabels)
+            If CancellationProxy.Invoke(bgwPrintLabels) Then
                 Holder062.Invoke(e, ResourceReader.ReadInt32(5088) <> 0)
                 Return
             End If
@@ -137,15 +137,15 @@ Private Sub PrintLabelsWork(sender As Object, e As System.ComponentModel.DoWorkE
         ' PrintedCount changes only after the label is sent and its status stored, so on
         ' cancellation it counts only labels that reached the printer.
         PrintedCount = printed
-        ProgressReportProxy.Invoke(LabelWorker, ResourceReader.ReadInt32(5100))
+        ProgressReportProxy.Invoke(bgwPrintLabels, ResourceReader.ReadInt32(5100))
     Next
 
     job = _nextJob
     ' The second batch starts only after the first loop has finished, and it resumes from
     ' PendingCount in the same way.
     For pending As Integer = PendingCount + ResourceReader.ReadInt32(5108) To _columnLimit Step ResourceReader.ReadInt32(5120)
-        Do While QueueCountProxy.Invoke(_printerControl) >= queueLimit OrElse CancellationProxy.Invoke(LabelWorker)
-            If CancellationProxy.Invoke(LabelWorker) Then
+        Do While QueueCountProxy.Invoke(_printerControl) >= queueLimit OrElse CancellationProxy.Invoke(bgwPrintLabels)
+            If CancellationProxy.Invoke(bgwPrintLabels) Then
                 Holder062.Invoke(e, ResourceReader.ReadInt32(5112) <> 0)
                 Return
             End If
@@ -156,7 +156,7 @@ Private Sub PrintLabelsWork(sender As Object, e As System.ComponentModel.DoWorkE
         StatusUpdateProxy.Invoke(_dbManager, job.Tag, _currentStatusText, _lastErrorText, Nothing)
         job.AdvanceOffset()
         PendingCount = pending
-        ProgressReportProxy.Invoke(LabelWorker, ResourceReader.ReadInt32(5116))
+        ProgressReportProxy.Invoke(bgwPrintLabels, ResourceReader.ReadInt32(5116))
     Next
 End Sub
 
@@ -179,9 +179,9 @@ Private Sub FinishPrintWork(sender As Object, e As RunWorkerCompletedEventArgs)
     End If
     WriteLabelData()
     If _selectedMode = ResourceReader.ReadInt32(5128) Then
-        Holder030.Invoke(PrintButton2, ResourceReader.ReadInt32(5132) <> 0)
-        Holder030.Invoke(ExportButton, ResourceReader.ReadInt32(5136) <> 0)
-        Holder030.Invoke(ConnectButton, ResourceReader.ReadInt32(5140) <> 0)
+        Holder030.Invoke(btnStart, ResourceReader.ReadInt32(5132) <> 0)
+        Holder030.Invoke(btnPause, ResourceReader.ReadInt32(5136) <> 0)
+        Holder030.Invoke(btnCancelPrinting, ResourceReader.ReadInt32(5140) <> 0)
     End If
     SetControlStates()
 End Sub
@@ -193,13 +193,13 @@ End Sub
 Private Sub ResetForm()
 
     ' Reset the GUI
-    InstanceHolder006.Invoke(RadioButtonOne, ResourceReader.ReadInt32(5144) <> 0)
-    InstanceHolder006.Invoke(RadioButtonTwo, ResourceReader.ReadInt32(5148) <> 0)
+    InstanceHolder006.Invoke(radPrintLabelOnly, ResourceReader.ReadInt32(5144) <> 0)
+    InstanceHolder006.Invoke(radPrintLabelAndUpdateSAP, ResourceReader.ReadInt32(5148) <> 0)
     _activeTemplate = CType(ResourceReader.ReadInt32(5152), DisplayMode)
-    Holder095.Invoke(ContentPanel, ResourceReader.ReadInt32(5156) <> 0)
-    Holder095.Invoke(ButtonPanel, ResourceReader.ReadInt32(5160) <> 0)
-    Holder095.Invoke(ListPanel, ResourceReader.ReadInt32(5164) <> 0)
-    Holder095.Invoke(FooterPanel, ResourceReader.ReadInt32(5168) <> 0)
+    Holder095.Invoke(pnlSelectMode, ResourceReader.ReadInt32(5156) <> 0)
+    Holder095.Invoke(pnlSelectProduct, ResourceReader.ReadInt32(5160) <> 0)
+    Holder095.Invoke(pnlEnterQuantities, ResourceReader.ReadInt32(5164) <> 0)
+    Holder095.Invoke(pnlPrintLabels, ResourceReader.ReadInt32(5168) <> 0)
     _panelState = CType(ResourceReader.ReadInt32(5172), DisplayMode2)
     ' SetControlStates runs while _panelState holds this temporary value, and the state is changed
     ' again straight after.
@@ -223,7 +223,7 @@ Private Sub ResetForm()
 
     ' The product list is enabled and filled only when the check on the database manager passes.
     If Holder117.Invoke(_dbManager) Then
-        Holder030.Invoke(ProductListView, ResourceReader.ReadInt32(5208) <> 0)
+        Holder030.Invoke(lsvProducts, ResourceReader.ReadInt32(5208) <> 0)
         PopulateProductList()
     End If
     SetControlStates()

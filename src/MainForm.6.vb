@@ -12,19 +12,19 @@ Partial Public Class MainForm
 
         Dim selectedIndex As Integer = ResourceReader.ReadInt32(5212)
 
-        ProductListView.Items.Clear()
+        lsvProducts.Items.Clear()
         ' fill list view
 
         Dim item As ProductInfo
         For Each item In _products
             Dim productListViewItem As ListViewItem
-            productListViewItem = ProductListView.Items.Add(New ListViewItem(New String() {item.ProductId, item.Description}))
+            productListViewItem = lsvProducts.Items.Add(New ListViewItem(New String() {item.ProductId, item.Description}))
             If Not _selectedProduct Is Nothing Then
                 ' Matching is by ProductId rather than by position, so a product that was chosen
                 ' earlier is selected again after the list reloads.
                 If String.Compare(item.ProductId, _selectedProduct.ProductId, ResourceReader.ReadInt32(5228) <> 0) = ResourceReader.ReadInt32(5232) Then
                     ' Count is read straight after Add, so it refers to the row just added.
-                    selectedIndex = ProductListView.Items.Count - ResourceReader.ReadInt32(5236)
+                    selectedIndex = lsvProducts.Items.Count - ResourceReader.ReadInt32(5236)
                 End If
             End If
         Next
@@ -32,7 +32,7 @@ Partial Public Class MainForm
         ' If no row matched, selectedIndex keeps its starting value and this guard decides whether
         ' any row is selected.
         If selectedIndex >= ResourceReader.ReadInt32(5240) Then
-            ProductListView.Items(selectedIndex).Selected = ResourceReader.ReadInt32(5244) <> 0
+            lsvProducts.Items(selectedIndex).Selected = ResourceReader.ReadInt32(5244) <> 0
         End If
         SetControlStates()
 
@@ -57,21 +57,21 @@ Partial Public Class MainForm
 
     End Sub
     Private Sub SetSearchPanelVisible()
-        Me.ContentPanel.Visible = ResourceReader.ReadInt32(5248) <> 0
+        Me.pnlSelectMode.Visible = ResourceReader.ReadInt32(5248) <> 0
     End Sub
 
     Private Sub RefreshProductList()
 
-        Me.ButtonPanel.Visible = ResourceReader.ReadInt32(5252) <> 0
+        Me.pnlSelectProduct.Visible = ResourceReader.ReadInt32(5252) <> 0
         ' The list accepts input only while the database connection is open.
-        Me.ProductListView.Enabled = DBUtils.IsConnected(_dbManager)
+        Me.lsvProducts.Enabled = DBUtils.IsConnected(_dbManager)
         SetControlStates()
     End Sub
 
     Private Sub SelectProductByIndex()
-        Me.ButtonPanel.Visible = ResourceReader.ReadInt32(5256) <> 0
-        If Me.ProductListView.SelectedIndices.Count > ResourceReader.ReadInt32(5260) Then
-            Dim index As Integer = Me.ProductListView.SelectedIndices.Item(ResourceReader.ReadInt32(5264))
+        Me.pnlSelectProduct.Visible = ResourceReader.ReadInt32(5256) <> 0
+        If Me.lsvProducts.SelectedIndices.Count > ResourceReader.ReadInt32(5260) Then
+            Dim index As Integer = Me.lsvProducts.SelectedIndices.Item(ResourceReader.ReadInt32(5264))
             ' Rows were added in the same order as _products, so a list view index is also a
             ' _products index; sorting the list view would break this lookup.
             _selectedProduct = _products.Item(index)
@@ -86,23 +86,23 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub UpdateLabelDisplay()
-        Me.ListPanel.Visible = ResourceReader.ReadInt32(5268) <> 0
+        Me.pnlEnterQuantities.Visible = ResourceReader.ReadInt32(5268) <> 0
         ' This must run before UpdateLabelCounts, which reads _currentJob, _nextJob,
         ' _firstLabelCount and _endSerial.
         BuildLabelSettings()
         ' A product must already be chosen through SelectProductByIndex; with nothing selected
         ' these reads throw a NullReferenceException.
-        Me.ProductIdLabel.Text = _selectedProduct.ProductId
-        Me.DescriptionLabel3.Text = _selectedProduct.Description
+        Me.lblProductId.Text = _selectedProduct.ProductId
+        Me.lblProductDescription.Text = _selectedProduct.Description
         Dim location As Integer = UserSettings.GetProductionLocation
-        Me.EpcTextBox.Text = location.ToString()
-        Me.InputTextBox.Enabled = CInt(_activeTemplate) = ResourceReader.ReadInt32(5272)
-        Me.InputTextBox.Text = _selectedProduct.MaxPerPallet.ToString()
-        Me.FirstQuantityTextBox.Enabled = ResourceReader.ReadInt32(5276) <> 0
-        Me.FirstQuantityTextBox.Text = _firstStart.ToString()
-        Me.LocationTextBox.Enabled = CInt(_activeTemplate) = ResourceReader.ReadInt32(5280)
-        Me.LocationTextBox.Text = _columnLimit.ToString()
-        Me.FirstQuantityTextBox.Focus()
+        Me.txtProductionLineNum.Text = location.ToString()
+        Me.txtPrintedPalletQty.Enabled = CInt(_activeTemplate) = ResourceReader.ReadInt32(5272)
+        Me.txtPrintedPalletQty.Text = _selectedProduct.MaxPerPallet.ToString()
+        Me.txtProductLabelQty.Enabled = ResourceReader.ReadInt32(5276) <> 0
+        Me.txtProductLabelQty.Text = _firstStart.ToString()
+        Me.txtPalletLabelQty.Enabled = CInt(_activeTemplate) = ResourceReader.ReadInt32(5280)
+        Me.txtPalletLabelQty.Text = _columnLimit.ToString()
+        Me.txtProductLabelQty.Focus()
         UpdateLabelCounts()
         SetControlStates()
     End Sub
@@ -124,8 +124,8 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub UpdateLabelCounts()
-        Me.FirstCountLabel.Text = FormatLabelCount(_currentJob, _firstStart, _firstLabelCount)
-        Me.DateLabel.Text = FormatLabelCount(_nextJob, _columnLimit, _endSerial)
+        Me.lblProductTagIdRange.Text = FormatLabelCount(_currentJob, _firstStart, _firstLabelCount)
+        Me.lblPalletTagIdRange.Text = FormatLabelCount(_nextJob, _columnLimit, _endSerial)
         SetControlStates()
     End Sub
 
@@ -148,34 +148,34 @@ Partial Public Class MainForm
     End Function
 
     Private Sub UpdateProgressDisplay()
-        Me.FooterPanel.Visible = ResourceReader.ReadInt32(5336) <> 0
+        Me.pnlPrintLabels.Visible = ResourceReader.ReadInt32(5336) <> 0
         If CInt(_activeTemplate) = ResourceReader.ReadInt32(5340) Then
-            Me.FooterLabel.Text = _firstStart & StringResourceReader.ReadString(27932)
+            Me.lblPrintingProductLabels.Text = _firstStart & StringResourceReader.ReadString(27932)
         Else
-            Me.FooterLabel.Text = _firstStart & StringResourceReader.ReadString(27991)
+            Me.lblPrintingProductLabels.Text = _firstStart & StringResourceReader.ReadString(27991)
         End If
         ' The bar rejects a Value outside Minimum..Maximum, so both bounds are set before Value.
-        Me.FirstProgressBar.Minimum = ResourceReader.ReadInt32(5344)
-        Me.FirstProgressBar.Maximum = _firstStart
-        Me.FirstProgressBar.Value = ResourceReader.ReadInt32(5348)
+        Me.pgbProductLabels.Minimum = ResourceReader.ReadInt32(5344)
+        Me.pgbProductLabels.Maximum = _firstStart
+        Me.pgbProductLabels.Value = ResourceReader.ReadInt32(5348)
         ' The second bar and its text are shown only for one template; otherwise they are hidden
         ' and keep their old values.
         If CInt(_activeTemplate) = ResourceReader.ReadInt32(5352) Then
-            Me.ProgressTextLabel.Visible = ResourceReader.ReadInt32(5356) <> 0
-            Me.ProgressTextLabel.Text = _columnLimit & StringResourceReader.ReadString(28082)
-            Me.SecondProgressBar.Visible = ResourceReader.ReadInt32(5360) <> 0
-            Me.SecondProgressBar.Minimum = ResourceReader.ReadInt32(5364)
-            Me.SecondProgressBar.Maximum = _columnLimit
-            Me.SecondProgressBar.Value = ResourceReader.ReadInt32(5368)
+            Me.lblPrintingPalletLabels.Visible = ResourceReader.ReadInt32(5356) <> 0
+            Me.lblPrintingPalletLabels.Text = _columnLimit & StringResourceReader.ReadString(28082)
+            Me.pgbPalletLabels.Visible = ResourceReader.ReadInt32(5360) <> 0
+            Me.pgbPalletLabels.Minimum = ResourceReader.ReadInt32(5364)
+            Me.pgbPalletLabels.Maximum = _columnLimit
+            Me.pgbPalletLabels.Value = ResourceReader.ReadInt32(5368)
         Else
-            Me.ProgressTextLabel.Visible = ResourceReader.ReadInt32(5372) <> 0
-            Me.SecondProgressBar.Visible = ResourceReader.ReadInt32(5376) <> 0
+            Me.lblPrintingPalletLabels.Visible = ResourceReader.ReadInt32(5372) <> 0
+            Me.pgbPalletLabels.Visible = ResourceReader.ReadInt32(5376) <> 0
         End If
-        Me.PrintButton2.Enabled = ResourceReader.ReadInt32(5380) <> 0
-        Me.ExportButton.Enabled = ResourceReader.ReadInt32(5384) <> 0
-        Me.ConnectButton.Enabled = ResourceReader.ReadInt32(5388) <> 0
+        Me.btnStart.Enabled = ResourceReader.ReadInt32(5380) <> 0
+        Me.btnPause.Enabled = ResourceReader.ReadInt32(5384) <> 0
+        Me.btnCancelPrinting.Enabled = ResourceReader.ReadInt32(5388) <> 0
         SetControlStates()
-        Me.PrintButton2.Focus()
+        Me.btnStart.Focus()
     End Sub
 
 End Class

@@ -14,20 +14,20 @@ Partial Public Class MainForm
         Select Case _selectedMode
             Case ControlState.First, ControlState.Second
                 If count = ResourceReader.ReadInt32(5392) Then
-                    SingletonHolder056.Invoke(FooterLabel, MessageFormatter2.Execute(NumberFormatter.Execute(_firstStart), StringResourceReader.ReadString(27932)))
+                    SingletonHolder056.Invoke(lblPrintingProductLabels, MessageFormatter2.Execute(NumberFormatter.Execute(_firstStart), StringResourceReader.ReadString(27932)))
                 ElseIf count < _firstStart Then
-                    SingletonHolder056.Invoke(FooterLabel, MessageFormatter4.Execute(StringResourceReader.ReadString(28139), NumberFormatter.Execute(count), StringResourceReader.ReadString(28186), NumberFormatter.Execute(_firstStart)))
+                    SingletonHolder056.Invoke(lblPrintingProductLabels, MessageFormatter4.Execute(StringResourceReader.ReadString(28139), NumberFormatter.Execute(count), StringResourceReader.ReadString(28186), NumberFormatter.Execute(_firstStart)))
                 Else
-                    SingletonHolder056.Invoke(FooterLabel, MessageFormatter2.Execute(NumberFormatter.Execute(_firstStart), StringResourceReader.ReadString(28195)))
+                    SingletonHolder056.Invoke(lblPrintingProductLabels, MessageFormatter2.Execute(NumberFormatter.Execute(_firstStart), StringResourceReader.ReadString(28195)))
                 End If
             Case ControlState.Third, ControlState.Fourth, ControlState.Fifth, ControlState.Sixth
                 If count > ResourceReader.ReadInt32(5396) Then
-                    SingletonHolder056.Invoke(FooterLabel, MessageFormatter4.Execute(NumberFormatter.Execute(count), StringResourceReader.ReadString(28186), NumberFormatter.Execute(_firstStart), StringResourceReader.ReadString(28195)))
+                    SingletonHolder056.Invoke(lblPrintingProductLabels, MessageFormatter4.Execute(NumberFormatter.Execute(count), StringResourceReader.ReadString(28186), NumberFormatter.Execute(_firstStart), StringResourceReader.ReadString(28195)))
                 Else
-                    SingletonHolder056.Invoke(FooterLabel, StringResourceReader.ReadString(28242))
+                    SingletonHolder056.Invoke(lblPrintingProductLabels, StringResourceReader.ReadString(28242))
                 End If
         End Select
-        InstanceHolder090.Invoke(FirstProgressBar, count)
+        InstanceHolder090.Invoke(pgbProductLabels, count)
 
         ' The same local is reused for the pending count, so the printed count is no longer
         ' available below.
@@ -35,20 +35,20 @@ Partial Public Class MainForm
         Select Case _selectedMode
             Case ControlState.First, ControlState.Second
                 If count = ResourceReader.ReadInt32(5400) Then
-                    SingletonHolder056.Invoke(ProgressTextLabel, MessageFormatter2.Execute(NumberFormatter.Execute(_columnLimit), StringResourceReader.ReadString(28082)))
+                    SingletonHolder056.Invoke(lblPrintingPalletLabels, MessageFormatter2.Execute(NumberFormatter.Execute(_columnLimit), StringResourceReader.ReadString(28082)))
                 ElseIf count < _columnLimit Then
-                    SingletonHolder056.Invoke(ProgressTextLabel, MessageFormatter4.Execute(StringResourceReader.ReadString(28293), NumberFormatter.Execute(count), StringResourceReader.ReadString(28186), NumberFormatter.Execute(_columnLimit)))
+                    SingletonHolder056.Invoke(lblPrintingPalletLabels, MessageFormatter4.Execute(StringResourceReader.ReadString(28293), NumberFormatter.Execute(count), StringResourceReader.ReadString(28186), NumberFormatter.Execute(_columnLimit)))
                 Else
-                    SingletonHolder056.Invoke(ProgressTextLabel, MessageFormatter2.Execute(NumberFormatter.Execute(_columnLimit), StringResourceReader.ReadString(28338)))
+                    SingletonHolder056.Invoke(lblPrintingPalletLabels, MessageFormatter2.Execute(NumberFormatter.Execute(_columnLimit), StringResourceReader.ReadString(28338)))
                 End If
             Case ControlState.Third, ControlState.Fourth, ControlState.Fifth, ControlState.Sixth
                 If count > ResourceReader.ReadInt32(5404) Then
-                    SingletonHolder056.Invoke(ProgressTextLabel, MessageFormatter4.Execute(NumberFormatter.Execute(count), StringResourceReader.ReadString(28186), NumberFormatter.Execute(_columnLimit), StringResourceReader.ReadString(28338)))
+                    SingletonHolder056.Invoke(lblPrintingPalletLabels, MessageFormatter4.Execute(NumberFormatter.Execute(count), StringResourceReader.ReadString(28186), NumberFormatter.Execute(_columnLimit), StringResourceReader.ReadString(28338)))
                 Else
-                    SingletonHolder056.Invoke(ProgressTextLabel, StringResourceReader.ReadString(28383))
+                    SingletonHolder056.Invoke(lblPrintingPalletLabels, StringResourceReader.ReadString(28383))
                 End If
         End Select
-        InstanceHolder090.Invoke(SecondProgressBar, count)
+        InstanceHolder090.Invoke(pgbPalletLabels, count)
     End Sub
 
     ''' <summary>
@@ -58,15 +58,15 @@ Partial Public Class MainForm
     Private Sub ApplyPrinterOptions()
         Dim dialog As OptionsDialog = OptionsDialogFactory.Execute(_printerControl, ResourceReader.ReadInt32(5408) <> 0)
         Try
-            SingletonHolder027.Invoke(RefreshTimer, ResourceReader.ReadInt32(5412) <> 0)
+            SingletonHolder027.Invoke(tmrCheckDB, ResourceReader.ReadInt32(5412) <> 0)
             ' The database, the timer and the button states are refreshed only when the dialog
             ' returns the expected result. Otherwise the options are left as they were.
             If CInt(DialogRunner.Invoke(dialog)) = ResourceReader.ReadInt32(5416) Then
                 Holder089.Invoke(_dbManager)
-                SingletonHolder010.Invoke(RefreshTimer, ResourceReader.ReadInt32(5420))
+                SingletonHolder010.Invoke(tmrCheckDB, ResourceReader.ReadInt32(5420))
                 SetControlStates()
             End If
-            SingletonHolder027.Invoke(RefreshTimer, ResourceReader.ReadInt32(5424) <> 0)
+            SingletonHolder027.Invoke(tmrCheckDB, ResourceReader.ReadInt32(5424) <> 0)
         Finally
             If dialog IsNot Nothing Then
                 SingletonHolder115.Invoke(dialog)
@@ -81,60 +81,60 @@ Partial Public Class MainForm
     Private Sub SetControlStates()
         Select Case _panelState
             Case DisplayMode2.Step0
-                Holder095.Invoke(PrintButton, ResourceReader.ReadInt32(5428) <> 0)
-                Holder030.Invoke(PrintButton, ResourceReader.ReadInt32(5432) <> 0)
-                Holder095.Invoke(ResetButton, ResourceReader.ReadInt32(5436) <> 0)
-                Holder030.Invoke(ResetButton, ResourceReader.ReadInt32(5440) <> 0)
-                Holder095.Invoke(SaveButton, ResourceReader.ReadInt32(5444) <> 0)
-                Holder030.Invoke(SaveButton, ResourceReader.ReadInt32(5448) <> 0)
-                FormButtonBinder.Invoke(Me, SaveButton)
-                Holder095.Invoke(CancelButton, ResourceReader.ReadInt32(5452) <> 0)
-                Holder095.Invoke(PreviewButton, ResourceReader.ReadInt32(5456) <> 0)
+                Holder095.Invoke(btnBack, ResourceReader.ReadInt32(5428) <> 0)
+                Holder030.Invoke(btnBack, ResourceReader.ReadInt32(5432) <> 0)
+                Holder095.Invoke(btnNext, ResourceReader.ReadInt32(5436) <> 0)
+                Holder030.Invoke(btnNext, ResourceReader.ReadInt32(5440) <> 0)
+                Holder095.Invoke(btnCancel, ResourceReader.ReadInt32(5444) <> 0)
+                Holder030.Invoke(btnCancel, ResourceReader.ReadInt32(5448) <> 0)
+                FormButtonBinder.Invoke(Me, btnCancel)
+                Holder095.Invoke(btnStartOver, ResourceReader.ReadInt32(5452) <> 0)
+                Holder095.Invoke(btnClose, ResourceReader.ReadInt32(5456) <> 0)
 
             Case DisplayMode2.Step1
-                Holder030.Invoke(PrintButton, ResourceReader.ReadInt32(5460) <> 0)
-                Holder030.Invoke(ResetButton, ResourceReader.ReadInt32(5464) <> 0)
-                Holder030.Invoke(ResetButton, CInt(_activeTemplate) = ResourceReader.ReadInt32(5468))
+                Holder030.Invoke(btnBack, ResourceReader.ReadInt32(5460) <> 0)
+                Holder030.Invoke(btnNext, ResourceReader.ReadInt32(5464) <> 0)
+                Holder030.Invoke(btnNext, CInt(_activeTemplate) = ResourceReader.ReadInt32(5468))
 
             Case DisplayMode2.Step2
-                Holder030.Invoke(PrintButton, ResourceReader.ReadInt32(5472) <> 0)
+                Holder030.Invoke(btnBack, ResourceReader.ReadInt32(5472) <> 0)
                 Dim listFlag As Integer
                 ' AndAlso skips reading the list count when the first check on the list fails.
-                If Holder135.Invoke(ProductListView) AndAlso SingletonHolder127.Invoke(InstanceHolder020.Invoke(ProductListView)) > ResourceReader.ReadInt32(5476) Then
+                If Holder135.Invoke(lsvProducts) AndAlso SingletonHolder127.Invoke(InstanceHolder020.Invoke(lsvProducts)) > ResourceReader.ReadInt32(5476) Then
                     listFlag = ResourceReader.ReadInt32(5484)
                 Else
                     listFlag = ResourceReader.ReadInt32(5480)
                 End If
-                Holder030.Invoke(ResetButton, listFlag <> 0)
+                Holder030.Invoke(btnNext, listFlag <> 0)
 
             Case DisplayMode2.Step3
-                Holder030.Invoke(PrintButton, ResourceReader.ReadInt32(5488) <> 0)
+                Holder030.Invoke(btnBack, ResourceReader.ReadInt32(5488) <> 0)
                 Dim inputFlag As Integer
                 ' AndAlso means the input box is checked only when the EPC box passes, and the sum
                 ' only when both boxes pass.
-                If IsValidNumericInput(TextValueReader.Invoke(EpcTextBox), ResourceReader.ReadInt32(5492), ResourceReader.ReadInt32(5496), ResourceReader.ReadInt32(5500) <> 0) AndAlso _
-                   IsValidNumericInput(TextValueReader.Invoke(InputTextBox), ResourceReader.ReadInt32(5504), ResourceReader.ReadInt32(5508), ResourceReader.ReadInt32(5512) <> 0) AndAlso _
+                If IsValidNumericInput(TextValueReader.Invoke(txtProductionLineNum), ResourceReader.ReadInt32(5492), ResourceReader.ReadInt32(5496), ResourceReader.ReadInt32(5500) <> 0) AndAlso _
+                   IsValidNumericInput(TextValueReader.Invoke(txtPrintedPalletQty), ResourceReader.ReadInt32(5504), ResourceReader.ReadInt32(5508), ResourceReader.ReadInt32(5512) <> 0) AndAlso _
                    _firstStart + _columnLimit > ResourceReader.ReadInt32(5516) Then
                     inputFlag = ResourceReader.ReadInt32(5524)
                 Else
                     inputFlag = ResourceReader.ReadInt32(5520)
                 End If
-                Holder030.Invoke(ResetButton, inputFlag <> 0)
+                Holder030.Invoke(btnNext, inputFlag <> 0)
 
             Case DisplayMode2.Step4
-                Holder030.Invoke(PrintButton, ResourceReader.ReadInt32(5528) <> 0)
-                Holder030.Invoke(ResetButton, ResourceReader.ReadInt32(5532) <> 0)
+                Holder030.Invoke(btnBack, ResourceReader.ReadInt32(5528) <> 0)
+                Holder030.Invoke(btnNext, ResourceReader.ReadInt32(5532) <> 0)
                 ' The mode is offset so that only the first two modes in this step get the extra
                 ' button changes. Other modes keep their current states.
                 Select Case CInt(_selectedMode) - ResourceReader.ReadInt32(5536)
                     Case 0, 1
-                        Holder030.Invoke(BrowseButton, ResourceReader.ReadInt32(5540) <> 0)
-                        Holder095.Invoke(PrintButton, ResourceReader.ReadInt32(5544) <> 0)
-                        Holder095.Invoke(ResetButton, ResourceReader.ReadInt32(5548) <> 0)
-                        Holder095.Invoke(SaveButton, ResourceReader.ReadInt32(5552) <> 0)
-                        Holder095.Invoke(CancelButton, ResourceReader.ReadInt32(5556) <> 0)
-                        Holder095.Invoke(PreviewButton, ResourceReader.ReadInt32(5560) <> 0)
-                        FormButtonBinder.Invoke(Me, PreviewButton)
+                        Holder030.Invoke(btnOptions, ResourceReader.ReadInt32(5540) <> 0)
+                        Holder095.Invoke(btnBack, ResourceReader.ReadInt32(5544) <> 0)
+                        Holder095.Invoke(btnNext, ResourceReader.ReadInt32(5548) <> 0)
+                        Holder095.Invoke(btnCancel, ResourceReader.ReadInt32(5552) <> 0)
+                        Holder095.Invoke(btnStartOver, ResourceReader.ReadInt32(5556) <> 0)
+                        Holder095.Invoke(btnClose, ResourceReader.ReadInt32(5560) <> 0)
+                        FormButtonBinder.Invoke(Me, btnClose)
                 End Select
         End Select
     End Sub

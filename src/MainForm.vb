@@ -145,31 +145,31 @@ Partial Public Class MainForm
 
         AddHandler Me.Load, AddressOf HandleFormLoad
         AddHandler Me.FormClosing, AddressOf HandleFormClosing
-        AddHandler RefreshTimer.Tick, AddressOf HandleRefreshTick
-        AddHandler ResetButton.Click, AddressOf HandleNext
-        AddHandler PrintButton.Click, AddressOf HandleBack
-        AddHandler SaveButton.Click, AddressOf HandleClose
-        AddHandler PreviewButton.Click, AddressOf HandleClose
-        AddHandler BrowseButton.Click, AddressOf HandleLabelTypeChanged
-        AddHandler CancelButton.Click, AddressOf HandleRefreshView
-        AddHandler RadioButtonOne.CheckedChanged, AddressOf SetPrintModeOne
-        AddHandler RadioButtonTwo.CheckedChanged, AddressOf SetPrintModeTwo
-        AddHandler ProductListView.ItemSelectionChanged, AddressOf HandlePalletSelectionChanged
-        AddHandler EpcTextBox.TextChanged, AddressOf UpdateLabelPreview
-        AddHandler EpcTextBox.Leave, AddressOf IncrementSerialValue
-        AddHandler InputTextBox.TextChanged, AddressOf RefreshPalletQuantityFields
-        AddHandler InputTextBox.Leave, AddressOf FormatStartSerialBox
-        AddHandler FirstQuantityTextBox.TextChanged, AddressOf ValidateQuantityEntry
-        AddHandler FirstQuantityTextBox.Leave, AddressOf FormatQuantityBox
-        AddHandler LocationTextBox.TextChanged, AddressOf ValidateEndSerialEntry
-        AddHandler LocationTextBox.Leave, AddressOf FormatEndSerialBox
-        AddHandler ErrorLabel.DoubleClick, AddressOf ToggleOptionGroupVisibility
-        AddHandler PrintButton2.Click, AddressOf HandleFormLoad2
-        AddHandler ExportButton.Click, AddressOf HandleStateAdvance
-        AddHandler ConnectButton.Click, AddressOf HandleStepTransition
-        AddHandler LabelWorker.DoWork, AddressOf PrintLabelsWork
-        AddHandler LabelWorker.ProgressChanged, AddressOf ReportPrintProgress
-        AddHandler LabelWorker.RunWorkerCompleted, AddressOf FinishPrintWork
+        AddHandler tmrCheckDB.Tick, AddressOf HandleRefreshTick
+        AddHandler btnNext.Click, AddressOf HandleNext
+        AddHandler btnBack.Click, AddressOf HandleBack
+        AddHandler btnCancel.Click, AddressOf HandleClose
+        AddHandler btnClose.Click, AddressOf HandleClose
+        AddHandler btnOptions.Click, AddressOf HandleLabelTypeChanged
+        AddHandler btnStartOver.Click, AddressOf HandleRefreshView
+        AddHandler radPrintLabelOnly.CheckedChanged, AddressOf SetPrintModeOne
+        AddHandler radPrintLabelAndUpdateSAP.CheckedChanged, AddressOf SetPrintModeTwo
+        AddHandler lsvProducts.ItemSelectionChanged, AddressOf HandlePalletSelectionChanged
+        AddHandler txtProductionLineNum.TextChanged, AddressOf UpdateLabelPreview
+        AddHandler txtProductionLineNum.Leave, AddressOf IncrementSerialValue
+        AddHandler txtPrintedPalletQty.TextChanged, AddressOf RefreshPalletQuantityFields
+        AddHandler txtPrintedPalletQty.Leave, AddressOf FormatStartSerialBox
+        AddHandler txtProductLabelQty.TextChanged, AddressOf ValidateQuantityEntry
+        AddHandler txtProductLabelQty.Leave, AddressOf FormatQuantityBox
+        AddHandler txtPalletLabelQty.TextChanged, AddressOf ValidateEndSerialEntry
+        AddHandler txtPalletLabelQty.Leave, AddressOf FormatEndSerialBox
+        AddHandler lblPrintLabels.DoubleClick, AddressOf ToggleOptionGroupVisibility
+        AddHandler btnStart.Click, AddressOf HandleFormLoad2
+        AddHandler btnPause.Click, AddressOf HandleStateAdvance
+        AddHandler btnCancelPrinting.Click, AddressOf HandleStepTransition
+        AddHandler bgwPrintLabels.DoWork, AddressOf PrintLabelsWork
+        AddHandler bgwPrintLabels.ProgressChanged, AddressOf ReportPrintProgress
+        AddHandler bgwPrintLabels.RunWorkerCompleted, AddressOf FinishPrintWork
 
     End Sub
 

@@ -13,57 +13,57 @@ Partial Public Class OptionsDialog
         Dim TreeNode3 As System.Windows.Forms.TreeNode = New System.Windows.Forms.TreeNode(StringResourceReader.ReadString(32045))
         Dim TreeNode4 As System.Windows.Forms.TreeNode = New System.Windows.Forms.TreeNode(StringResourceReader.ReadString(32066))
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(OptionsDialog))
-        Me.CategoryTree = New System.Windows.Forms.TreeView()
-        Me.HintLabel = New System.Windows.Forms.Label()
-        Me.OptionsPanel2 = New System.Windows.Forms.Panel()
-        Me.FormatPanel = New System.Windows.Forms.Panel()
-        Me.PrefixLabel = New System.Windows.Forms.Label()
-        Me.PrefixTextBox = New System.Windows.Forms.TextBox()
-        Me.EnableCheckBox = New System.Windows.Forms.CheckBox()
-        Me.TagPanel = New System.Windows.Forms.Panel()
-        Me.TagLabel = New System.Windows.Forms.Label()
-        Me.TagTextBox = New System.Windows.Forms.TextBox()
-        Me.ColorLabel = New System.Windows.Forms.Label()
-        Me.ColorTextBox = New System.Windows.Forms.TextBox()
-        Me.LabelPanel = New System.Windows.Forms.Panel()
-        Me.WidthLabel = New System.Windows.Forms.Label()
+        Me.OptionsTreeView = New System.Windows.Forms.TreeView()
+        Me.OptionNameLabel = New System.Windows.Forms.Label()
+        Me.OptionsPanel = New System.Windows.Forms.Panel()
+        Me.GeneralPanel = New System.Windows.Forms.Panel()
+        Me.LineNumLabel = New System.Windows.Forms.Label()
+        Me.LineNumTextBox = New System.Windows.Forms.TextBox()
+        Me.InvertLabelPrintCheckBox = New System.Windows.Forms.CheckBox()
+        Me.SapBelmedexPanel = New System.Windows.Forms.Panel()
+        Me.SapBelmedexServerLabel = New System.Windows.Forms.Label()
+        Me.SapBelmedexServerTextBox = New System.Windows.Forms.TextBox()
+        Me.SapBelmedexPortLabel = New System.Windows.Forms.Label()
+        Me.SapBelmedexPortTextBox = New System.Windows.Forms.TextBox()
+        Me.DatabasePanel = New System.Windows.Forms.Panel()
+        Me.ConnectionStringLabel = New System.Windows.Forms.Label()
         Me.ConnectionStringTextBox = New System.Windows.Forms.TextBox()
-        Me.BrowseButton = New System.Windows.Forms.Button()
-        Me.PreviewLabel = New System.Windows.Forms.Label()
-        Me.PreviewValueLabel = New System.Windows.Forms.Label()
-        Me.ImagePanel = New System.Windows.Forms.Panel()
-        Me.ImageLabel = New System.Windows.Forms.Label()
-        Me.ChoiceComboBox = New System.Windows.Forms.ComboBox()
-        Me.ResetButton = New System.Windows.Forms.Button()
-        Me.SizeLabel = New System.Windows.Forms.Label()
-        Me.DetailLabel = New System.Windows.Forms.Label()
-        Me.ButtonPanel = New System.Windows.Forms.Panel()
-        Me.ShowGridCheckBox = New System.Windows.Forms.CheckBox()
-        Me.NoteLabel = New System.Windows.Forms.Label()
-        Me.NoteTextBox = New System.Windows.Forms.TextBox()
-        Me.FontLabel = New System.Windows.Forms.Label()
-        Me.FontTextBox = New System.Windows.Forms.TextBox()
-        Me.OffsetLabel = New System.Windows.Forms.Label()
-        Me.OffsetTextBox = New System.Windows.Forms.TextBox()
-        Me.SpacingLabel = New System.Windows.Forms.Label()
-        Me.SpacingTextBox = New System.Windows.Forms.TextBox()
-        Me.ApplyButton = New System.Windows.Forms.Button()
-        Me.IconList = New System.Windows.Forms.ImageList(Me._components)
-        Me.CountLabel = New System.Windows.Forms.Label()
-        Me.DefaultsButton = New System.Windows.Forms.Button()
-        Me.HelpButton = New System.Windows.Forms.Button()
-        Me.OptionsPanel2.SuspendLayout()
-        Me.FormatPanel.SuspendLayout()
-        Me.TagPanel.SuspendLayout()
-        Me.LabelPanel.SuspendLayout()
-        Me.ImagePanel.SuspendLayout()
-        Me.ButtonPanel.SuspendLayout()
+        Me.TestConnectionStringButton = New System.Windows.Forms.Button()
+        Me.DbNoteLabel = New System.Windows.Forms.Label()
+        Me.DbNoteTextLabel = New System.Windows.Forms.Label()
+        Me.ApplicatorPanel = New System.Windows.Forms.Panel()
+        Me.AppSerialPortLabel = New System.Windows.Forms.Label()
+        Me.AppSerialPortsComboBox = New System.Windows.Forms.ComboBox()
+        Me.AppTestSerialPortButton = New System.Windows.Forms.Button()
+        Me.AppSerialTestResultLabel = New System.Windows.Forms.Label()
+        Me.AppSerialTestResultDataLabel = New System.Windows.Forms.Label()
+        Me.EmailNotificationPanel = New System.Windows.Forms.Panel()
+        Me.EnableEmailNotificationsCheckBox = New System.Windows.Forms.CheckBox()
+        Me.SmtpServerNameLabel = New System.Windows.Forms.Label()
+        Me.SmtpServerNameTextBox = New System.Windows.Forms.TextBox()
+        Me.FromAddressLabel = New System.Windows.Forms.Label()
+        Me.FromAddressTextBox = New System.Windows.Forms.TextBox()
+        Me.ToAddressLabel = New System.Windows.Forms.Label()
+        Me.ToAddressTextBox = New System.Windows.Forms.TextBox()
+        Me.SubjectLabel = New System.Windows.Forms.Label()
+        Me.SubjectTextBox = New System.Windows.Forms.TextBox()
+        Me.SendTestEmailButton = New System.Windows.Forms.Button()
+        Me.ImageList = New System.Windows.Forms.ImageList(Me._components)
+        Me.SeparatorLabel = New System.Windows.Forms.Label()
+        Me.OkButton = New System.Windows.Forms.Button()
+        Me.CancelButton = New System.Windows.Forms.Button()
+        Me.OptionsPanel.SuspendLayout()
+        Me.GeneralPanel.SuspendLayout()
+        Me.SapBelmedexPanel.SuspendLayout()
+        Me.DatabasePanel.SuspendLayout()
+        Me.ApplicatorPanel.SuspendLayout()
+        Me.EmailNotificationPanel.SuspendLayout()
         Me.SuspendLayout()
         '
-        'CategoryTree
+        'OptionsTreeView
         '
-        Me.CategoryTree.Location = New System.Drawing.Point(ResourceReader.ReadInt32(5724), ResourceReader.ReadInt32(5728))
-        Me.CategoryTree.Name = StringResourceReader.ReadString(32105)
+        Me.OptionsTreeView.Location = New System.Drawing.Point(ResourceReader.ReadInt32(5724), ResourceReader.ReadInt32(5728))
+        Me.OptionsTreeView.Name = StringResourceReader.ReadString(32105)
         TreeNode1.Name = StringResourceReader.ReadString(32126)
         TreeNode1.Text = StringResourceReader.ReadString(32013)
         TreeNode2.Name = StringResourceReader.ReadString(32147)
@@ -72,137 +72,137 @@ Partial Public Class OptionsDialog
         TreeNode3.Text = StringResourceReader.ReadString(32045)
         TreeNode4.Name = StringResourceReader.ReadString(32197)
         TreeNode4.Text = StringResourceReader.ReadString(32066)
-        Me.CategoryTree.Nodes.AddRange(New System.Windows.Forms.TreeNode() {TreeNode1, TreeNode2, TreeNode3, TreeNode4})
-        Me.CategoryTree.Size = New System.Drawing.Size(ResourceReader.ReadInt32(5752), ResourceReader.ReadInt32(5756))
-        Me.CategoryTree.TabIndex = ResourceReader.ReadInt32(5760)
+        Me.OptionsTreeView.Nodes.AddRange(New System.Windows.Forms.TreeNode() {TreeNode1, TreeNode2, TreeNode3, TreeNode4})
+        Me.OptionsTreeView.Size = New System.Drawing.Size(ResourceReader.ReadInt32(5752), ResourceReader.ReadInt32(5756))
+        Me.OptionsTreeView.TabIndex = ResourceReader.ReadInt32(5760)
         '
-        'HintLabel
+        'OptionNameLabel
         '
-        Me.HintLabel.BackColor = System.Drawing.SystemColors.ControlDark
-        Me.HintLabel.Font = New System.Drawing.Font(StringResourceReader.ReadString(10375), ResourceReader.ReadSingle(5764), CType(ResourceReader.ReadInt32(5768), System.Drawing.FontStyle), CType(ResourceReader.ReadInt32(5772), System.Drawing.GraphicsUnit), CByte(ResourceReader.ReadInt32(5776)))
-        Me.HintLabel.Location = New System.Drawing.Point(ResourceReader.ReadInt32(5780), ResourceReader.ReadInt32(5784))
-        Me.HintLabel.Margin = New System.Windows.Forms.Padding(ResourceReader.ReadInt32(5788))
-        Me.HintLabel.Name = StringResourceReader.ReadString(32238)
-        Me.HintLabel.Size = New System.Drawing.Size(ResourceReader.ReadInt32(5792), ResourceReader.ReadInt32(5796))
-        Me.HintLabel.TabIndex = ResourceReader.ReadInt32(5800)
-        Me.HintLabel.Text = StringResourceReader.ReadString(32265)
+        Me.OptionNameLabel.BackColor = System.Drawing.SystemColors.ControlDark
+        Me.OptionNameLabel.Font = New System.Drawing.Font(StringResourceReader.ReadString(10375), ResourceReader.ReadSingle(5764), CType(ResourceReader.ReadInt32(5768), System.Drawing.FontStyle), CType(ResourceReader.ReadInt32(5772), System.Drawing.GraphicsUnit), CByte(ResourceReader.ReadInt32(5776)))
+        Me.OptionNameLabel.Location = New System.Drawing.Point(ResourceReader.ReadInt32(5780), ResourceReader.ReadInt32(5784))
+        Me.OptionNameLabel.Margin = New System.Windows.Forms.Padding(ResourceReader.ReadInt32(5788))
+        Me.OptionNameLabel.Name = StringResourceReader.ReadString(32238)
+        Me.OptionNameLabel.Size = New System.Drawing.Size(ResourceReader.ReadInt32(5792), ResourceReader.ReadInt32(5796))
+        Me.OptionNameLabel.TabIndex = ResourceReader.ReadInt32(5800)
+        Me.OptionNameLabel.Text = StringResourceReader.ReadString(32265)
         '
-        'OptionsPanel2
+        'OptionsPanel
         '
-        Me.OptionsPanel2.Controls.Add(Me.FormatPanel)
-        Me.OptionsPanel2.Controls.Add(Me.TagPanel)
-        Me.OptionsPanel2.Controls.Add(Me.LabelPanel)
-        Me.OptionsPanel2.Controls.Add(Me.ImagePanel)
-        Me.OptionsPanel2.Controls.Add(Me.ButtonPanel)
-        Me.OptionsPanel2.Location = New System.Drawing.Point(ResourceReader.ReadInt32(5804), ResourceReader.ReadInt32(5808))
-        Me.OptionsPanel2.Name = StringResourceReader.ReadString(32326)
-        Me.OptionsPanel2.Size = New System.Drawing.Size(ResourceReader.ReadInt32(5812), ResourceReader.ReadInt32(5816))
-        Me.OptionsPanel2.TabIndex = ResourceReader.ReadInt32(5820)
+        Me.OptionsPanel.Controls.Add(Me.GeneralPanel)
+        Me.OptionsPanel.Controls.Add(Me.SapBelmedexPanel)
+        Me.OptionsPanel.Controls.Add(Me.DatabasePanel)
+        Me.OptionsPanel.Controls.Add(Me.ApplicatorPanel)
+        Me.OptionsPanel.Controls.Add(Me.EmailNotificationPanel)
+        Me.OptionsPanel.Location = New System.Drawing.Point(ResourceReader.ReadInt32(5804), ResourceReader.ReadInt32(5808))
+        Me.OptionsPanel.Name = StringResourceReader.ReadString(32326)
+        Me.OptionsPanel.Size = New System.Drawing.Size(ResourceReader.ReadInt32(5812), ResourceReader.ReadInt32(5816))
+        Me.OptionsPanel.TabIndex = ResourceReader.ReadInt32(5820)
         '
-        'FormatPanel
+        'GeneralPanel
         '
-        Me.FormatPanel.Controls.Add(Me.PrefixLabel)
-        Me.FormatPanel.Controls.Add(Me.PrefixTextBox)
-        Me.FormatPanel.Controls.Add(Me.EnableCheckBox)
-        Me.FormatPanel.Dock = CType(ResourceReader.ReadInt32(5824), System.Windows.Forms.DockStyle)
-        Me.FormatPanel.Location = New System.Drawing.Point(ResourceReader.ReadInt32(5828), ResourceReader.ReadInt32(5832))
-        Me.FormatPanel.Name = StringResourceReader.ReadString(32347)
-        Me.FormatPanel.Size = New System.Drawing.Size(ResourceReader.ReadInt32(5836), ResourceReader.ReadInt32(5840))
-        Me.FormatPanel.TabIndex = ResourceReader.ReadInt32(5844)
+        Me.GeneralPanel.Controls.Add(Me.LineNumLabel)
+        Me.GeneralPanel.Controls.Add(Me.LineNumTextBox)
+        Me.GeneralPanel.Controls.Add(Me.InvertLabelPrintCheckBox)
+        Me.GeneralPanel.Dock = CType(ResourceReader.ReadInt32(5824), System.Windows.Forms.DockStyle)
+        Me.GeneralPanel.Location = New System.Drawing.Point(ResourceReader.ReadInt32(5828), ResourceReader.ReadInt32(5832))
+        Me.GeneralPanel.Name = StringResourceReader.ReadString(32347)
+        Me.GeneralPanel.Size = New System.Drawing.Size(ResourceReader.ReadInt32(5836), ResourceReader.ReadInt32(5840))
+        Me.GeneralPanel.TabIndex = ResourceReader.ReadInt32(5844)
         '
-        'PrefixLabel
+        'LineNumLabel
         '
-        Me.PrefixLabel.AutoSize = ResourceReader.ReadInt32(5848) <> 0
-        Me.PrefixLabel.Location = New System.Drawing.Point(ResourceReader.ReadInt32(5852), ResourceReader.ReadInt32(5856))
-        Me.PrefixLabel.Name = StringResourceReader.ReadString(32368)
-        Me.PrefixLabel.Size = New System.Drawing.Size(ResourceReader.ReadInt32(5860), ResourceReader.ReadInt32(5864))
-        Me.PrefixLabel.TabIndex = ResourceReader.ReadInt32(5868)
-        Me.PrefixLabel.Text = StringResourceReader.ReadString(32389)
+        Me.LineNumLabel.AutoSize = ResourceReader.ReadInt32(5848) <> 0
+        Me.LineNumLabel.Location = New System.Drawing.Point(ResourceReader.ReadInt32(5852), ResourceReader.ReadInt32(5856))
+        Me.LineNumLabel.Name = StringResourceReader.ReadString(32368)
+        Me.LineNumLabel.Size = New System.Drawing.Size(ResourceReader.ReadInt32(5860), ResourceReader.ReadInt32(5864))
+        Me.LineNumLabel.TabIndex = ResourceReader.ReadInt32(5868)
+        Me.LineNumLabel.Text = StringResourceReader.ReadString(32389)
         '
-        'PrefixTextBox
+        'LineNumTextBox
         '
-        Me.PrefixTextBox.Location = New System.Drawing.Point(ResourceReader.ReadInt32(5872), ResourceReader.ReadInt32(5876))
-        Me.PrefixTextBox.MaxLength = ResourceReader.ReadInt32(5880)
-        Me.PrefixTextBox.Name = StringResourceReader.ReadString(32400)
-        Me.PrefixTextBox.Size = New System.Drawing.Size(ResourceReader.ReadInt32(5884), ResourceReader.ReadInt32(5888))
-        Me.PrefixTextBox.TabIndex = ResourceReader.ReadInt32(5892)
+        Me.LineNumTextBox.Location = New System.Drawing.Point(ResourceReader.ReadInt32(5872), ResourceReader.ReadInt32(5876))
+        Me.LineNumTextBox.MaxLength = ResourceReader.ReadInt32(5880)
+        Me.LineNumTextBox.Name = StringResourceReader.ReadString(32400)
+        Me.LineNumTextBox.Size = New System.Drawing.Size(ResourceReader.ReadInt32(5884), ResourceReader.ReadInt32(5888))
+        Me.LineNumTextBox.TabIndex = ResourceReader.ReadInt32(5892)
         '
-        'EnableCheckBox
+        'InvertLabelPrintCheckBox
         '
-        Me.EnableCheckBox.AutoSize = ResourceReader.ReadInt32(5896) <> 0
-        Me.EnableCheckBox.Location = New System.Drawing.Point(ResourceReader.ReadInt32(5900), ResourceReader.ReadInt32(5904))
-        Me.EnableCheckBox.Name = StringResourceReader.ReadString(32421)
-        Me.EnableCheckBox.Size = New System.Drawing.Size(ResourceReader.ReadInt32(5908), ResourceReader.ReadInt32(5912))
-        Me.EnableCheckBox.TabIndex = ResourceReader.ReadInt32(5916)
-        Me.EnableCheckBox.Text = StringResourceReader.ReadString(32460)
-        Me.EnableCheckBox.UseVisualStyleBackColor = ResourceReader.ReadInt32(5920) <> 0
+        Me.InvertLabelPrintCheckBox.AutoSize = ResourceReader.ReadInt32(5896) <> 0
+        Me.InvertLabelPrintCheckBox.Location = New System.Drawing.Point(ResourceReader.ReadInt32(5900), ResourceReader.ReadInt32(5904))
+        Me.InvertLabelPrintCheckBox.Name = StringResourceReader.ReadString(32421)
+        Me.InvertLabelPrintCheckBox.Size = New System.Drawing.Size(ResourceReader.ReadInt32(5908), ResourceReader.ReadInt32(5912))
+        Me.InvertLabelPrintCheckBox.TabIndex = ResourceReader.ReadInt32(5916)
+        Me.InvertLabelPrintCheckBox.Text = StringResourceReader.ReadString(32460)
+        Me.InvertLabelPrintCheckBox.UseVisualStyleBackColor = ResourceReader.ReadInt32(5920) <> 0
         '
-        'TagPanel
+        'SapBelmedexPanel
         '
-        Me.TagPanel.Controls.Add(Me.TagLabel)
-        Me.TagPanel.Controls.Add(Me.TagTextBox)
-        Me.TagPanel.Controls.Add(Me.ColorLabel)
-        Me.TagPanel.Controls.Add(Me.ColorTextBox)
-        Me.TagPanel.Dock = CType(ResourceReader.ReadInt32(5924), System.Windows.Forms.DockStyle)
-        Me.TagPanel.Location = New System.Drawing.Point(ResourceReader.ReadInt32(5928), ResourceReader.ReadInt32(5932))
-        Me.TagPanel.Name = StringResourceReader.ReadString(32497)
-        Me.TagPanel.Size = New System.Drawing.Size(ResourceReader.ReadInt32(5936), ResourceReader.ReadInt32(5940))
-        Me.TagPanel.TabIndex = ResourceReader.ReadInt32(5944)
+        Me.SapBelmedexPanel.Controls.Add(Me.SapBelmedexServerLabel)
+        Me.SapBelmedexPanel.Controls.Add(Me.SapBelmedexServerTextBox)
+        Me.SapBelmedexPanel.Controls.Add(Me.SapBelmedexPortLabel)
+        Me.SapBelmedexPanel.Controls.Add(Me.SapBelmedexPortTextBox)
+        Me.SapBelmedexPanel.Dock = CType(ResourceReader.ReadInt32(5924), System.Windows.Forms.DockStyle)
+        Me.SapBelmedexPanel.Location = New System.Drawing.Point(ResourceReader.ReadInt32(5928), ResourceReader.ReadInt32(5932))
+        Me.SapBelmedexPanel.Name = StringResourceReader.ReadString(32497)
+        Me.SapBelmedexPanel.Size = New System.Drawing.Size(ResourceReader.ReadInt32(5936), ResourceReader.ReadInt32(5940))
+        Me.SapBelmedexPanel.TabIndex = ResourceReader.ReadInt32(5944)
         '
-        'TagLabel
+        'SapBelmedexServerLabel
         '
-        Me.TagLabel.AutoSize = ResourceReader.ReadInt32(5948) <> 0
-        Me.TagLabel.Location = New System.Drawing.Point(ResourceReader.ReadInt32(5952), ResourceReader.ReadInt32(5956))
-        Me.TagLabel.Name = StringResourceReader.ReadString(32516)
-        Me.TagLabel.Size = New System.Drawing.Size(ResourceReader.ReadInt32(5960), ResourceReader.ReadInt32(5964))
-        Me.TagLabel.TabIndex = ResourceReader.ReadInt32(5968)
-        Me.TagLabel.Text = StringResourceReader.ReadString(32547)
+        Me.SapBelmedexServerLabel.AutoSize = ResourceReader.ReadInt32(5948) <> 0
+        Me.SapBelmedexServerLabel.Location = New System.Drawing.Point(ResourceReader.ReadInt32(5952), ResourceReader.ReadInt32(5956))
+        Me.SapBelmedexServerLabel.Name = StringResourceReader.ReadString(32516)
+        Me.SapBelmedexServerLabel.Size = New System.Drawing.Size(ResourceReader.ReadInt32(5960), ResourceReader.ReadInt32(5964))
+        Me.SapBelmedexServerLabel.TabIndex = ResourceReader.ReadInt32(5968)
+        Me.SapBelmedexServerLabel.Text = StringResourceReader.ReadString(32547)
         '
-        'TagTextBox
+        'SapBelmedexServerTextBox
         '
-        Me.TagTextBox.Location = New System.Drawing.Point(ResourceReader.ReadInt32(5972), ResourceReader.ReadInt32(5976))
-        Me.TagTextBox.Name = StringResourceReader.ReadString(32582)
-        Me.TagTextBox.Size = New System.Drawing.Size(ResourceReader.ReadInt32(5980), ResourceReader.ReadInt32(5984))
-        Me.TagTextBox.TabIndex = ResourceReader.ReadInt32(5988)
+        Me.SapBelmedexServerTextBox.Location = New System.Drawing.Point(ResourceReader.ReadInt32(5972), ResourceReader.ReadInt32(5976))
+        Me.SapBelmedexServerTextBox.Name = StringResourceReader.ReadString(32582)
+        Me.SapBelmedexServerTextBox.Size = New System.Drawing.Size(ResourceReader.ReadInt32(5980), ResourceReader.ReadInt32(5984))
+        Me.SapBelmedexServerTextBox.TabIndex = ResourceReader.ReadInt32(5988)
         '
-        'ColorLabel
+        'SapBelmedexPortLabel
         '
-        Me.ColorLabel.AutoSize = ResourceReader.ReadInt32(5992) <> 0
-        Me.ColorLabel.Location = New System.Drawing.Point(ResourceReader.ReadInt32(5996), ResourceReader.ReadInt32(6000))
-        Me.ColorLabel.Name = StringResourceReader.ReadString(32613)
-        Me.ColorLabel.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6004), ResourceReader.ReadInt32(6008))
-        Me.ColorLabel.TabIndex = ResourceReader.ReadInt32(6012)
-        Me.ColorLabel.Text = StringResourceReader.ReadString(32640)
+        Me.SapBelmedexPortLabel.AutoSize = ResourceReader.ReadInt32(5992) <> 0
+        Me.SapBelmedexPortLabel.Location = New System.Drawing.Point(ResourceReader.ReadInt32(5996), ResourceReader.ReadInt32(6000))
+        Me.SapBelmedexPortLabel.Name = StringResourceReader.ReadString(32613)
+        Me.SapBelmedexPortLabel.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6004), ResourceReader.ReadInt32(6008))
+        Me.SapBelmedexPortLabel.TabIndex = ResourceReader.ReadInt32(6012)
+        Me.SapBelmedexPortLabel.Text = StringResourceReader.ReadString(32640)
         '
-        'ColorTextBox
+        'SapBelmedexPortTextBox
         '
-        Me.ColorTextBox.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6016), ResourceReader.ReadInt32(6020))
-        Me.ColorTextBox.MaxLength = ResourceReader.ReadInt32(6024)
-        Me.ColorTextBox.Name = StringResourceReader.ReadString(32671)
-        Me.ColorTextBox.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6028), ResourceReader.ReadInt32(6032))
-        Me.ColorTextBox.TabIndex = ResourceReader.ReadInt32(6036)
+        Me.SapBelmedexPortTextBox.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6016), ResourceReader.ReadInt32(6020))
+        Me.SapBelmedexPortTextBox.MaxLength = ResourceReader.ReadInt32(6024)
+        Me.SapBelmedexPortTextBox.Name = StringResourceReader.ReadString(32671)
+        Me.SapBelmedexPortTextBox.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6028), ResourceReader.ReadInt32(6032))
+        Me.SapBelmedexPortTextBox.TabIndex = ResourceReader.ReadInt32(6036)
         '
-        'LabelPanel
+        'DatabasePanel
         '
-        Me.LabelPanel.Controls.Add(Me.WidthLabel)
-        Me.LabelPanel.Controls.Add(Me.ConnectionStringTextBox)
-        Me.LabelPanel.Controls.Add(Me.BrowseButton)
-        Me.LabelPanel.Controls.Add(Me.PreviewLabel)
-        Me.LabelPanel.Controls.Add(Me.PreviewValueLabel)
-        Me.LabelPanel.Dock = CType(ResourceReader.ReadInt32(6040), System.Windows.Forms.DockStyle)
-        Me.LabelPanel.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6044), ResourceReader.ReadInt32(6048))
-        Me.LabelPanel.Name = StringResourceReader.ReadString(32698)
-        Me.LabelPanel.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6052), ResourceReader.ReadInt32(6056))
-        Me.LabelPanel.TabIndex = ResourceReader.ReadInt32(6060)
+        Me.DatabasePanel.Controls.Add(Me.ConnectionStringLabel)
+        Me.DatabasePanel.Controls.Add(Me.ConnectionStringTextBox)
+        Me.DatabasePanel.Controls.Add(Me.TestConnectionStringButton)
+        Me.DatabasePanel.Controls.Add(Me.DbNoteLabel)
+        Me.DatabasePanel.Controls.Add(Me.DbNoteTextLabel)
+        Me.DatabasePanel.Dock = CType(ResourceReader.ReadInt32(6040), System.Windows.Forms.DockStyle)
+        Me.DatabasePanel.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6044), ResourceReader.ReadInt32(6048))
+        Me.DatabasePanel.Name = StringResourceReader.ReadString(32698)
+        Me.DatabasePanel.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6052), ResourceReader.ReadInt32(6056))
+        Me.DatabasePanel.TabIndex = ResourceReader.ReadInt32(6060)
         '
-        'WidthLabel
+        'ConnectionStringLabel
         '
-        Me.WidthLabel.AutoSize = ResourceReader.ReadInt32(6064) <> 0
-        Me.WidthLabel.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6068), ResourceReader.ReadInt32(6072))
-        Me.WidthLabel.Name = StringResourceReader.ReadString(32721)
-        Me.WidthLabel.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6076), ResourceReader.ReadInt32(6080))
-        Me.WidthLabel.TabIndex = ResourceReader.ReadInt32(6084)
-        Me.WidthLabel.Text = StringResourceReader.ReadString(32760)
+        Me.ConnectionStringLabel.AutoSize = ResourceReader.ReadInt32(6064) <> 0
+        Me.ConnectionStringLabel.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6068), ResourceReader.ReadInt32(6072))
+        Me.ConnectionStringLabel.Name = StringResourceReader.ReadString(32721)
+        Me.ConnectionStringLabel.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6076), ResourceReader.ReadInt32(6080))
+        Me.ConnectionStringLabel.TabIndex = ResourceReader.ReadInt32(6084)
+        Me.ConnectionStringLabel.Text = StringResourceReader.ReadString(32760)
         '
         'ConnectionStringTextBox
         '
@@ -211,245 +211,244 @@ Partial Public Class OptionsDialog
         Me.ConnectionStringTextBox.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6096), ResourceReader.ReadInt32(6100))
         Me.ConnectionStringTextBox.TabIndex = ResourceReader.ReadInt32(6104)
         '
-        'BrowseButton
+        'TestConnectionStringButton
         '
-        Me.BrowseButton.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6108), ResourceReader.ReadInt32(6112))
-        Me.BrowseButton.Name = StringResourceReader.ReadString(32856)
-        Me.BrowseButton.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6116), ResourceReader.ReadInt32(6120))
-        Me.BrowseButton.TabIndex = ResourceReader.ReadInt32(6124)
-        Me.BrowseButton.Text = StringResourceReader.ReadString(32885)
-        Me.BrowseButton.UseVisualStyleBackColor = ResourceReader.ReadInt32(6128) <> 0
+        Me.TestConnectionStringButton.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6108), ResourceReader.ReadInt32(6112))
+        Me.TestConnectionStringButton.Name = StringResourceReader.ReadString(32856)
+        Me.TestConnectionStringButton.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6116), ResourceReader.ReadInt32(6120))
+        Me.TestConnectionStringButton.TabIndex = ResourceReader.ReadInt32(6124)
+        Me.TestConnectionStringButton.Text = StringResourceReader.ReadString(32885)
+        Me.TestConnectionStringButton.UseVisualStyleBackColor = ResourceReader.ReadInt32(6128) <> 0
         '
-        'PreviewLabel
+        'DbNoteLabel
         '
-        Me.PreviewLabel.AutoSize = ResourceReader.ReadInt32(6132) <> 0
-        Me.PreviewLabel.Font = New System.Drawing.Font(StringResourceReader.ReadString(10375), ResourceReader.ReadSingle(6136), CType(ResourceReader.ReadInt32(6140), System.Drawing.FontStyle), CType(ResourceReader.ReadInt32(6144), System.Drawing.GraphicsUnit), CByte(ResourceReader.ReadInt32(6148)))
-        Me.PreviewLabel.ForeColor = System.Drawing.SystemColors.GrayText
-        Me.PreviewLabel.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6152), ResourceReader.ReadInt32(6156))
-        Me.PreviewLabel.Name = StringResourceReader.ReadString(32930)
-        Me.PreviewLabel.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6160), ResourceReader.ReadInt32(6164))
-        Me.PreviewLabel.TabIndex = ResourceReader.ReadInt32(6168)
-        Me.PreviewLabel.Text = StringResourceReader.ReadString(32949)
+        Me.DbNoteLabel.AutoSize = ResourceReader.ReadInt32(6132) <> 0
+        Me.DbNoteLabel.Font = New System.Drawing.Font(StringResourceReader.ReadString(10375), ResourceReader.ReadSingle(6136), CType(ResourceReader.ReadInt32(6140), System.Drawing.FontStyle), CType(ResourceReader.ReadInt32(6144), System.Drawing.GraphicsUnit), CByte(ResourceReader.ReadInt32(6148)))
+        Me.DbNoteLabel.ForeColor = System.Drawing.SystemColors.GrayText
+        Me.DbNoteLabel.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6152), ResourceReader.ReadInt32(6156))
+        Me.DbNoteLabel.Name = StringResourceReader.ReadString(32930)
+        Me.DbNoteLabel.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6160), ResourceReader.ReadInt32(6164))
+        Me.DbNoteLabel.TabIndex = ResourceReader.ReadInt32(6168)
+        Me.DbNoteLabel.Text = StringResourceReader.ReadString(32949)
         '
-        'PreviewValueLabel
+        'DbNoteTextLabel
         '
-        Me.PreviewValueLabel.Font = New System.Drawing.Font(StringResourceReader.ReadString(10375), ResourceReader.ReadSingle(6172), CType(ResourceReader.ReadInt32(6176), System.Drawing.FontStyle), CType(ResourceReader.ReadInt32(6180), System.Drawing.GraphicsUnit), CByte(ResourceReader.ReadInt32(6184)))
-        Me.PreviewValueLabel.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6188), ResourceReader.ReadInt32(6192))
-        Me.PreviewValueLabel.Name = StringResourceReader.ReadString(32960)
-        Me.PreviewValueLabel.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6196), ResourceReader.ReadInt32(6200))
-        Me.PreviewValueLabel.TabIndex = ResourceReader.ReadInt32(6204)
-        Me.PreviewValueLabel.Text = StringResourceReader.ReadString(32987)
+        Me.DbNoteTextLabel.Font = New System.Drawing.Font(StringResourceReader.ReadString(10375), ResourceReader.ReadSingle(6172), CType(ResourceReader.ReadInt32(6176), System.Drawing.FontStyle), CType(ResourceReader.ReadInt32(6180), System.Drawing.GraphicsUnit), CByte(ResourceReader.ReadInt32(6184)))
+        Me.DbNoteTextLabel.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6188), ResourceReader.ReadInt32(6192))
+        Me.DbNoteTextLabel.Name = StringResourceReader.ReadString(32960)
+        Me.DbNoteTextLabel.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6196), ResourceReader.ReadInt32(6200))
+        Me.DbNoteTextLabel.TabIndex = ResourceReader.ReadInt32(6204)
+        Me.DbNoteTextLabel.Text = StringResourceReader.ReadString(32987)
         '
-        'ImagePanel
+        'ApplicatorPanel
         '
-        Me.ImagePanel.Controls.Add(Me.ImageLabel)
-        Me.ImagePanel.Controls.Add(Me.ChoiceComboBox)
-        Me.ImagePanel.Controls.Add(Me.ResetButton)
-        Me.ImagePanel.Controls.Add(Me.SizeLabel)
-        Me.ImagePanel.Controls.Add(Me.DetailLabel)
-        Me.ImagePanel.Dock = CType(ResourceReader.ReadInt32(6208), System.Windows.Forms.DockStyle)
-        Me.ImagePanel.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6212), ResourceReader.ReadInt32(6216))
-        Me.ImagePanel.Name = StringResourceReader.ReadString(33239)
-        Me.ImagePanel.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6220), ResourceReader.ReadInt32(6224))
-        Me.ImagePanel.TabIndex = ResourceReader.ReadInt32(6228)
+        Me.ApplicatorPanel.Controls.Add(Me.AppSerialPortLabel)
+        Me.ApplicatorPanel.Controls.Add(Me.AppSerialPortsComboBox)
+        Me.ApplicatorPanel.Controls.Add(Me.AppTestSerialPortButton)
+        Me.ApplicatorPanel.Controls.Add(Me.AppSerialTestResultLabel)
+        Me.ApplicatorPanel.Controls.Add(Me.AppSerialTestResultDataLabel)
+        Me.ApplicatorPanel.Dock = CType(ResourceReader.ReadInt32(6208), System.Windows.Forms.DockStyle)
+        Me.ApplicatorPanel.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6212), ResourceReader.ReadInt32(6216))
+        Me.ApplicatorPanel.Name = StringResourceReader.ReadString(33239)
+        Me.ApplicatorPanel.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6220), ResourceReader.ReadInt32(6224))
+        Me.ApplicatorPanel.TabIndex = ResourceReader.ReadInt32(6228)
         '
-        'ImageLabel
+        'AppSerialPortLabel
         '
-        Me.ImageLabel.AutoSize = ResourceReader.ReadInt32(6232) <> 0
-        Me.ImageLabel.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6236), ResourceReader.ReadInt32(6240))
-        Me.ImageLabel.Name = StringResourceReader.ReadString(33266)
-        Me.ImageLabel.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6244), ResourceReader.ReadInt32(6248))
-        Me.ImageLabel.TabIndex = ResourceReader.ReadInt32(6252)
-        Me.ImageLabel.Text = StringResourceReader.ReadString(33299)
+        Me.AppSerialPortLabel.AutoSize = ResourceReader.ReadInt32(6232) <> 0
+        Me.AppSerialPortLabel.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6236), ResourceReader.ReadInt32(6240))
+        Me.AppSerialPortLabel.Name = StringResourceReader.ReadString(33266)
+        Me.AppSerialPortLabel.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6244), ResourceReader.ReadInt32(6248))
+        Me.AppSerialPortLabel.TabIndex = ResourceReader.ReadInt32(6252)
+        Me.AppSerialPortLabel.Text = StringResourceReader.ReadString(33299)
         '
-        'ChoiceComboBox
+        'AppSerialPortsComboBox
         '
-        Me.ChoiceComboBox.DropDownStyle = CType(ResourceReader.ReadInt32(6256), System.Windows.Forms.ComboBoxStyle)
-        Me.ChoiceComboBox.FormattingEnabled = ResourceReader.ReadInt32(6260) <> 0
-        Me.ChoiceComboBox.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6264), ResourceReader.ReadInt32(6268))
-        Me.ChoiceComboBox.Name = StringResourceReader.ReadString(33326)
-        Me.ChoiceComboBox.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6272), ResourceReader.ReadInt32(6276))
-        Me.ChoiceComboBox.TabIndex = ResourceReader.ReadInt32(6280)
+        Me.AppSerialPortsComboBox.DropDownStyle = CType(ResourceReader.ReadInt32(6256), System.Windows.Forms.ComboBoxStyle)
+        Me.AppSerialPortsComboBox.FormattingEnabled = ResourceReader.ReadInt32(6260) <> 0
+        Me.AppSerialPortsComboBox.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6264), ResourceReader.ReadInt32(6268))
+        Me.AppSerialPortsComboBox.Name = StringResourceReader.ReadString(33326)
+        Me.AppSerialPortsComboBox.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6272), ResourceReader.ReadInt32(6276))
+        Me.AppSerialPortsComboBox.TabIndex = ResourceReader.ReadInt32(6280)
         '
-        'ResetButton
+        'AppTestSerialPortButton
         '
-        Me.ResetButton.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6284), ResourceReader.ReadInt32(6288))
-        Me.ResetButton.Name = StringResourceReader.ReadString(33361)
-        Me.ResetButton.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6292), ResourceReader.ReadInt32(6296))
-        Me.ResetButton.TabIndex = ResourceReader.ReadInt32(6300)
-        Me.ResetButton.Text = StringResourceReader.ReadString(33402)
-        Me.ResetButton.UseVisualStyleBackColor = ResourceReader.ReadInt32(6304) <> 0
+        Me.AppTestSerialPortButton.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6284), ResourceReader.ReadInt32(6288))
+        Me.AppTestSerialPortButton.Name = StringResourceReader.ReadString(33361)
+        Me.AppTestSerialPortButton.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6292), ResourceReader.ReadInt32(6296))
+        Me.AppTestSerialPortButton.TabIndex = ResourceReader.ReadInt32(6300)
+        Me.AppTestSerialPortButton.Text = StringResourceReader.ReadString(33402)
+        Me.AppTestSerialPortButton.UseVisualStyleBackColor = ResourceReader.ReadInt32(6304) <> 0
         '
-        'SizeLabel
+        'AppSerialTestResultLabel
         '
-        Me.SizeLabel.AutoSize = ResourceReader.ReadInt32(6308) <> 0
-        Me.SizeLabel.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6312), ResourceReader.ReadInt32(6316))
-        Me.SizeLabel.Name = StringResourceReader.ReadString(33437)
-        Me.SizeLabel.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6320), ResourceReader.ReadInt32(6324))
-        Me.SizeLabel.TabIndex = ResourceReader.ReadInt32(6328)
-        Me.SizeLabel.Text = StringResourceReader.ReadString(33482)
-        Me.SizeLabel.Visible = ResourceReader.ReadInt32(6332) <> 0
+        Me.AppSerialTestResultLabel.AutoSize = ResourceReader.ReadInt32(6308) <> 0
+        Me.AppSerialTestResultLabel.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6312), ResourceReader.ReadInt32(6316))
+        Me.AppSerialTestResultLabel.Name = StringResourceReader.ReadString(33437)
+        Me.AppSerialTestResultLabel.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6320), ResourceReader.ReadInt32(6324))
+        Me.AppSerialTestResultLabel.TabIndex = ResourceReader.ReadInt32(6328)
+        Me.AppSerialTestResultLabel.Text = StringResourceReader.ReadString(33482)
+        Me.AppSerialTestResultLabel.Visible = ResourceReader.ReadInt32(6332) <> 0
         '
-        'DetailLabel
+        'AppSerialTestResultDataLabel
         '
-        Me.DetailLabel.AutoSize = ResourceReader.ReadInt32(6336) <> 0
-        Me.DetailLabel.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6340), ResourceReader.ReadInt32(6344))
-        Me.DetailLabel.Name = StringResourceReader.ReadString(33523)
-        Me.DetailLabel.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6348), ResourceReader.ReadInt32(6352))
-        Me.DetailLabel.TabIndex = ResourceReader.ReadInt32(6356)
-        Me.DetailLabel.Text = StringResourceReader.ReadString(33576)
-        Me.DetailLabel.Visible = ResourceReader.ReadInt32(6360) <> 0
+        Me.AppSerialTestResultDataLabel.AutoSize = ResourceReader.ReadInt32(6336) <> 0
+        Me.AppSerialTestResultDataLabel.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6340), ResourceReader.ReadInt32(6344))
+        Me.AppSerialTestResultDataLabel.Name = StringResourceReader.ReadString(33523)
+        Me.AppSerialTestResultDataLabel.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6348), ResourceReader.ReadInt32(6352))
+        Me.AppSerialTestResultDataLabel.TabIndex = ResourceReader.ReadInt32(6356)
+        Me.AppSerialTestResultDataLabel.Text = StringResourceReader.ReadString(33576)
+        Me.AppSerialTestResultDataLabel.Visible = ResourceReader.ReadInt32(6360) <> 0
         '
-        'ButtonPanel
+        'EmailNotificationPanel
         '
-        Me.ButtonPanel.Controls.Add(Me.ShowGridCheckBox)
-        Me.ButtonPanel.Controls.Add(Me.NoteLabel)
-        Me.ButtonPanel.Controls.Add(Me.NoteTextBox)
-        Me.ButtonPanel.Controls.Add(Me.FontLabel)
-        Me.ButtonPanel.Controls.Add(Me.FontTextBox)
-        Me.ButtonPanel.Controls.Add(Me.OffsetLabel)
-        Me.ButtonPanel.Controls.Add(Me.OffsetTextBox)
-        Me.ButtonPanel.Controls.Add(Me.SpacingLabel)
-        Me.ButtonPanel.Controls.Add(Me.SpacingTextBox)
-        Me.ButtonPanel.Controls.Add(Me.ApplyButton)
-        Me.ButtonPanel.Dock = CType(ResourceReader.ReadInt32(6364), System.Windows.Forms.DockStyle)
-        Me.ButtonPanel.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6368), ResourceReader.ReadInt32(6372))
-        Me.ButtonPanel.Name = StringResourceReader.ReadString(33627)
-        Me.ButtonPanel.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6376), ResourceReader.ReadInt32(6380))
-        Me.ButtonPanel.TabIndex = ResourceReader.ReadInt32(6384)
+        Me.EmailNotificationPanel.Controls.Add(Me.EnableEmailNotificationsCheckBox)
+        Me.EmailNotificationPanel.Controls.Add(Me.SmtpServerNameLabel)
+        Me.EmailNotificationPanel.Controls.Add(Me.SmtpServerNameTextBox)
+        Me.EmailNotificationPanel.Controls.Add(Me.FromAddressLabel)
+        Me.EmailNotificationPanel.Controls.Add(Me.FromAddressTextBox)
+        Me.EmailNotificationPanel.Controls.Add(Me.ToAddressLabel)
+        Me.EmailNotificationPanel.Controls.Add(Me.ToAddressTextBox)
+        Me.EmailNotificationPanel.Controls.Add(Me.SubjectLabel)
+        Me.EmailNotificationPanel.Controls.Add(Me.SubjectTextBox)
+        Me.EmailNotificationPanel.Controls.Add(Me.SendTestEmailButton)
+        Me.EmailNotificationPanel.Dock = CType(ResourceReader.ReadInt32(6364), System.Windows.Forms.DockStyle)
+        Me.EmailNotificationPanel.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6368), ResourceReader.ReadInt32(6372))
+        Me.EmailNotificationPanel.Name = StringResourceReader.ReadString(33627)
+        Me.EmailNotificationPanel.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6376), ResourceReader.ReadInt32(6380))
+        Me.EmailNotificationPanel.TabIndex = ResourceReader.ReadInt32(6384)
         '
-        'ShowGridCheckBox
+        'EnableEmailNotificationsCheckBox
         '
-        Me.ShowGridCheckBox.AutoSize = ResourceReader.ReadInt32(6388) <> 0
-        Me.ShowGridCheckBox.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6392), ResourceReader.ReadInt32(6396))
-        Me.ShowGridCheckBox.Name = StringResourceReader.ReadString(33668)
-        Me.ShowGridCheckBox.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6400), ResourceReader.ReadInt32(6404))
-        Me.ShowGridCheckBox.TabIndex = ResourceReader.ReadInt32(6408)
-        Me.ShowGridCheckBox.Text = StringResourceReader.ReadString(33723)
-        Me.ShowGridCheckBox.UseVisualStyleBackColor = ResourceReader.ReadInt32(6412) <> 0
+        Me.EnableEmailNotificationsCheckBox.AutoSize = ResourceReader.ReadInt32(6388) <> 0
+        Me.EnableEmailNotificationsCheckBox.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6392), ResourceReader.ReadInt32(6396))
+        Me.EnableEmailNotificationsCheckBox.Name = StringResourceReader.ReadString(33668)
+        Me.EnableEmailNotificationsCheckBox.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6400), ResourceReader.ReadInt32(6404))
+        Me.EnableEmailNotificationsCheckBox.TabIndex = ResourceReader.ReadInt32(6408)
+        Me.EnableEmailNotificationsCheckBox.Text = StringResourceReader.ReadString(33723)
+        Me.EnableEmailNotificationsCheckBox.UseVisualStyleBackColor = ResourceReader.ReadInt32(6412) <> 0
         '
-        'NoteLabel
+        'SmtpServerNameLabel
         '
-        Me.NoteLabel.AutoSize = ResourceReader.ReadInt32(6416) <> 0
-        Me.NoteLabel.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6420), ResourceReader.ReadInt32(6424))
-        Me.NoteLabel.Name = StringResourceReader.ReadString(33780)
-        Me.NoteLabel.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6428), ResourceReader.ReadInt32(6432))
-        Me.NoteLabel.TabIndex = ResourceReader.ReadInt32(6436)
-        Me.NoteLabel.Text = StringResourceReader.ReadString(33815)
+        Me.SmtpServerNameLabel.AutoSize = ResourceReader.ReadInt32(6416) <> 0
+        Me.SmtpServerNameLabel.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6420), ResourceReader.ReadInt32(6424))
+        Me.SmtpServerNameLabel.Name = StringResourceReader.ReadString(33780)
+        Me.SmtpServerNameLabel.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6428), ResourceReader.ReadInt32(6432))
+        Me.SmtpServerNameLabel.TabIndex = ResourceReader.ReadInt32(6436)
+        Me.SmtpServerNameLabel.Text = StringResourceReader.ReadString(33815)
         '
-        'NoteTextBox
+        'SmtpServerNameTextBox
         '
-        Me.NoteTextBox.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6440), ResourceReader.ReadInt32(6444))
-        Me.NoteTextBox.Name = StringResourceReader.ReadString(33850)
-        Me.NoteTextBox.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6448), ResourceReader.ReadInt32(6452))
-        Me.NoteTextBox.TabIndex = ResourceReader.ReadInt32(6456)
+        Me.SmtpServerNameTextBox.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6440), ResourceReader.ReadInt32(6444))
+        Me.SmtpServerNameTextBox.Name = StringResourceReader.ReadString(33850)
+        Me.SmtpServerNameTextBox.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6448), ResourceReader.ReadInt32(6452))
+        Me.SmtpServerNameTextBox.TabIndex = ResourceReader.ReadInt32(6456)
         '
-        'FontLabel
+        'FromAddressLabel
         '
-        Me.FontLabel.AutoSize = ResourceReader.ReadInt32(6460) <> 0
-        Me.FontLabel.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6464), ResourceReader.ReadInt32(6468))
-        Me.FontLabel.Name = StringResourceReader.ReadString(33885)
-        Me.FontLabel.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6472), ResourceReader.ReadInt32(6476))
-        Me.FontLabel.TabIndex = ResourceReader.ReadInt32(6480)
-        Me.FontLabel.Text = StringResourceReader.ReadString(33908)
+        Me.FromAddressLabel.AutoSize = ResourceReader.ReadInt32(6460) <> 0
+        Me.FromAddressLabel.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6464), ResourceReader.ReadInt32(6468))
+        Me.FromAddressLabel.Name = StringResourceReader.ReadString(33885)
+        Me.FromAddressLabel.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6472), ResourceReader.ReadInt32(6476))
+        Me.FromAddressLabel.TabIndex = ResourceReader.ReadInt32(6480)
+        Me.FromAddressLabel.Text = StringResourceReader.ReadString(33908)
         '
-        'FontTextBox
+        'FromAddressTextBox
         '
-        Me.FontTextBox.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6484), ResourceReader.ReadInt32(6488))
-        Me.FontTextBox.Name = StringResourceReader.ReadString(33937)
-        Me.FontTextBox.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6492), ResourceReader.ReadInt32(6496))
-        Me.FontTextBox.TabIndex = ResourceReader.ReadInt32(6500)
+        Me.FromAddressTextBox.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6484), ResourceReader.ReadInt32(6488))
+        Me.FromAddressTextBox.Name = StringResourceReader.ReadString(33937)
+        Me.FromAddressTextBox.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6492), ResourceReader.ReadInt32(6496))
+        Me.FromAddressTextBox.TabIndex = ResourceReader.ReadInt32(6500)
         '
-        'OffsetLabel
+        'ToAddressLabel
         '
-        Me.OffsetLabel.AutoSize = ResourceReader.ReadInt32(6504) <> 0
-        Me.OffsetLabel.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6508), ResourceReader.ReadInt32(6512))
-        Me.OffsetLabel.Name = StringResourceReader.ReadString(33966)
-        Me.OffsetLabel.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6516), ResourceReader.ReadInt32(6520))
-        Me.OffsetLabel.TabIndex = ResourceReader.ReadInt32(6524)
-        Me.OffsetLabel.Text = StringResourceReader.ReadString(33991)
+        Me.ToAddressLabel.AutoSize = ResourceReader.ReadInt32(6504) <> 0
+        Me.ToAddressLabel.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6508), ResourceReader.ReadInt32(6512))
+        Me.ToAddressLabel.Name = StringResourceReader.ReadString(33966)
+        Me.ToAddressLabel.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6516), ResourceReader.ReadInt32(6520))
+        Me.ToAddressLabel.TabIndex = ResourceReader.ReadInt32(6524)
+        Me.ToAddressLabel.Text = StringResourceReader.ReadString(33991)
         '
-        'OffsetTextBox
+        'ToAddressTextBox
         '
-        Me.OffsetTextBox.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6528), ResourceReader.ReadInt32(6532))
-        Me.OffsetTextBox.Name = StringResourceReader.ReadString(34016)
-        Me.OffsetTextBox.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6536), ResourceReader.ReadInt32(6540))
-        Me.OffsetTextBox.TabIndex = ResourceReader.ReadInt32(6544)
+        Me.ToAddressTextBox.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6528), ResourceReader.ReadInt32(6532))
+        Me.ToAddressTextBox.Name = StringResourceReader.ReadString(34016)
+        Me.ToAddressTextBox.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6536), ResourceReader.ReadInt32(6540))
+        Me.ToAddressTextBox.TabIndex = ResourceReader.ReadInt32(6544)
         '
-        'SpacingLabel
+        'SubjectLabel
         '
-        Me.SpacingLabel.AutoSize = ResourceReader.ReadInt32(6548) <> 0
-        Me.SpacingLabel.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6552), ResourceReader.ReadInt32(6556))
-        Me.SpacingLabel.Name = StringResourceReader.ReadString(34041)
-        Me.SpacingLabel.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6560), ResourceReader.ReadInt32(6564))
-        Me.SpacingLabel.TabIndex = ResourceReader.ReadInt32(6568)
-        Me.SpacingLabel.Text = StringResourceReader.ReadString(34062)
+        Me.SubjectLabel.AutoSize = ResourceReader.ReadInt32(6548) <> 0
+        Me.SubjectLabel.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6552), ResourceReader.ReadInt32(6556))
+        Me.SubjectLabel.Name = StringResourceReader.ReadString(34041)
+        Me.SubjectLabel.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6560), ResourceReader.ReadInt32(6564))
+        Me.SubjectLabel.TabIndex = ResourceReader.ReadInt32(6568)
+        Me.SubjectLabel.Text = StringResourceReader.ReadString(34062)
         '
-        'SpacingTextBox
+        'SubjectTextBox
         '
-        Me.SpacingTextBox.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6572), ResourceReader.ReadInt32(6576))
-        Me.SpacingTextBox.Name = StringResourceReader.ReadString(34081)
-        Me.SpacingTextBox.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6580), ResourceReader.ReadInt32(6584))
-        Me.SpacingTextBox.TabIndex = ResourceReader.ReadInt32(6588)
+        Me.SubjectTextBox.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6572), ResourceReader.ReadInt32(6576))
+        Me.SubjectTextBox.Name = StringResourceReader.ReadString(34081)
+        Me.SubjectTextBox.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6580), ResourceReader.ReadInt32(6584))
+        Me.SubjectTextBox.TabIndex = ResourceReader.ReadInt32(6588)
         '
-        'ApplyButton
+        'SendTestEmailButton
         '
-        Me.ApplyButton.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6592), ResourceReader.ReadInt32(6596))
-        Me.ApplyButton.Name = StringResourceReader.ReadString(34102)
-        Me.ApplyButton.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6600), ResourceReader.ReadInt32(6604))
-        Me.ApplyButton.TabIndex = ResourceReader.ReadInt32(6608)
-        Me.ApplyButton.Text = StringResourceReader.ReadString(34135)
-        Me.ApplyButton.TextAlign = CType(ResourceReader.ReadInt32(6612), System.Drawing.ContentAlignment)
-        Me.ApplyButton.UseVisualStyleBackColor = ResourceReader.ReadInt32(6616) <> 0
+        Me.SendTestEmailButton.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6592), ResourceReader.ReadInt32(6596))
+        Me.SendTestEmailButton.Name = StringResourceReader.ReadString(34102)
+        Me.SendTestEmailButton.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6600), ResourceReader.ReadInt32(6604))
+        Me.SendTestEmailButton.TabIndex = ResourceReader.ReadInt32(6608)
+        Me.SendTestEmailButton.Text = StringResourceReader.ReadString(34135)
+        Me.SendTestEmailButton.TextAlign = CType(ResourceReader.ReadInt32(6612), System.Drawing.ContentAlignment)
+        Me.SendTestEmailButton.UseVisualStyleBackColor = ResourceReader.ReadInt32(6616) <> 0
         '
-        'IconList
+        'ImageList
         '
-        Me.IconList.ColorDepth = CType(ResourceReader.ReadInt32(6620), System.Windows.Forms.ColorDepth)
-        Me.IconList.ImageSize = New System.Drawing.Size(ResourceReader.ReadInt32(6624), ResourceReader.ReadInt32(6628))
-        Me.IconList.TransparentColor = System.Drawing.Color.Transparent
+        Me.ImageList.ColorDepth = CType(ResourceReader.ReadInt32(6620), System.Windows.Forms.ColorDepth)
+        Me.ImageList.ImageSize = New System.Drawing.Size(ResourceReader.ReadInt32(6624), ResourceReader.ReadInt32(6628))
+        Me.ImageList.TransparentColor = System.Drawing.Color.Transparent
         '
-        'CountLabel
+        'SeparatorLabel
         '
-        Me.CountLabel.BorderStyle = CType(ResourceReader.ReadInt32(6632), System.Windows.Forms.BorderStyle)
-        Me.CountLabel.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6636), ResourceReader.ReadInt32(6640))
-        Me.CountLabel.Name = StringResourceReader.ReadString(34168)
-        Me.CountLabel.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6644), ResourceReader.ReadInt32(6648))
-        Me.CountLabel.TabIndex = ResourceReader.ReadInt32(6652)
+        Me.SeparatorLabel.BorderStyle = CType(ResourceReader.ReadInt32(6632), System.Windows.Forms.BorderStyle)
+        Me.SeparatorLabel.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6636), ResourceReader.ReadInt32(6640))
+        Me.SeparatorLabel.Name = StringResourceReader.ReadString(34168)
+        Me.SeparatorLabel.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6644), ResourceReader.ReadInt32(6648))
+        Me.SeparatorLabel.TabIndex = ResourceReader.ReadInt32(6652)
         '
-        'DefaultsButton
+        'OkButton
         '
-        Me.DefaultsButton.Anchor = CType(ResourceReader.ReadInt32(6656), System.Windows.Forms.AnchorStyles)
-        Me.DefaultsButton.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6660), ResourceReader.ReadInt32(6664))
-        Me.DefaultsButton.Name = StringResourceReader.ReadString(34193)
-        Me.DefaultsButton.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6668), ResourceReader.ReadInt32(6672))
-        Me.DefaultsButton.TabIndex = ResourceReader.ReadInt32(6676)
-        Me.DefaultsButton.Text = StringResourceReader.ReadString(10159)
-        Me.DefaultsButton.UseVisualStyleBackColor = ResourceReader.ReadInt32(6680) <> 0
+        Me.OkButton.Anchor = CType(ResourceReader.ReadInt32(6656), System.Windows.Forms.AnchorStyles)
+        Me.OkButton.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6660), ResourceReader.ReadInt32(6664))
+        Me.OkButton.Name = StringResourceReader.ReadString(34193)
+        Me.OkButton.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6668), ResourceReader.ReadInt32(6672))
+        Me.OkButton.TabIndex = ResourceReader.ReadInt32(6676)
+        Me.OkButton.Text = StringResourceReader.ReadString(10159)
+        Me.OkButton.UseVisualStyleBackColor = ResourceReader.ReadInt32(6680) <> 0
         '
-        'HelpButton
+        'CancelButton
         '
-        Me.HelpButton.Anchor = CType(ResourceReader.ReadInt32(6684), System.Windows.Forms.AnchorStyles)
-        Me.HelpButton.DialogResult = CType(ResourceReader.ReadInt32(6688), System.Windows.Forms.DialogResult)
-        Me.HelpButton.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6692), ResourceReader.ReadInt32(6696))
-        Me.HelpButton.Name = StringResourceReader.ReadString(26935)
-        Me.HelpButton.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6700), ResourceReader.ReadInt32(6704))
-        Me.HelpButton.TabIndex = ResourceReader.ReadInt32(6708)
-        Me.HelpButton.Text = StringResourceReader.ReadString(25072)
-        Me.HelpButton.UseVisualStyleBackColor = ResourceReader.ReadInt32(6712) <> 0
+        Me.CancelButton.Anchor = CType(ResourceReader.ReadInt32(6684), System.Windows.Forms.AnchorStyles)
+        Me.CancelButton.DialogResult = CType(ResourceReader.ReadInt32(6688), System.Windows.Forms.DialogResult)
+        Me.CancelButton.Location = New System.Drawing.Point(ResourceReader.ReadInt32(6692), ResourceReader.ReadInt32(6696))
+        Me.CancelButton.Name = StringResourceReader.ReadString(26935)
+        Me.CancelButton.Size = New System.Drawing.Size(ResourceReader.ReadInt32(6700), ResourceReader.ReadInt32(6704))
+        Me.CancelButton.TabIndex = ResourceReader.ReadInt32(6708)
+        Me.CancelButton.Text = StringResourceReader.ReadString(25072)
+        Me.CancelButton.UseVisualStyleBackColor = ResourceReader.ReadInt32(6712) <> 0
         '
         'OptionsDialog
         '
-        Me.AcceptButton = Me.DefaultsButton
+        Me.AcceptButton = Me.OkButton
         Me.AutoScaleDimensions = New System.Drawing.SizeF(ResourceReader.ReadSingle(6716), ResourceReader.ReadSingle(6720))
         Me.AutoScaleMode = CType(ResourceReader.ReadInt32(6724), System.Windows.Forms.AutoScaleMode)
-        Me.CancelButton = Me.HelpButton
         Me.ClientSize = New System.Drawing.Size(ResourceReader.ReadInt32(6728), ResourceReader.ReadInt32(6732))
-        Me.Controls.Add(Me.CategoryTree)
-        Me.Controls.Add(Me.HintLabel)
-        Me.Controls.Add(Me.OptionsPanel2)
-        Me.Controls.Add(Me.CountLabel)
-        Me.Controls.Add(Me.DefaultsButton)
-        Me.Controls.Add(Me.HelpButton)
+        Me.Controls.Add(Me.OptionsTreeView)
+        Me.Controls.Add(Me.OptionNameLabel)
+        Me.Controls.Add(Me.OptionsPanel)
+        Me.Controls.Add(Me.SeparatorLabel)
+        Me.Controls.Add(Me.OkButton)
+        Me.Controls.Add(Me.CancelButton)
         Me.FormBorderStyle = CType(ResourceReader.ReadInt32(6736), System.Windows.Forms.FormBorderStyle)
         Me.Icon = CType(resources.GetObject(StringResourceReader.ReadString(27038)), System.Drawing.Icon)
         Me.MaximizeBox = ResourceReader.ReadInt32(6740) <> 0
@@ -458,17 +457,17 @@ Partial Public Class OptionsDialog
         Me.ShowInTaskbar = ResourceReader.ReadInt32(6748) <> 0
         Me.StartPosition = CType(ResourceReader.ReadInt32(6752), System.Windows.Forms.FormStartPosition)
         Me.Text = StringResourceReader.ReadString(34231)
-        Me.OptionsPanel2.ResumeLayout(ResourceReader.ReadInt32(6756) <> 0)
-        Me.FormatPanel.ResumeLayout(ResourceReader.ReadInt32(6760) <> 0)
-        Me.FormatPanel.PerformLayout()
-        Me.TagPanel.ResumeLayout(ResourceReader.ReadInt32(6764) <> 0)
-        Me.TagPanel.PerformLayout()
-        Me.LabelPanel.ResumeLayout(ResourceReader.ReadInt32(6768) <> 0)
-        Me.LabelPanel.PerformLayout()
-        Me.ImagePanel.ResumeLayout(ResourceReader.ReadInt32(6772) <> 0)
-        Me.ImagePanel.PerformLayout()
-        Me.ButtonPanel.ResumeLayout(ResourceReader.ReadInt32(6776) <> 0)
-        Me.ButtonPanel.PerformLayout()
+        Me.OptionsPanel.ResumeLayout(ResourceReader.ReadInt32(6756) <> 0)
+        Me.GeneralPanel.ResumeLayout(ResourceReader.ReadInt32(6760) <> 0)
+        Me.GeneralPanel.PerformLayout()
+        Me.SapBelmedexPanel.ResumeLayout(ResourceReader.ReadInt32(6764) <> 0)
+        Me.SapBelmedexPanel.PerformLayout()
+        Me.DatabasePanel.ResumeLayout(ResourceReader.ReadInt32(6768) <> 0)
+        Me.DatabasePanel.PerformLayout()
+        Me.ApplicatorPanel.ResumeLayout(ResourceReader.ReadInt32(6772) <> 0)
+        Me.ApplicatorPanel.PerformLayout()
+        Me.EmailNotificationPanel.ResumeLayout(ResourceReader.ReadInt32(6776) <> 0)
+        Me.EmailNotificationPanel.PerformLayout()
         Me.ResumeLayout(ResourceReader.ReadInt32(6780) <> 0)
 
     End Sub

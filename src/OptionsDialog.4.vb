@@ -9,58 +9,58 @@ Partial Public Class OptionsDialog
 
 #Region "Events"
 
-    Private Sub ApplyFirstNumber(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrefixTextBox.Leave
+    Private Sub ApplyFirstNumber(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LineNumTextBox.Leave
 
         With Me
-            If (.IsIntegerInRange(Trim(PrefixTextBox.Text), C_TAG_MIN_LENGTH, C_TAG_MAX_LENGTH)) Then
+            If (.IsIntegerInRange(Trim(LineNumTextBox.Text), C_TAG_MIN_LENGTH, C_TAG_MAX_LENGTH)) Then
                 ' Rewrites a valid entry in plain form, e.g. " 007" becomes "7".
-                PrefixTextBox.Text = CInt(Trim(PrefixTextBox.Text)).ToString("")
+                LineNumTextBox.Text = CInt(Trim(LineNumTextBox.Text)).ToString("")
             End If
         End With
 
     End Sub
 
-    Private Sub ResetSecondNumber(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ColorTextBox.DoubleClick
+    Private Sub ResetSecondNumber(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SapBelmedexPortTextBox.DoubleClick
 
         With Me
             ' Text outside the single allowed value gets the default start ID, valid text gets the
             ' next one.
-            If Not (.IsIntegerInRange(Trim(ColorTextBox.Text), C_ID_LENGTH, C_ID_LENGTH)) Then
-                ColorTextBox.Text = DefaultStartIdText()
+            If Not (.IsIntegerInRange(Trim(SapBelmedexPortTextBox.Text), C_ID_LENGTH, C_ID_LENGTH)) Then
+                SapBelmedexPortTextBox.Text = DefaultStartIdText()
             Else
-                ColorTextBox.Text = NextStartIdText()
+                SapBelmedexPortTextBox.Text = NextStartIdText()
             End If
         End With
 
     End Sub
 
-    Private Sub ApplySecondNumber(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ColorTextBox.Leave
+    Private Sub ApplySecondNumber(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SapBelmedexPortTextBox.Leave
 
         With Me
-            If (.IsIntegerInRange(Trim(ColorTextBox.Text), C_ID_LENGTH, C_ID_LENGTH)) Then
-                ColorTextBox.Text = CStr(CInt(Trim(ColorTextBox.Text)))
+            If (.IsIntegerInRange(Trim(SapBelmedexPortTextBox.Text), C_ID_LENGTH, C_ID_LENGTH)) Then
+                SapBelmedexPortTextBox.Text = CStr(CInt(Trim(SapBelmedexPortTextBox.Text)))
             End If
         End With
 
     End Sub
 
-    Private Sub UpdateAddButton(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BrowseButton.Click
+    Private Sub UpdateAddButton(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TestConnectionStringButton.Click
 
-        BrowseButton.Enabled = False
+        TestConnectionStringButton.Enabled = False
         TestConnection()
-        BrowseButton.Enabled = True
+        TestConnectionStringButton.Enabled = True
 
     End Sub
 
-    Private Sub UpdateRemoveButton(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ResetButton.Click
+    Private Sub UpdateRemoveButton(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AppTestSerialPortButton.Click
 
-        ResetButton.Enabled = False
+        AppTestSerialPortButton.Enabled = False
         RefreshPrinterStatus()
-        ResetButton.Enabled = True
+        AppTestSerialPortButton.Enabled = True
 
     End Sub
 
-    Private Sub ConfirmOptions(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DefaultsButton.Click
+    Private Sub ConfirmOptions(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OkButton.Click
 
         ' Settings are written only after every check passes; a failed check leaves the dialog
         ' open.
@@ -72,7 +72,7 @@ Partial Public Class OptionsDialog
 
     End Sub
 
-    Private Sub CancelOptions(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HelpButton.Click
+    Private Sub CancelOptions(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CancelButton.Click
 
         Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.Close()
@@ -85,10 +85,10 @@ Partial Public Class OptionsDialog
 
     Private Sub LoadSettings()
         'init values on load event
-        PrefixTextBox.Text = CStr(My.Settings.LineNum)
-        EnableCheckBox.Checked = My.Settings.InvertLabel
-        TagTextBox.Text = Trim(My.Settings.SAPAIIServer)
-        ColorTextBox.Text = CStr(My.Settings.SAPAIIPort)
+        LineNumTextBox.Text = CStr(My.Settings.LineNum)
+        InvertLabelPrintCheckBox.Checked = My.Settings.InvertLabel
+        SapBelmedexServerTextBox.Text = Trim(My.Settings.SAPAIIServer)
+        SapBelmedexPortTextBox.Text = CStr(My.Settings.SAPAIIPort)
 
         ConnectionStringTextBox.Text = Trim(My.Settings.DBConnectionString)
         ' Trimmed value from load time; a changed label file is detected against this, and
@@ -97,11 +97,11 @@ Partial Public Class OptionsDialog
 
         ' Non-string items are skipped; the first matching printer is selected, and with no match
         ' the selection is left unchanged.
-        For Each item As Object In ChoiceComboBox.Items
+        For Each item As Object In AppSerialPortsComboBox.Items
             Dim printerName As String = TryCast(item, String)
             If (printerName IsNot Nothing) Then
                 If (printerName = My.Settings.AppSerialPortName) Then
-                    ChoiceComboBox.SelectedItem = item
+                    AppSerialPortsComboBox.SelectedItem = item
                     Exit Sub
                 End If
             End If
@@ -112,18 +112,18 @@ Partial Public Class OptionsDialog
     Private Function ValidateInputs() As Boolean
         ' verify input
         With Me
-            If Not (.IsIntegerInRange(Trim(PrefixTextBox.Text), C_TAG_MIN_LENGTH, C_TAG_MAX_LENGTH)) Then
+            If Not (.IsIntegerInRange(Trim(LineNumTextBox.Text), C_TAG_MIN_LENGTH, C_TAG_MAX_LENGTH)) Then
                 Dim reply As MsgBoxResult = MsgBox(My.Resources.Options_ErrPar_MsgBox_Length, MsgBoxStyle.Exclamation)
-                CategoryTree.SelectedNode = CategoryTree.Nodes("TreeView_Options_Tab_General")
-                PrefixTextBox.Select()
+                OptionsTreeView.SelectedNode = OptionsTreeView.Nodes("TreeView_Options_Tab_General")
+                LineNumTextBox.Select()
                 Return (False)
             End If
         End With
         With Me
-            If Not (.IsIntegerInRange(Trim(ColorTextBox.Text), C_ID_LENGTH, C_ID_LENGTH)) Then
+            If Not (.IsIntegerInRange(Trim(SapBelmedexPortTextBox.Text), C_ID_LENGTH, C_ID_LENGTH)) Then
                 Dim reply As MsgBoxResult = MsgBox(My.Resources.Options_ErrPar_MsgBox_StartID, MsgBoxStyle.Exclamation)
-                CategoryTree.SelectedNode = CategoryTree.Nodes("TreeView_Options_Tab_General")
-                ColorTextBox.Select()
+                OptionsTreeView.SelectedNode = OptionsTreeView.Nodes("TreeView_Options_Tab_General")
+                SapBelmedexPortTextBox.Select()
                 Return (False)
             End If
         End With
@@ -133,7 +133,7 @@ Partial Public Class OptionsDialog
             ' Any answer other than No keeps the dialog open on the label file field, so only No
             ' lets the changed file be saved.
             If (CInt(MsgBox(My.Resources.Options_ErrPar_MsgBox_PrefixCount, MsgBoxStyle.YesNo, My.Resources.Options_ErrPar_MsgBox_PrefixCount_Title)) <> MsgBoxResult.No) Then
-                CategoryTree.SelectedNode = CategoryTree.Nodes("TreeView_Options_Tab_General")
+                OptionsTreeView.SelectedNode = OptionsTreeView.Nodes("TreeView_Options_Tab_General")
                 ConnectionStringTextBox.Select()
                 Return (False)
             End If
@@ -145,16 +145,16 @@ Partial Public Class OptionsDialog
 
     Private Sub SaveSettings()
 
-        My.Settings.LineNum = CInt(Trim(PrefixTextBox.Text))
-        My.Settings.InvertLabel = EnableCheckBox.Checked
+        My.Settings.LineNum = CInt(Trim(LineNumTextBox.Text))
+        My.Settings.InvertLabel = InvertLabelPrintCheckBox.Checked
 
-        My.Settings.SAPAIIServer = TagTextBox.Text
-        My.Settings.SAPAIIPort = CInt(ColorTextBox.Text)
+        My.Settings.SAPAIIServer = SapBelmedexServerTextBox.Text
+        My.Settings.SAPAIIPort = CInt(SapBelmedexPortTextBox.Text)
 
         My.Settings.DBConnectionString = Trim(ConnectionStringTextBox.Text)
         ' With no printer selected the stored default printer is cleared.
-        If (ChoiceComboBox.SelectedItem IsNot Nothing) Then
-            My.Settings.AppSerialPortName = CStr(ChoiceComboBox.SelectedItem)
+        If (AppSerialPortsComboBox.SelectedItem IsNot Nothing) Then
+            My.Settings.AppSerialPortName = CStr(AppSerialPortsComboBox.SelectedItem)
         Else
             My.Settings.AppSerialPortName = Nothing
         End If
@@ -170,7 +170,7 @@ Partial Public Class OptionsDialog
         ' panel name.
         Dim panelName As String = My.Resources.Options_Category & Mid(node.Name, 9)
 
-        Dim panel As Panel = TryCast(Me.FindControlByName(OptionsPanel2, panelName), Panel)
+        Dim panel As Panel = TryCast(Me.FindControlByName(OptionsPanel, panelName), Panel)
         If (panel IsNot Nothing) Then
             ' Re-selecting the node of the visible panel changes nothing; otherwise the old panel
             ' is hidden before the new one is shown, so only one panel is visible.
@@ -181,7 +181,7 @@ Partial Public Class OptionsDialog
                 panel.Show()
                 _currentPanel = panel
 
-                HintLabel.Text = node.Text & ""
+                OptionNameLabel.Text = node.Text & ""
             End If
         End If
 

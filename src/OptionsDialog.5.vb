@@ -50,38 +50,38 @@ Partial Public Class OptionsDialog
     Private Sub RefreshPrinterStatus()
 
         ' Reset first so no earlier template's result stays on screen.
-        SizeLabel.Text = ""
-        SizeLabel.ForeColor = SystemColors.ControlText
-        DetailLabel.Text = ""
+        AppSerialTestResultLabel.Text = ""
+        AppSerialTestResultLabel.ForeColor = SystemColors.ControlText
+        AppSerialTestResultDataLabel.Text = ""
 
         ' With nothing selected the labels stay blank but are still shown below.
-        If Not ChoiceComboBox.SelectedItem Is Nothing Then
+        If Not AppSerialPortsComboBox.SelectedItem Is Nothing Then
 
             Try
-                Dim SQLPattern As String = Trim(CStr(ChoiceComboBox.SelectedItem))
+                Dim SQLPattern As String = Trim(CStr(AppSerialPortsComboBox.SelectedItem))
                 Dim labelTemplateName As String = Nothing
                 Dim labelSchemaVersion As String = Nothing
 
                 If _printerControl.TestCommPort(SQLPattern, labelTemplateName, labelSchemaVersion) Then
-                    SizeLabel.Text = "Label Template ''{0}'' for host ''{1}''"
-                    SizeLabel.ForeColor = SystemColors.ControlText
-                    DetailLabel.Text = labelTemplateName & "uLabel v{0}" & labelSchemaVersion
+                    AppSerialTestResultLabel.Text = "Label Template ''{0}'' for host ''{1}''"
+                    AppSerialTestResultLabel.ForeColor = SystemColors.ControlText
+                    AppSerialTestResultDataLabel.Text = labelTemplateName & "uLabel v{0}" & labelSchemaVersion
                 Else
-                    SizeLabel.Text = "Label Template not found"
-                    SizeLabel.ForeColor = Color.Red
-                    DetailLabel.Text = ""
+                    AppSerialTestResultLabel.Text = "Label Template not found"
+                    AppSerialTestResultLabel.ForeColor = Color.Red
+                    AppSerialTestResultDataLabel.Text = ""
                 End If
 
             Catch ex1 As System.Exception
-                SizeLabel.Text = "Connect"
-                SizeLabel.ForeColor = Color.Red
-                DetailLabel.Text = ex1.Message
+                AppSerialTestResultLabel.Text = "Connect"
+                AppSerialTestResultLabel.ForeColor = Color.Red
+                AppSerialTestResultDataLabel.Text = ex1.Message
             End Try
 
         End If
 
-        SizeLabel.Visible = True
-        DetailLabel.Visible = True
+        AppSerialTestResultLabel.Visible = True
+        AppSerialTestResultDataLabel.Visible = True
 
     End Sub
 

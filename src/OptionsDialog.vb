@@ -16,7 +16,7 @@ Partial Public Class OptionsDialog
     Friend WithEvents InvertLabelPrintCheckBox As System.Windows.Forms.CheckBox
     Friend WithEvents DatabasePanel As System.Windows.Forms.Panel
     Friend WithEvents ConnectionStringLabel As System.Windows.Forms.Label
-    Friend WithEvents ConnectionStringTextBox2 As System.Windows.Forms.TextBox
+    Friend WithEvents ConnectionStringTextBox As System.Windows.Forms.TextBox
     Friend WithEvents TestConnectionStringButton As System.Windows.Forms.Button
     Friend WithEvents DbNoteLabel As System.Windows.Forms.Label
     Friend WithEvents DbNoteTextLabel As System.Windows.Forms.Label
@@ -39,7 +39,7 @@ Partial Public Class OptionsDialog
     Friend WithEvents SendTestEmailButton As System.Windows.Forms.Button
     Friend WithEvents SeparatorLabel As System.Windows.Forms.Label
     Friend WithEvents OkButton As System.Windows.Forms.Button
-    Friend WithEvents CancelButton As System.Windows.Forms.Button
+    Friend Shadows WithEvents CancelButton As System.Windows.Forms.Button
     Friend WithEvents ImageList As System.Windows.Forms.ImageList
     Friend WithEvents SapBelmedexPanel As System.Windows.Forms.Panel
     Friend WithEvents SapBelmedexServerLabel As System.Windows.Forms.Label

@@ -97,7 +97,7 @@ Partial Public Class MainForm
         '
         'pnlHeader
         '
-        Me.pnlHeader.BackColor = InstanceHolder118.Create()
+        Me.pnlHeader.BackColor = System.Drawing.Color.SteelBlue
         Me.pnlHeader.Controls.Add(Me.lblHeader)
         Me.pnlHeader.Dock = CType(ResourceReader.ReadInt32(2980), System.Windows.Forms.DockStyle)
         Me.pnlHeader.Location = New System.Drawing.Point(ResourceReader.ReadInt32(2984), ResourceReader.ReadInt32(2988))
@@ -183,7 +183,7 @@ Partial Public Class MainForm
         '
         'lblSAPTx
         '
-        Me.lblSAPTx.BackColor = Holder129.Create()
+        Me.lblSAPTx.BackColor = System.Drawing.Color.White
         Me.lblSAPTx.BorderStyle = CType(ResourceReader.ReadInt32(3188), System.Windows.Forms.BorderStyle)
         Me.lblSAPTx.Location = New System.Drawing.Point(ResourceReader.ReadInt32(3192), ResourceReader.ReadInt32(3196))
         Me.lblSAPTx.Name = StringResourceReader.ReadString(24301)
@@ -194,7 +194,7 @@ Partial Public Class MainForm
         '
         'lblSAPRx
         '
-        Me.lblSAPRx.BackColor = Holder129.Create()
+        Me.lblSAPRx.BackColor = System.Drawing.Color.White
         Me.lblSAPRx.BorderStyle = CType(ResourceReader.ReadInt32(3216), System.Windows.Forms.BorderStyle)
         Me.lblSAPRx.Location = New System.Drawing.Point(ResourceReader.ReadInt32(3220), ResourceReader.ReadInt32(3224))
         Me.lblSAPRx.Name = StringResourceReader.ReadString(24337)
@@ -330,7 +330,7 @@ Partial Public Class MainForm
         '
         Me.lblSAPIsOffLine.AutoSize = ResourceReader.ReadInt32(3588) <> 0
         Me.lblSAPIsOffLine.Font = New System.Drawing.Font(StringResourceReader.ReadString(10375), ResourceReader.ReadSingle(3592), CType(ResourceReader.ReadInt32(3596), System.Drawing.FontStyle), CType(ResourceReader.ReadInt32(3600), System.Drawing.GraphicsUnit), CByte(ResourceReader.ReadInt32(3604)))
-        Me.lblSAPIsOffLine.ForeColor = SingletonHolder108.Create()
+        Me.lblSAPIsOffLine.ForeColor = System.Drawing.Color.Red
         Me.lblSAPIsOffLine.Location = New System.Drawing.Point(ResourceReader.ReadInt32(3608), ResourceReader.ReadInt32(3612))
         Me.lblSAPIsOffLine.Name = StringResourceReader.ReadString(25114)
         Me.lblSAPIsOffLine.Size = New System.Drawing.Size(ResourceReader.ReadInt32(3616), ResourceReader.ReadInt32(3620))
@@ -397,7 +397,7 @@ Partial Public Class MainForm
         Me.lblDBError.BackColor = System.Drawing.Color.FromArgb(ResourceReader.ReadInt32(3804), ResourceReader.ReadInt32(3808), ResourceReader.ReadInt32(3812))
         Me.lblDBError.BorderStyle = CType(ResourceReader.ReadInt32(3816), System.Windows.Forms.BorderStyle)
         Me.lblDBError.Font = New System.Drawing.Font(StringResourceReader.ReadString(10375), ResourceReader.ReadSingle(3820), CType(ResourceReader.ReadInt32(3824), System.Drawing.FontStyle), CType(ResourceReader.ReadInt32(3828), System.Drawing.GraphicsUnit), CByte(ResourceReader.ReadInt32(3832)))
-        Me.lblDBError.ForeColor = SingletonHolder108.Create()
+        Me.lblDBError.ForeColor = System.Drawing.Color.Red
         Me.lblDBError.Location = New System.Drawing.Point(ResourceReader.ReadInt32(3836), ResourceReader.ReadInt32(3840))
         Me.lblDBError.Name = StringResourceReader.ReadString(25505)
         Me.lblDBError.Size = New System.Drawing.Size(ResourceReader.ReadInt32(3844), ResourceReader.ReadInt32(3848))
@@ -413,7 +413,7 @@ Partial Public Class MainForm
         columnHeaders(ResourceReader.ReadInt32(3872)) = Me.colDescription
         Me.lsvProducts.Columns.AddRange(columnHeaders)
         Me.lsvProducts.Font = New System.Drawing.Font(StringResourceReader.ReadString(10375), ResourceReader.ReadSingle(3876), CType(ResourceReader.ReadInt32(3880), System.Drawing.FontStyle), CType(ResourceReader.ReadInt32(3884), System.Drawing.GraphicsUnit), CByte(ResourceReader.ReadInt32(3888)))
-        Holder023.Invoke(Me.lsvProducts, ResourceReader.ReadInt32(3892) <> 0)
+        Me.lsvProducts.FullRowSelect = ResourceReader.ReadInt32(3892) <> 0
         Me.lsvProducts.Location = New System.Drawing.Point(ResourceReader.ReadInt32(3896), ResourceReader.ReadInt32(3900))
         Me.lsvProducts.MultiSelect = ResourceReader.ReadInt32(3904) <> 0
         Me.lsvProducts.Name = StringResourceReader.ReadString(25651)
@@ -506,7 +506,7 @@ Partial Public Class MainForm
         '
         Me.lblPrintedPalletQtyChanged.AutoSize = ResourceReader.ReadInt32(4128) <> 0
         Me.lblPrintedPalletQtyChanged.Font = New System.Drawing.Font(StringResourceReader.ReadString(10375), ResourceReader.ReadSingle(4132), CType(ResourceReader.ReadInt32(4136), System.Drawing.FontStyle), CType(ResourceReader.ReadInt32(4140), System.Drawing.GraphicsUnit), CByte(ResourceReader.ReadInt32(4144)))
-        Me.lblPrintedPalletQtyChanged.ForeColor = SingletonHolder108.Create()
+        Me.lblPrintedPalletQtyChanged.ForeColor = System.Drawing.Color.Red
         Me.lblPrintedPalletQtyChanged.Location = New System.Drawing.Point(ResourceReader.ReadInt32(4148), ResourceReader.ReadInt32(4152))
         Me.lblPrintedPalletQtyChanged.Name = StringResourceReader.ReadString(26075)
         Me.lblPrintedPalletQtyChanged.Size = New System.Drawing.Size(ResourceReader.ReadInt32(4156), ResourceReader.ReadInt32(4160))
@@ -525,7 +525,7 @@ Partial Public Class MainForm
         '
         'txtProductionLineNum
         '
-        Holder030.Invoke(Me.txtProductionLineNum, ResourceReader.ReadInt32(4196) <> 0)
+        Me.txtProductionLineNum.Enabled = ResourceReader.ReadInt32(4196) <> 0
         Me.txtProductionLineNum.Location = New System.Drawing.Point(ResourceReader.ReadInt32(4200), ResourceReader.ReadInt32(4204))
         Me.txtProductionLineNum.MaxLength = ResourceReader.ReadInt32(4208)
         Me.txtProductionLineNum.Name = StringResourceReader.ReadString(26221)
@@ -536,7 +536,7 @@ Partial Public Class MainForm
         '
         Me.lblProductionLineNumChanged.AutoSize = ResourceReader.ReadInt32(4224) <> 0
         Me.lblProductionLineNumChanged.Font = New System.Drawing.Font(StringResourceReader.ReadString(10375), ResourceReader.ReadSingle(4228), CType(ResourceReader.ReadInt32(4232), System.Drawing.FontStyle), CType(ResourceReader.ReadInt32(4236), System.Drawing.GraphicsUnit), CByte(ResourceReader.ReadInt32(4240)))
-        Me.lblProductionLineNumChanged.ForeColor = SingletonHolder108.Create()
+        Me.lblProductionLineNumChanged.ForeColor = System.Drawing.Color.Red
         Me.lblProductionLineNumChanged.Location = New System.Drawing.Point(ResourceReader.ReadInt32(4244), ResourceReader.ReadInt32(4248))
         Me.lblProductionLineNumChanged.Name = StringResourceReader.ReadString(26262)
         Me.lblProductionLineNumChanged.Size = New System.Drawing.Size(ResourceReader.ReadInt32(4252), ResourceReader.ReadInt32(4256))
@@ -690,8 +690,8 @@ Partial Public Class MainForm
         Me.ClientSize = New System.Drawing.Size(ResourceReader.ReadInt32(4644), ResourceReader.ReadInt32(4648))
         Me.Controls.Add(Me.tlpWizard)
         Me.Icon = CType(resources.GetObject(StringResourceReader.ReadString(27038)), System.Drawing.Icon)
-        SingletonHolder128.Invoke(Me, ResourceReader.ReadInt32(4652) <> 0)
-        InstanceHolder014.Invoke(Me, ResourceReader.ReadInt32(4656) <> 0)
+        Me.MaximizeBox = ResourceReader.ReadInt32(4652) <> 0
+        Me.MinimizeBox = ResourceReader.ReadInt32(4656) <> 0
         Me.Name = StringResourceReader.ReadString(27059)
         Me.Text = StringResourceReader.ReadString(24069)
         Me.tlpWizard.ResumeLayout(ResourceReader.ReadInt32(4660) <> 0)

@@ -15,27 +15,27 @@ Private Sub HandleFormLoad2(sender As Object, e As EventArgs)
     If _selectedMode = ResourceReader.ReadInt32(4964) Then
         If _selectedCertificate IsNot Nothing Then
             ' The certificate record is written only when the first call returns False.
-            If Not InstanceHolder091.Invoke(_dbManager, InstanceHolder121.Invoke(_productionStatus), IntToStringProxy.InvokeStatic(StatusValueProxy.Invoke(_productionStatus)), _selectedProduct.ProductId) Then
-                CertificateRecordProxy.Invoke(_dbManager, InstanceHolder121.Invoke(_productionStatus), IntToStringProxy.InvokeStatic(StatusValueProxy.Invoke(_productionStatus)), _selectedProduct.ProductId, _selectedCertificate)
+            If Not _dbManager.CertHistoryExists(_productionStatus.RunDate, _productionStatus.LineNum.ToString(), _selectedProduct.ProductId) Then
+                _dbManager.InsertCertHistory(_productionStatus.RunDate, _productionStatus.LineNum.ToString(), _selectedProduct.ProductId, _selectedCertificate)
             End If
         End If
-        Holder030.Invoke(btnStart, ResourceReader.ReadInt32(4968) <> 0)
-        Holder030.Invoke(btnPause, ResourceReader.ReadInt32(4972) <> 0)
-        Holder030.Invoke(btnCancelPrinting, ResourceReader.ReadInt32(4976) <> 0)
-        Holder030.Invoke(btnOptions, ResourceReader.ReadInt32(4980) <> 0)
-        Holder030.Invoke(btnBack, ResourceReader.ReadInt32(4984) <> 0)
-        Holder030.Invoke(btnNext, ResourceReader.ReadInt32(4988) <> 0)
-        Holder030.Invoke(btnCancel, ResourceReader.ReadInt32(4992) <> 0)
+        btnStart.Enabled = ResourceReader.ReadInt32(4968) <> 0
+        btnPause.Enabled = ResourceReader.ReadInt32(4972) <> 0
+        btnCancelPrinting.Enabled = ResourceReader.ReadInt32(4976) <> 0
+        btnOptions.Enabled = ResourceReader.ReadInt32(4980) <> 0
+        btnBack.Enabled = ResourceReader.ReadInt32(4984) <> 0
+        btnNext.Enabled = ResourceReader.ReadInt32(4988) <> 0
+        btnCancel.Enabled = ResourceReader.ReadInt32(4992) <> 0
         ' Both counters are reset before the worker starts, because the print loops begin from
         ' them.
         PrintedCount = ResourceReader.ReadInt32(4996)
         PendingCount = ResourceReader.ReadInt32(5000)
-        WorkerProgressProxy.Invoke(bgwPrintLabels, ResourceReader.ReadInt32(5004) <> 0)
-        Holder053.Invoke(bgwPrintLabels, ResourceReader.ReadInt32(5008) <> 0)
+        bgwPrintLabels.WorkerReportsProgress = ResourceReader.ReadInt32(5004) <> 0
+        bgwPrintLabels.WorkerSupportsCancellation = ResourceReader.ReadInt32(5008) <> 0
         _selectedMode = CType(ResourceReader.ReadInt32(5012), ControlState)
-        _lastCheckedAt = CurrentTimeProxy.InvokeStatic()
+        _lastCheckedAt = DateTime.Now
         ' The worker starts last, after the buttons and worker flags are set.
-        InstanceHolder021.Invoke(bgwPrintLabels)
+        bgwPrintLabels.RunWorkerAsync()
     End If
 End Sub
 
@@ -46,12 +46,12 @@ Private Sub HandleStateAdvance(sender As Object, e As EventArgs)
     Select Case _selectedMode - ResourceReader.ReadInt32(5016)
         Case 0
             _selectedMode = CType(ResourceReader.ReadInt32(5020), ControlState)
-            WorkerCancelProxy.Invoke(bgwPrintLabels)
-            SingletonHolder085.Invoke(btnPause, StringResourceReader.ReadString(27693))
+            bgwPrintLabels.CancelAsync()
+            btnPause.Text = StringResourceReader.ReadString(27693)
         Case 1
             _selectedMode = CType(ResourceReader.ReadInt32(5024), ControlState)
-            InstanceHolder021.Invoke(bgwPrintLabels)
-            SingletonHolder085.Invoke(btnPause, StringResourceReader.ReadString(25024))
+            bgwPrintLabels.RunWorkerAsync()
+            btnPause.Text = StringResourceReader.ReadString(25024)
     End Select
 End Sub
 
@@ -59,7 +59,7 @@ Private Sub HandleStepTransition(sender As Object, e As EventArgs)
     Select Case _selectedMode - ResourceReader.ReadInt32(5028)
         Case 0
             _selectedMode = CType(ResourceReader.ReadInt32(5032), ControlState)
-            WorkerCancelProxy.Invoke(bgwPrintLabels)
+            bgwPrintLabels.CancelAsync()
         ' This case has no body, so this mode also goes on to the save and prompt below. Every
         ' other mode leaves at once.
         Case 1
@@ -68,10 +68,10 @@ Private Sub HandleStepTransition(sender As Object, e As EventArgs)
     End Select
     WriteLabelData()
     ' The prompt can appear while a cancelled worker is still finishing its current label.
-    If MessageBoxProxy.InvokeStatic(StringResourceReader.ReadString(27708), StringResourceReader.ReadString(27811), CType(ResourceReader.ReadInt32(5036), MessageBoxButtons), CType(ResourceReader.ReadInt32(5040), MessageBoxIcon), CType(ResourceReader.ReadInt32(5044), MessageBoxDefaultButton)) = ResourceReader.ReadInt32(5048) Then
+    If MessageBox.Show(StringResourceReader.ReadString(27708), StringResourceReader.ReadString(27811), CType(ResourceReader.ReadInt32(5036), MessageBoxButtons), CType(ResourceReader.ReadInt32(5040), MessageBoxIcon), CType(ResourceReader.ReadInt32(5044), MessageBoxDefaultButton)) = ResourceReader.ReadInt32(5048) Then
         _selectedMode = CType(ResourceReader.ReadInt32(5056), ControlState)
-        Holder030.Invoke(btnPause, ResourceReader.ReadInt32(5060) <> 0)
-        Holder030.Invoke(btnCancelPrinting, ResourceReader.ReadInt32(5064) <> 0)
+        btnPause.Enabled = ResourceReader.ReadInt32(5060) <> 0
+        btnCancelPrinting.Enabled = ResourceReader.ReadInt32(5064) <> 0
         SetControlStates()
     ElseIf _selectedMode = ResourceReader.ReadInt32(5068) Then
         ' A worker cancelled above must finish its label before it can be started again.
@@ -79,7 +79,7 @@ Private Sub HandleStepTransition(sender As Object, e As EventArgs)
             Application.DoEvents()
         Loop
         _selectedMode = CType(ResourceReader.ReadInt32(5072), ControlState)
-        InstanceHolder021.Invoke(bgwPrintLabels)
+        bgwPrintLabels.RunWorkerAsync()
     End If
 End Sub
 
@@ -91,11 +91,11 @@ End Sub
 ''' <param name="e"></param>
 ''' <remarks></remarks>
 Private Sub PrintLabelsWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
-    Holder055.Invoke(_printerControl, GetLabelTemplateName())
+    _printerControl.SendLabelFormat(GetLabelTemplateName())
     Dim job As LabelJob
     ' The serial text is built once per run, so every lot record in this run gets the same value.
-    Dim serialText As String = MessageFormatter2.InvokeStatic(GetSerialNumber(), StringResourceReader.ReadString(2575))
-    Dim queueLimit As Integer = IntegerParseProxy.Invoke(SingletonHolder072.InvokeStatic())
+    Dim serialText As String = GetSerialNumber() & StringResourceReader.ReadString(2575)
+    Dim queueLimit As Integer = My.Settings.PrintBufferMax
     ' One template replaces the printer-derived queue limit with a fixed one.
     If _activeTemplate = ResourceReader.ReadInt32(5076) Then
         queueLimit = ResourceReader.ReadInt32(5080)
@@ -109,26 +109,26 @@ Private Sub PrintLabelsWork(sender As Object, e As System.ComponentModel.DoWorkE
     For printed As Integer = PrintedCount + ResourceReader.ReadInt32(5084) To _firstStart Step ResourceReader.ReadInt32(5104)
         ' This wait holds back sending while the printer queue is at queueLimit, and it is
         ' entered on a stop request too, which is checked here before every label.
-        Do While QueueCountProxy.Invoke(_printerControl) >= queueLimit OrElse CancellationProxy.Invoke(bgwPrintLabels)
-            If CancellationProxy.Invoke(bgwPrintLabels) Then
-                Holder062.Invoke(e, ResourceReader.ReadInt32(5088) <> 0)
+        Do While _printerControl.QueueCount >= queueLimit OrElse bgwPrintLabels.CancellationPending
+            If bgwPrintLabels.CancellationPending Then
+                e.Cancel = ResourceReader.ReadInt32(5088) <> 0
                 Return
             End If
-            Holder131.InvokeStatic(ResourceReader.ReadInt32(5092))
+            Threading.Thread.Sleep(ResourceReader.ReadInt32(5092))
         Loop
 
         If job.CertInfo IsNot Nothing Then
-            labelText = SingletonHolder074.InvokeStatic(job.Product, job.IssueDate, job.Tag, job.CertInfo)
+            labelText = LabelCreator.BuildCertOfCompLabel(job.Product, job.IssueDate, job.Tag, job.CertInfo)
         Else
-            labelText = LabelFormatProxy.InvokeStatic(job.Product, job.FormattedSerial, job.Tag)
+            labelText = LabelCreator.BuildProductLabelFormat(job.Product, job.FormattedSerial, job.Tag)
         End If
-        Holder055.Invoke(_printerControl, labelText)
-        StatusUpdateProxy.Invoke(_dbManager, job.Tag, _currentStatusText, _lastErrorText, Nothing)
+        _printerControl.SendLabelFormat(labelText)
+        _dbManager.LogTagActivity(job.Tag, _currentStatusText, _lastErrorText, Nothing)
         If _activeTemplate = ResourceReader.ReadInt32(5096) Then
-            job.ExpiryDate = CurrentTimeProxy.InvokeStatic()
-            job.LotNumber = SingletonHolder052.InvokeStatic(job.ExpiryDate, StringResourceReader.ReadString(1573))
-            LotRecordProxy.Invoke(_dbManager, job.Tag, serialText)
-            StatusUpdateProxy.Invoke(_dbManager, job.Tag, "", serialText, job.LotNumber)
+            job.ExpiryDate = DateTime.Now
+            job.LotNumber = job.ExpiryDate.ToString(StringResourceReader.ReadString(1573))
+            _dbManager.UpdateTagStatus(job.Tag, serialText)
+            _dbManager.LogTagActivity(job.Tag, "", serialText, job.LotNumber)
             SAPAIIControl.GetInstance().SendTagToSAP("", serialText, job.LotNumber, job.Tag.ToString())
         End If
         ' The offset moves on only after the status update, so the tag stored in the database is
@@ -137,26 +137,26 @@ Private Sub PrintLabelsWork(sender As Object, e As System.ComponentModel.DoWorkE
         ' PrintedCount changes only after the label is sent and its status stored, so on
         ' cancellation it counts only labels that reached the printer.
         PrintedCount = printed
-        ProgressReportProxy.Invoke(bgwPrintLabels, ResourceReader.ReadInt32(5100))
+        bgwPrintLabels.ReportProgress(ResourceReader.ReadInt32(5100))
     Next
 
     job = _nextJob
     ' The second batch starts only after the first loop has finished, and it resumes from
     ' PendingCount in the same way.
     For pending As Integer = PendingCount + ResourceReader.ReadInt32(5108) To _columnLimit Step ResourceReader.ReadInt32(5120)
-        Do While QueueCountProxy.Invoke(_printerControl) >= queueLimit OrElse CancellationProxy.Invoke(bgwPrintLabels)
-            If CancellationProxy.Invoke(bgwPrintLabels) Then
-                Holder062.Invoke(e, ResourceReader.ReadInt32(5112) <> 0)
+        Do While _printerControl.QueueCount >= queueLimit OrElse bgwPrintLabels.CancellationPending
+            If bgwPrintLabels.CancellationPending Then
+                e.Cancel = ResourceReader.ReadInt32(5112) <> 0
                 Return
             End If
         Loop
 
-        labelText2 = SingletonHolder141.InvokeStatic(job.Product, job.Tag, _copyCount)
-        Holder055.Invoke(_printerControl, labelText2)
-        StatusUpdateProxy.Invoke(_dbManager, job.Tag, _currentStatusText, _lastErrorText, Nothing)
+        labelText2 = LabelCreator.BuildPalletLabelFormat(job.Product, job.Tag, _copyCount)
+        _printerControl.SendLabelFormat(labelText2)
+        _dbManager.LogTagActivity(job.Tag, _currentStatusText, _lastErrorText, Nothing)
         job.AdvanceOffset()
         PendingCount = pending
-        ProgressReportProxy.Invoke(bgwPrintLabels, ResourceReader.ReadInt32(5116))
+        bgwPrintLabels.ReportProgress(ResourceReader.ReadInt32(5116))
     Next
 End Sub
 
@@ -174,14 +174,14 @@ End Sub
 Private Sub FinishPrintWork(sender As Object, e As RunWorkerCompletedEventArgs)
     ' When the completion check on e fails, the mode moves on. Otherwise the mode set by the
     ' handler that stopped the worker is kept.
-    If Not Holder058.Invoke(e) Then
+    If Not e.Cancelled Then
         _selectedMode = CType(ResourceReader.ReadInt32(5124), ControlState)
     End If
     WriteLabelData()
     If _selectedMode = ResourceReader.ReadInt32(5128) Then
-        Holder030.Invoke(btnStart, ResourceReader.ReadInt32(5132) <> 0)
-        Holder030.Invoke(btnPause, ResourceReader.ReadInt32(5136) <> 0)
-        Holder030.Invoke(btnCancelPrinting, ResourceReader.ReadInt32(5140) <> 0)
+        btnStart.Enabled = ResourceReader.ReadInt32(5132) <> 0
+        btnPause.Enabled = ResourceReader.ReadInt32(5136) <> 0
+        btnCancelPrinting.Enabled = ResourceReader.ReadInt32(5140) <> 0
     End If
     SetControlStates()
 End Sub
@@ -193,13 +193,13 @@ End Sub
 Private Sub ResetForm()
 
     ' Reset the GUI
-    InstanceHolder006.Invoke(radPrintLabelOnly, ResourceReader.ReadInt32(5144) <> 0)
-    InstanceHolder006.Invoke(radPrintLabelAndUpdateSAP, ResourceReader.ReadInt32(5148) <> 0)
+    radPrintLabelOnly.Checked = ResourceReader.ReadInt32(5144) <> 0
+    radPrintLabelAndUpdateSAP.Checked = ResourceReader.ReadInt32(5148) <> 0
     _activeTemplate = CType(ResourceReader.ReadInt32(5152), DisplayMode)
-    Holder095.Invoke(pnlSelectMode, ResourceReader.ReadInt32(5156) <> 0)
-    Holder095.Invoke(pnlSelectProduct, ResourceReader.ReadInt32(5160) <> 0)
-    Holder095.Invoke(pnlEnterQuantities, ResourceReader.ReadInt32(5164) <> 0)
-    Holder095.Invoke(pnlPrintLabels, ResourceReader.ReadInt32(5168) <> 0)
+    pnlSelectMode.Visible = ResourceReader.ReadInt32(5156) <> 0
+    pnlSelectProduct.Visible = ResourceReader.ReadInt32(5160) <> 0
+    pnlEnterQuantities.Visible = ResourceReader.ReadInt32(5164) <> 0
+    pnlPrintLabels.Visible = ResourceReader.ReadInt32(5168) <> 0
     _panelState = CType(ResourceReader.ReadInt32(5172), DisplayMode2)
     ' SetControlStates runs while _panelState holds this temporary value, and the state is changed
     ' again straight after.
@@ -222,8 +222,8 @@ Private Sub ResetForm()
     _errorCount = ResourceReader.ReadInt32(5204)
 
     ' The product list is enabled and filled only when the check on the database manager passes.
-    If Holder117.Invoke(_dbManager) Then
-        Holder030.Invoke(lsvProducts, ResourceReader.ReadInt32(5208) <> 0)
+    If _dbManager.IsOpen Then
+        lsvProducts.Enabled = ResourceReader.ReadInt32(5208) <> 0
         PopulateProductList()
     End If
     SetControlStates()

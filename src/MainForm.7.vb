@@ -1,3 +1,4 @@
+Imports System.Text.RegularExpressions
 Imports App.Holders
 
 Partial Public Class MainForm
@@ -14,20 +15,20 @@ Partial Public Class MainForm
         Select Case _selectedMode
             Case ControlState.First, ControlState.Second
                 If count = ResourceReader.ReadInt32(5392) Then
-                    SingletonHolder056.Invoke(lblPrintingProductLabels, MessageFormatter2.Execute(NumberFormatter.Execute(_firstStart), StringResourceReader.ReadString(27932)))
+                    lblPrintingProductLabels.Text = _firstStart.ToString() & StringResourceReader.ReadString(27932)
                 ElseIf count < _firstStart Then
-                    SingletonHolder056.Invoke(lblPrintingProductLabels, MessageFormatter4.Execute(StringResourceReader.ReadString(28139), NumberFormatter.Execute(count), StringResourceReader.ReadString(28186), NumberFormatter.Execute(_firstStart)))
+                    lblPrintingProductLabels.Text = StringResourceReader.ReadString(28139) & count.ToString() & StringResourceReader.ReadString(28186) & _firstStart.ToString()
                 Else
-                    SingletonHolder056.Invoke(lblPrintingProductLabels, MessageFormatter2.Execute(NumberFormatter.Execute(_firstStart), StringResourceReader.ReadString(28195)))
+                    lblPrintingProductLabels.Text = _firstStart.ToString() & StringResourceReader.ReadString(28195)
                 End If
             Case ControlState.Third, ControlState.Fourth, ControlState.Fifth, ControlState.Sixth
                 If count > ResourceReader.ReadInt32(5396) Then
-                    SingletonHolder056.Invoke(lblPrintingProductLabels, MessageFormatter4.Execute(NumberFormatter.Execute(count), StringResourceReader.ReadString(28186), NumberFormatter.Execute(_firstStart), StringResourceReader.ReadString(28195)))
+                    lblPrintingProductLabels.Text = count.ToString() & StringResourceReader.ReadString(28186) & _firstStart.ToString() & StringResourceReader.ReadString(28195)
                 Else
-                    SingletonHolder056.Invoke(lblPrintingProductLabels, StringResourceReader.ReadString(28242))
+                    lblPrintingProductLabels.Text = StringResourceReader.ReadString(28242)
                 End If
         End Select
-        InstanceHolder090.Invoke(pgbProductLabels, count)
+        pgbProductLabels.Value = count
 
         ' The same local is reused for the pending count, so the printed count is no longer
         ' available below.
@@ -35,20 +36,20 @@ Partial Public Class MainForm
         Select Case _selectedMode
             Case ControlState.First, ControlState.Second
                 If count = ResourceReader.ReadInt32(5400) Then
-                    SingletonHolder056.Invoke(lblPrintingPalletLabels, MessageFormatter2.Execute(NumberFormatter.Execute(_columnLimit), StringResourceReader.ReadString(28082)))
+                    lblPrintingPalletLabels.Text = _columnLimit.ToString() & StringResourceReader.ReadString(28082)
                 ElseIf count < _columnLimit Then
-                    SingletonHolder056.Invoke(lblPrintingPalletLabels, MessageFormatter4.Execute(StringResourceReader.ReadString(28293), NumberFormatter.Execute(count), StringResourceReader.ReadString(28186), NumberFormatter.Execute(_columnLimit)))
+                    lblPrintingPalletLabels.Text = StringResourceReader.ReadString(28293) & count.ToString() & StringResourceReader.ReadString(28186) & _columnLimit.ToString()
                 Else
-                    SingletonHolder056.Invoke(lblPrintingPalletLabels, MessageFormatter2.Execute(NumberFormatter.Execute(_columnLimit), StringResourceReader.ReadString(28338)))
+                    lblPrintingPalletLabels.Text = _columnLimit.ToString() & StringResourceReader.ReadString(28338)
                 End If
             Case ControlState.Third, ControlState.Fourth, ControlState.Fifth, ControlState.Sixth
                 If count > ResourceReader.ReadInt32(5404) Then
-                    SingletonHolder056.Invoke(lblPrintingPalletLabels, MessageFormatter4.Execute(NumberFormatter.Execute(count), StringResourceReader.ReadString(28186), NumberFormatter.Execute(_columnLimit), StringResourceReader.ReadString(28338)))
+                    lblPrintingPalletLabels.Text = count.ToString() & StringResourceReader.ReadString(28186) & _columnLimit.ToString() & StringResourceReader.ReadString(28338)
                 Else
-                    SingletonHolder056.Invoke(lblPrintingPalletLabels, StringResourceReader.ReadString(28383))
+                    lblPrintingPalletLabels.Text = StringResourceReader.ReadString(28383)
                 End If
         End Select
-        InstanceHolder090.Invoke(pgbPalletLabels, count)
+        pgbPalletLabels.Value = count
     End Sub
 
     ''' <summary>
@@ -56,20 +57,20 @@ Partial Public Class MainForm
     ''' options are open.
     ''' </summary>
     Private Sub ApplyPrinterOptions()
-        Dim dialog As OptionsDialog = OptionsDialogFactory.Execute(_printerControl, ResourceReader.ReadInt32(5408) <> 0)
+        Dim dialog As OptionsDialog = New OptionsDialog(_printerControl, ResourceReader.ReadInt32(5408) <> 0)
         Try
-            SingletonHolder027.Invoke(tmrCheckDB, ResourceReader.ReadInt32(5412) <> 0)
+            tmrCheckDB.Enabled = ResourceReader.ReadInt32(5412) <> 0
             ' The database, the timer and the button states are refreshed only when the dialog
             ' returns the expected result. Otherwise the options are left as they were.
-            If CInt(DialogRunner.Invoke(dialog)) = ResourceReader.ReadInt32(5416) Then
-                Holder089.Invoke(_dbManager)
-                SingletonHolder010.Invoke(tmrCheckDB, ResourceReader.ReadInt32(5420))
+            If CInt(dialog.ShowDialog()) = ResourceReader.ReadInt32(5416) Then
+                _dbManager.OpenDatabase()
+                tmrCheckDB.Interval = ResourceReader.ReadInt32(5420)
                 SetControlStates()
             End If
-            SingletonHolder027.Invoke(tmrCheckDB, ResourceReader.ReadInt32(5424) <> 0)
+            tmrCheckDB.Enabled = ResourceReader.ReadInt32(5424) <> 0
         Finally
             If dialog IsNot Nothing Then
-                SingletonHolder115.Invoke(dialog)
+                dialog.Dispose()
             End If
         End Try
     End Sub
@@ -81,60 +82,60 @@ Partial Public Class MainForm
     Private Sub SetControlStates()
         Select Case _panelState
             Case DisplayMode2.Step0
-                Holder095.Invoke(btnBack, ResourceReader.ReadInt32(5428) <> 0)
-                Holder030.Invoke(btnBack, ResourceReader.ReadInt32(5432) <> 0)
-                Holder095.Invoke(btnNext, ResourceReader.ReadInt32(5436) <> 0)
-                Holder030.Invoke(btnNext, ResourceReader.ReadInt32(5440) <> 0)
-                Holder095.Invoke(btnCancel, ResourceReader.ReadInt32(5444) <> 0)
-                Holder030.Invoke(btnCancel, ResourceReader.ReadInt32(5448) <> 0)
-                FormButtonBinder.Invoke(Me, btnCancel)
-                Holder095.Invoke(btnStartOver, ResourceReader.ReadInt32(5452) <> 0)
-                Holder095.Invoke(btnClose, ResourceReader.ReadInt32(5456) <> 0)
+                btnBack.Visible = ResourceReader.ReadInt32(5428) <> 0
+                btnBack.Enabled = ResourceReader.ReadInt32(5432) <> 0
+                btnNext.Visible = ResourceReader.ReadInt32(5436) <> 0
+                btnNext.Enabled = ResourceReader.ReadInt32(5440) <> 0
+                btnCancel.Visible = ResourceReader.ReadInt32(5444) <> 0
+                btnCancel.Enabled = ResourceReader.ReadInt32(5448) <> 0
+                Me.CancelButton = btnCancel
+                btnStartOver.Visible = ResourceReader.ReadInt32(5452) <> 0
+                btnClose.Visible = ResourceReader.ReadInt32(5456) <> 0
 
             Case DisplayMode2.Step1
-                Holder030.Invoke(btnBack, ResourceReader.ReadInt32(5460) <> 0)
-                Holder030.Invoke(btnNext, ResourceReader.ReadInt32(5464) <> 0)
-                Holder030.Invoke(btnNext, CInt(_activeTemplate) = ResourceReader.ReadInt32(5468))
+                btnBack.Enabled = ResourceReader.ReadInt32(5460) <> 0
+                btnNext.Enabled = ResourceReader.ReadInt32(5464) <> 0
+                btnNext.Enabled = CInt(_activeTemplate) = ResourceReader.ReadInt32(5468)
 
             Case DisplayMode2.Step2
-                Holder030.Invoke(btnBack, ResourceReader.ReadInt32(5472) <> 0)
+                btnBack.Enabled = ResourceReader.ReadInt32(5472) <> 0
                 Dim listFlag As Integer
                 ' AndAlso skips reading the list count when the first check on the list fails.
-                If Holder135.Invoke(lsvProducts) AndAlso SingletonHolder127.Invoke(InstanceHolder020.Invoke(lsvProducts)) > ResourceReader.ReadInt32(5476) Then
+                If lsvProducts.Enabled AndAlso lsvProducts.SelectedIndices.Count > ResourceReader.ReadInt32(5476) Then
                     listFlag = ResourceReader.ReadInt32(5484)
                 Else
                     listFlag = ResourceReader.ReadInt32(5480)
                 End If
-                Holder030.Invoke(btnNext, listFlag <> 0)
+                btnNext.Enabled = listFlag <> 0
 
             Case DisplayMode2.Step3
-                Holder030.Invoke(btnBack, ResourceReader.ReadInt32(5488) <> 0)
+                btnBack.Enabled = ResourceReader.ReadInt32(5488) <> 0
                 Dim inputFlag As Integer
                 ' AndAlso means the input box is checked only when the EPC box passes, and the sum
                 ' only when both boxes pass.
-                If IsValidNumericInput(TextValueReader.Invoke(txtProductionLineNum), ResourceReader.ReadInt32(5492), ResourceReader.ReadInt32(5496), ResourceReader.ReadInt32(5500) <> 0) AndAlso _
-                   IsValidNumericInput(TextValueReader.Invoke(txtPrintedPalletQty), ResourceReader.ReadInt32(5504), ResourceReader.ReadInt32(5508), ResourceReader.ReadInt32(5512) <> 0) AndAlso _
+                If IsValidNumericInput(txtProductionLineNum.Text, ResourceReader.ReadInt32(5492), ResourceReader.ReadInt32(5496), ResourceReader.ReadInt32(5500) <> 0) AndAlso _
+                   IsValidNumericInput(txtPrintedPalletQty.Text, ResourceReader.ReadInt32(5504), ResourceReader.ReadInt32(5508), ResourceReader.ReadInt32(5512) <> 0) AndAlso _
                    _firstStart + _columnLimit > ResourceReader.ReadInt32(5516) Then
                     inputFlag = ResourceReader.ReadInt32(5524)
                 Else
                     inputFlag = ResourceReader.ReadInt32(5520)
                 End If
-                Holder030.Invoke(btnNext, inputFlag <> 0)
+                btnNext.Enabled = inputFlag <> 0
 
             Case DisplayMode2.Step4
-                Holder030.Invoke(btnBack, ResourceReader.ReadInt32(5528) <> 0)
-                Holder030.Invoke(btnNext, ResourceReader.ReadInt32(5532) <> 0)
+                btnBack.Enabled = ResourceReader.ReadInt32(5528) <> 0
+                btnNext.Enabled = ResourceReader.ReadInt32(5532) <> 0
                 ' The mode is offset so that only the first two modes in this step get the extra
                 ' button changes. Other modes keep their current states.
                 Select Case CInt(_selectedMode) - ResourceReader.ReadInt32(5536)
                     Case 0, 1
-                        Holder030.Invoke(btnOptions, ResourceReader.ReadInt32(5540) <> 0)
-                        Holder095.Invoke(btnBack, ResourceReader.ReadInt32(5544) <> 0)
-                        Holder095.Invoke(btnNext, ResourceReader.ReadInt32(5548) <> 0)
-                        Holder095.Invoke(btnCancel, ResourceReader.ReadInt32(5552) <> 0)
-                        Holder095.Invoke(btnStartOver, ResourceReader.ReadInt32(5556) <> 0)
-                        Holder095.Invoke(btnClose, ResourceReader.ReadInt32(5560) <> 0)
-                        FormButtonBinder.Invoke(Me, btnClose)
+                        btnOptions.Enabled = ResourceReader.ReadInt32(5540) <> 0
+                        btnBack.Visible = ResourceReader.ReadInt32(5544) <> 0
+                        btnNext.Visible = ResourceReader.ReadInt32(5548) <> 0
+                        btnCancel.Visible = ResourceReader.ReadInt32(5552) <> 0
+                        btnStartOver.Visible = ResourceReader.ReadInt32(5556) <> 0
+                        btnClose.Visible = ResourceReader.ReadInt32(5560) <> 0
+                        Me.CancelButton = btnClose
                 End Select
         End Select
     End Sub
@@ -153,7 +154,7 @@ Partial Public Class MainForm
     ''' </summary>
     Private Sub OnPrinterStatusChanged(ByVal printer As PrinterControl, ByVal isReady As Boolean)
         Try
-            If InvokeChecker.Invoke(Me) Then
+            If Me.InvokeRequired Then
                 Dim handler As PrinterControl.StatusChangedDelegate = New PrinterControl.StatusChangedDelegate(AddressOf OnPrinterStatusChanged)
                 ' The argument array must match the delegate's parameter order, printer then
                 ' isReady, or the posted call will fail.
@@ -162,7 +163,7 @@ Partial Public Class MainForm
                 args(ResourceReader.ReadInt32(5572)) = isReady
                 ' The posted call finishes later on the UI thread, so return here rather than
                 ' running the printer logic twice.
-                Dim result As IAsyncResult = InstanceHolder100.Invoke(Me, handler, args)
+                Me.BeginInvoke(handler, args)
                 Return
             End If
 
@@ -172,12 +173,12 @@ Partial Public Class MainForm
 
             ' "And" does not short-circuit, so the printer state is always read even when the flag
             ' already fails the check.
-            If PrinterStateReader.Invoke(_printerControl) And (If(_isWizardBusy, 1, 0) = ResourceReader.ReadInt32(5596)) Then
-                InstanceHolder111.Invoke(_printerControl, SingletonHolder017.Execute())
+            If _printerControl.IsConnected And (If(_isWizardBusy, 1, 0) = ResourceReader.ReadInt32(5596)) Then
+                _printerControl.SendZPLII(LabelCreator.GetPegDorbeviaLogoDGCmd())
                 _isWizardBusy = ResourceReader.ReadInt32(5600) <> 0
             End If
         Catch ex As Exception
-            DesktopApplication.WriteLog(MessageFormatter2.Execute(StringResourceReader.ReadString(31430), ExceptionMessage.Invoke(ex)), New Object(ResourceReader.ReadInt32(5604) - 1) {})
+            DesktopApplication.WriteLog(StringResourceReader.ReadString(31430) & ex.Message, New Object(ResourceReader.ReadInt32(5604) - 1) {})
         End Try
     End Sub
 
@@ -190,12 +191,12 @@ Partial Public Class MainForm
     ''' result.
     ''' </summary>
     Private Function IsValidNumericInput(ByVal text As String, ByVal minimum As Integer, ByVal maximum As Integer, ByVal allowEmpty As Boolean) As Boolean
-        If TextEmptyCheck.Execute(text) Then
+        If String.IsNullOrEmpty(text) Then
             ' Empty text is judged only by allowEmpty, and the range is not checked.
             Return If(allowEmpty, 1, 0) = ResourceReader.ReadInt32(5608)
         End If
 
-        If Not SingletonHolder119.Execute(text, StringResourceReader.ReadString(31531)) Then
+        If Not Regex.IsMatch(text, StringResourceReader.ReadString(31531)) Then
             Return ResourceReader.ReadInt32(5612) <> 0
         End If
 
@@ -203,7 +204,7 @@ Partial Public Class MainForm
         ' Parsing is guarded so that text which passes the pattern but cannot convert, for example
         ' because it is too large, is rejected instead of throwing.
         Try
-            value = SingletonHolder035.Execute(text)
+            value = Integer.Parse(text)
         Catch ex As Exception
             Return ResourceReader.ReadInt32(5616) <> 0
         End Try
@@ -225,8 +226,8 @@ Partial Public Class MainForm
 
     Private Function BuildSerialNumber() As String
         Dim prefix As String = StringResourceReader.ReadString(2551)
-        Dim number As Integer = NumberReader.Invoke(SingletonHolder072.Execute())
-        Return MessageFormatter2.Execute(prefix, Holder099.Execute(number, StringResourceReader.ReadString(1755)))
+        Dim number As Integer = My.Settings.PrintBufferMax
+        Return prefix & number.ToString(StringResourceReader.ReadString(1755))
     End Function
 
     ''' <summary>

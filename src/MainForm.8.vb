@@ -48,14 +48,9 @@ Partial Public Class MainForm
 
         Public ReadOnly Property FormattedSerial() As String
             Get
-                Dim thirdValue, secondValue As Integer
-                Dim offsetValue As Integer = SingletonHolder041.Invoke(IssueDate) - ResourceReader.ReadInt32(5672)
-                Dim part1 As String = Holder099.Invoke(offsetValue, StringResourceReader.ReadString(1755))
-                secondValue = InstanceHolder041.Invoke(IssueDate)
-                Dim part2 As String = Holder099.Invoke(secondValue, StringResourceReader.ReadString(1755))
-                thirdValue = Holder092.Invoke(IssueDate)
+                Dim offsetValue As Integer = IssueDate.Year - ResourceReader.ReadInt32(5672)
                 ' All three parts use the same format string, so they share one layout.
-                Return MessageFormatter.Invoke(part1, part2, Holder099.Invoke(thirdValue, StringResourceReader.ReadString(1755)))
+                Return offsetValue.ToString(StringResourceReader.ReadString(1755)) & IssueDate.Month.ToString(StringResourceReader.ReadString(1755)) & IssueDate.Day.ToString(StringResourceReader.ReadString(1755))
             End Get
         End Property
 
@@ -75,9 +70,9 @@ Partial Public Class MainForm
                 If CInt(Format) = ResourceReader.ReadInt32(5676) Then
                     ' CByte throws OverflowException if the configured value lies outside 0 to
                     ' 255.
-                    Return InstanceHolder074.Invoke(CByte(ResourceReader.ReadInt32(5680)), GtinProxy.Invoke(Product.GTIN14, ResourceReader.ReadInt32(5684), ResourceReader.ReadInt32(5688) <> 0), CurrentSerial)
+                    Return New SGTIN96(CByte(ResourceReader.ReadInt32(5680)), New GTIN(Product.GTIN14, ResourceReader.ReadInt32(5684), ResourceReader.ReadInt32(5688) <> 0), CurrentSerial)
                 End If
-                Return InstanceHolder074.Invoke(CByte(ResourceReader.ReadInt32(5692)), GtinProxy.Invoke(Product.GTIN14, ResourceReader.ReadInt32(5696), ResourceReader.ReadInt32(5700) <> 0), CurrentSerial)
+                Return New SGTIN96(CByte(ResourceReader.ReadInt32(5692)), New GTIN(Product.GTIN14, ResourceReader.ReadInt32(5696), ResourceReader.ReadInt32(5700) <> 0), CurrentSerial)
             End Get
         End Property
 
@@ -152,8 +147,8 @@ Friend Module LabelResources
     Friend ReadOnly Property ResourceManager() As Global.System.Resources.ResourceManager
         Get
             ' The manager is created on first access and reused afterwards.
-            If Holder097.Invoke(resourceMan, Nothing) Then
-                Dim temp As Global.System.Resources.ResourceManager = ResourceManagerProxy.Invoke(StringResourceReader.ReadString(31562), InstanceHolder019.Call(SingletonHolder026.Invoke(GetType(LabelResources).TypeHandle)))
+            If resourceMan Is Nothing Then
+                Dim temp As Global.System.Resources.ResourceManager = New Global.System.Resources.ResourceManager(StringResourceReader.ReadString(31562), GetType(LabelResources).Assembly)
                 resourceMan = temp
             End If
             Return resourceMan

@@ -1,7 +1,7 @@
 Partial Public Class MainForm
     Inherits Form
 
-#Region " Windows Form Designer generated code "
+#Region " Printed label counts "
 
     ''' <summary>
     ''' Each get and set takes _syncRoot, so a single read or write is atomic. An increment such as

@@ -5,33 +5,33 @@ Partial Public Class MainForm
 
     ''' <summary>
     ''' Each get and set takes _syncRoot, so a single read or write is atomic. An increment such as
-    ''' PrintedCount += 1 takes the lock twice, so concurrent increments can still lose counts.
+    ''' ProductLabelsPrinted += 1 takes the lock twice, so concurrent increments can still lose counts.
     ''' </summary>
-    Private Property PrintedCount() As Integer
+    Private Property ProductLabelsPrinted() As Integer
         Get
             SyncLock _syncRoot
-                Return _pageIndex
+                Return _productLabelsPrinted
             End SyncLock
         End Get
         Set(ByVal Value As Integer)
             SyncLock _syncRoot
-                _pageIndex = Value
+                _productLabelsPrinted = Value
             End SyncLock
         End Set
     End Property
     ''' <summary>
-    ''' Shares _syncRoot with PrintedCount, so access to the two counters is serialized against each
+    ''' Shares _syncRoot with ProductLabelsPrinted, so access to the two counters is serialized against each
     ''' other.
     ''' </summary>
-    Private Property PendingCount() As Integer
+    Private Property PalletLabelsPrinted() As Integer
         Get
             SyncLock _syncRoot
-                Return _errorCount
+                Return _palletLabelsPrinted
             End SyncLock
         End Get
         Set(ByVal Value As Integer)
             SyncLock _syncRoot
-                _errorCount = Value
+                _palletLabelsPrinted = Value
             End SyncLock
         End Set
     End Property
@@ -43,15 +43,15 @@ Partial Public Class MainForm
     ''' There is no Handles clause, so this and the handlers below run only when attached with
     ''' AddHandler.
     ''' </summary>
-    Private Sub HandleLabelTypeChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-        ApplyPrinterOptions()
+    Private Sub HandleOptions(ByVal sender As Object, ByVal e As System.EventArgs)
+        ShowOptionsDialog()
     End Sub
 
     Private Sub HandleCopiesChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-        ApplyPrinterOptions()
+        ShowOptionsDialog()
     End Sub
 
-    Private Sub HandleRefreshView(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub HandleStartOver(ByVal sender As Object, ByVal e As System.EventArgs)
         ResetForm()
     End Sub
 
@@ -102,33 +102,33 @@ Partial Public Class MainForm
     ''' entering methods end in SetControlStates.
     ''' </summary>
     Private Sub HandleNext(ByVal sender As Object, ByVal e As System.EventArgs)
-        Select Case _panelState
-            Case DisplayMode2.Step1
-                SetSearchPanelVisible()
-                _panelState = DisplayMode2.Step2
-                RefreshProductList()
-            Case DisplayMode2.Step2
-                SelectProductByIndex()
-                _panelState = DisplayMode2.Step3
-                UpdateLabelDisplay()
-            Case DisplayMode2.Step3
+        Select Case _wizardStep
+            Case WizardStep.Step1
+                LeaveSelectModeStep()
+                _wizardStep = WizardStep.Step2
+                EnterSelectProductStep()
+            Case WizardStep.Step2
+                LeaveSelectProductStep()
+                _wizardStep = WizardStep.Step3
+                EnterQuantitiesStep()
+            Case WizardStep.Step3
                 pnlEnterQuantities.Visible = False
-                _panelState = DisplayMode2.Step4
-                UpdateProgressDisplay()
+                _wizardStep = WizardStep.Step4
+                EnterPrintStep()
         End Select
     End Sub
 
     Private Sub HandleBack(ByVal sender As Object, ByVal e As System.EventArgs)
-        Select Case _panelState
-            Case DisplayMode2.Step2
+        Select Case _wizardStep
+            Case WizardStep.Step2
                 pnlSelectProduct.Visible = False
                 pnlSelectMode.Visible = True
-                _panelState = DisplayMode2.Step1
+                _wizardStep = WizardStep.Step1
                 SetControlStates()
-            Case DisplayMode2.Step3
+            Case WizardStep.Step3
                 pnlEnterQuantities.Visible = False
-                _panelState = DisplayMode2.Step2
-                RefreshProductList()
+                _wizardStep = WizardStep.Step2
+                EnterSelectProductStep()
         End Select
     End Sub
 

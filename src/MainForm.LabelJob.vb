@@ -25,8 +25,8 @@ Partial Public Class MainForm
         Public StartSerial As ULong
         Public Offset As Integer
         Public Copies As Integer
-        Public ExpiryDate As Date
-        Public LotNumber As String
+        Public ObsTime As Date
+        Public ObsId As String
         Public PageCount As Integer
         Public IncludeHeader As Boolean
 
@@ -40,13 +40,13 @@ Partial Public Class MainForm
             ' Copies, PageCount and IncludeHeader start from resource settings rather than
             ' constructor arguments, and callers may overwrite them.
             Copies = ResourceReader.ReadInt32(5712)
-            ExpiryDate = Nothing
-            LotNumber = Nothing
+            ObsTime = Nothing
+            ObsId = Nothing
             PageCount = ResourceReader.ReadInt32(5716)
             IncludeHeader = ResourceReader.ReadInt32(5720) <> 0
         End Sub
 
-        Public ReadOnly Property FormattedSerial() As String
+        Public ReadOnly Property DateCode() As String
             Get
                 Dim offsetValue As Integer = IssueDate.Year - ResourceReader.ReadInt32(5672)
                 ' All three parts use the same format string, so they share one layout.
@@ -76,11 +76,11 @@ Partial Public Class MainForm
             End Get
         End Property
 
-        Public ReadOnly Property LotMissing() As Boolean
+        Public ReadOnly Property ObsIdMissing() As Boolean
             Get
                 ' The null test yields 1 for Nothing and 0 otherwise. The flag is true only when
                 ' that number equals the configured value.
-                Return If(LotNumber Is Nothing, 1, 0) = ResourceReader.ReadInt32(5704)
+                Return If(ObsId Is Nothing, 1, 0) = ResourceReader.ReadInt32(5704)
             End Get
         End Property
 
@@ -96,13 +96,13 @@ Partial Public Class MainForm
 
 #Region "Nested Types"
 
-    Private Enum DisplayMode
+    Private Enum PrintMode
         Initial
         Middle
         Final
     End Enum
 
-    Private Enum ControlState
+    Private Enum PrintState
         First
         Second
         Third
@@ -111,7 +111,7 @@ Partial Public Class MainForm
         Sixth
     End Enum
 
-    Private Enum DisplayMode2
+    Private Enum WizardStep
         Step0
         Step1
         Step2

@@ -11,8 +11,8 @@ Partial Public Class MainForm
 
 #Region "Private Methods"
 
-Private Sub HandleFormLoad2(sender As Object, e As EventArgs)
-    If _selectedMode = ResourceReader.ReadInt32(4964) Then
+Private Sub HandleStartPrinting(sender As Object, e As EventArgs)
+    If _printState = ResourceReader.ReadInt32(4964) Then
         If _selectedCertificate IsNot Nothing Then
             ' The certificate record is written only when the first call returns False.
             If Not _dbManager.CertHistoryExists(_productionStatus.RunDate, _productionStatus.LineNum.ToString(), _selectedProduct.ProductId) Then
@@ -28,37 +28,37 @@ Private Sub HandleFormLoad2(sender As Object, e As EventArgs)
         btnCancel.Enabled = ResourceReader.ReadInt32(4992) <> 0
         ' Both counters are reset before the worker starts, because the print loops begin from
         ' them.
-        PrintedCount = ResourceReader.ReadInt32(4996)
-        PendingCount = ResourceReader.ReadInt32(5000)
+        ProductLabelsPrinted = ResourceReader.ReadInt32(4996)
+        PalletLabelsPrinted = ResourceReader.ReadInt32(5000)
         bgwPrintLabels.WorkerReportsProgress = ResourceReader.ReadInt32(5004) <> 0
         bgwPrintLabels.WorkerSupportsCancellation = ResourceReader.ReadInt32(5008) <> 0
-        _selectedMode = CType(ResourceReader.ReadInt32(5012), ControlState)
-        _lastCheckedAt = DateTime.Now
+        _printState = CType(ResourceReader.ReadInt32(5012), PrintState)
+        _printStartedAt = DateTime.Now
         ' The worker starts last, after the buttons and worker flags are set.
         bgwPrintLabels.RunWorkerAsync()
     End If
 End Sub
 
-Private Sub HandleStateAdvance(sender As Object, e As EventArgs)
+Private Sub HandlePausePrinting(sender As Object, e As EventArgs)
     ' The mode is compared as an offset from a base value, so these two cases switch between two
     ' neighbouring states. The mode is set before the worker is cancelled or restarted, so the
     ' completion handler sees the new state.
-    Select Case _selectedMode - ResourceReader.ReadInt32(5016)
+    Select Case _printState - ResourceReader.ReadInt32(5016)
         Case 0
-            _selectedMode = CType(ResourceReader.ReadInt32(5020), ControlState)
+            _printState = CType(ResourceReader.ReadInt32(5020), PrintState)
             bgwPrintLabels.CancelAsync()
             btnPause.Text = StringResourceReader.ReadString(27693)
         Case 1
-            _selectedMode = CType(ResourceReader.ReadInt32(5024), ControlState)
+            _printState = CType(ResourceReader.ReadInt32(5024), PrintState)
             bgwPrintLabels.RunWorkerAsync()
             btnPause.Text = StringResourceReader.ReadString(25024)
     End Select
 End Sub
 
-Private Sub HandleStepTransition(sender As Object, e As EventArgs)
-    Select Case _selectedMode - ResourceReader.ReadInt32(5028)
+Private Sub HandleCancelPrinting(sender As Object, e As EventArgs)
+    Select Case _printState - ResourceReader.ReadInt32(5028)
         Case 0
-            _selectedMode = CType(ResourceReader.ReadInt32(5032), ControlState)
+            _printState = CType(ResourceReader.ReadInt32(5032), PrintState)
             bgwPrintLabels.CancelAsync()
         ' This case has no body, so this mode also goes on to the save and prompt below. Every
         ' other mode leaves at once.
@@ -66,19 +66,19 @@ Private Sub HandleStepTransition(sender As Object, e As EventArgs)
         Case Else
             Return
     End Select
-    WriteLabelData()
+    UpdatePrintProgress()
     ' The prompt can appear while a cancelled worker is still finishing its current label.
     If MessageBox.Show(StringResourceReader.ReadString(27708), StringResourceReader.ReadString(27811), CType(ResourceReader.ReadInt32(5036), MessageBoxButtons), CType(ResourceReader.ReadInt32(5040), MessageBoxIcon), CType(ResourceReader.ReadInt32(5044), MessageBoxDefaultButton)) = ResourceReader.ReadInt32(5048) Then
-        _selectedMode = CType(ResourceReader.ReadInt32(5056), ControlState)
+        _printState = CType(ResourceReader.ReadInt32(5056), PrintState)
         btnPause.Enabled = ResourceReader.ReadInt32(5060) <> 0
         btnCancelPrinting.Enabled = ResourceReader.ReadInt32(5064) <> 0
         SetControlStates()
-    ElseIf _selectedMode = ResourceReader.ReadInt32(5068) Then
+    ElseIf _printState = ResourceReader.ReadInt32(5068) Then
         ' A worker cancelled above must finish its label before it can be started again.
         Do While bgwPrintLabels.IsBusy
             Application.DoEvents()
         Loop
-        _selectedMode = CType(ResourceReader.ReadInt32(5072), ControlState)
+        _printState = CType(ResourceReader.ReadInt32(5072), PrintState)
         bgwPrintLabels.RunWorkerAsync()
     End If
 End Sub
@@ -93,20 +93,20 @@ End Sub
 Private Sub PrintLabelsWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
     _printerControl.SendLabelFormat(GetLabelTemplateName())
     Dim job As LabelJob
-    ' The serial text is built once per run, so every lot record in this run gets the same value.
-    Dim serialText As String = GetSerialNumber() & StringResourceReader.ReadString(2575)
+    ' The reader id is built once per run, so every tag record in this run gets the same value.
+    Dim readerId As String = GetReaderId() & StringResourceReader.ReadString(2575)
     Dim queueLimit As Integer = My.Settings.PrintBufferMax
-    ' One template replaces the printer-derived queue limit with a fixed one.
-    If _activeTemplate = ResourceReader.ReadInt32(5076) Then
+    ' One print mode replaces the configured queue limit with a fixed one.
+    If _printMode = ResourceReader.ReadInt32(5076) Then
         queueLimit = ResourceReader.ReadInt32(5080)
     End If
 
-    job = _currentJob
+    job = _productLabelJob
     Dim labelText As String
     Dim labelText2 As String
-    ' The loop resumes one step past PrintedCount, so a run that was stopped and restarted carries
+    ' The loop resumes one step past ProductLabelsPrinted, so a run that was stopped and restarted carries
     ' on after the last label already recorded instead of printing it again.
-    For printed As Integer = PrintedCount + ResourceReader.ReadInt32(5084) To _firstStart Step ResourceReader.ReadInt32(5104)
+    For productLabel As Integer = ProductLabelsPrinted + ResourceReader.ReadInt32(5084) To _productLabelQty Step ResourceReader.ReadInt32(5104)
         ' This wait holds back sending while the printer queue is at queueLimit, and it is
         ' entered on a stop request too, which is checked here before every label.
         Do While _printerControl.QueueCount >= queueLimit OrElse bgwPrintLabels.CancellationPending
@@ -120,30 +120,30 @@ Private Sub PrintLabelsWork(sender As Object, e As System.ComponentModel.DoWorkE
         If job.CertInfo IsNot Nothing Then
             labelText = LabelCreator.BuildCertOfCompLabel(job.Product, job.IssueDate, job.Tag, job.CertInfo)
         Else
-            labelText = LabelCreator.BuildProductLabelFormat(job.Product, job.FormattedSerial, job.Tag)
+            labelText = LabelCreator.BuildProductLabelFormat(job.Product, job.DateCode, job.Tag)
         End If
         _printerControl.SendLabelFormat(labelText)
-        _dbManager.LogTagActivity(job.Tag, _currentStatusText, _lastErrorText, Nothing)
-        If _activeTemplate = ResourceReader.ReadInt32(5096) Then
-            job.ExpiryDate = DateTime.Now
-            job.LotNumber = job.ExpiryDate.ToString(StringResourceReader.ReadString(1573))
-            _dbManager.UpdateTagStatus(job.Tag, serialText)
-            _dbManager.LogTagActivity(job.Tag, "", serialText, job.LotNumber)
-            SAPAIIControl.GetInstance().SendTagToSAP("", serialText, job.LotNumber, job.Tag.ToString())
+        _dbManager.LogTagActivity(job.Tag, _sensorId, _readerId, Nothing)
+        If _printMode = ResourceReader.ReadInt32(5096) Then
+            job.ObsTime = DateTime.Now
+            job.ObsId = job.ObsTime.ToString(StringResourceReader.ReadString(1573))
+            _dbManager.UpdateTagStatus(job.Tag, readerId)
+            _dbManager.LogTagActivity(job.Tag, "", readerId, job.ObsId)
+            SAPAIIControl.GetInstance().SendTagToSAP("", readerId, job.ObsId, job.Tag.ToString())
         End If
         ' The offset moves on only after the status update, so the tag stored in the database is
         ' the tag on the label just sent.
         job.AdvanceOffset()
-        ' PrintedCount changes only after the label is sent and its status stored, so on
+        ' ProductLabelsPrinted changes only after the label is sent and its status stored, so on
         ' cancellation it counts only labels that reached the printer.
-        PrintedCount = printed
+        ProductLabelsPrinted = productLabel
         bgwPrintLabels.ReportProgress(ResourceReader.ReadInt32(5100))
     Next
 
-    job = _nextJob
+    job = _palletLabelJob
     ' The second batch starts only after the first loop has finished, and it resumes from
-    ' PendingCount in the same way.
-    For pending As Integer = PendingCount + ResourceReader.ReadInt32(5108) To _columnLimit Step ResourceReader.ReadInt32(5120)
+    ' PalletLabelsPrinted in the same way.
+    For palletLabel As Integer = PalletLabelsPrinted + ResourceReader.ReadInt32(5108) To _palletLabelQty Step ResourceReader.ReadInt32(5120)
         Do While _printerControl.QueueCount >= queueLimit OrElse bgwPrintLabels.CancellationPending
             If bgwPrintLabels.CancellationPending Then
                 e.Cancel = ResourceReader.ReadInt32(5112) <> 0
@@ -151,18 +151,18 @@ Private Sub PrintLabelsWork(sender As Object, e As System.ComponentModel.DoWorkE
             End If
         Loop
 
-        labelText2 = LabelCreator.BuildPalletLabelFormat(job.Product, job.Tag, _copyCount)
+        labelText2 = LabelCreator.BuildPalletLabelFormat(job.Product, job.Tag, _printedPalletQty)
         _printerControl.SendLabelFormat(labelText2)
-        _dbManager.LogTagActivity(job.Tag, _currentStatusText, _lastErrorText, Nothing)
+        _dbManager.LogTagActivity(job.Tag, _sensorId, _readerId, Nothing)
         job.AdvanceOffset()
-        PendingCount = pending
+        PalletLabelsPrinted = palletLabel
         bgwPrintLabels.ReportProgress(ResourceReader.ReadInt32(5116))
     Next
 End Sub
 
 Private Sub ReportPrintProgress(sender As Object, e As ProgressChangedEventArgs)
     ' Progress events are raised on the UI thread, so the display can be refreshed here.
-    WriteLabelData()
+    UpdatePrintProgress()
 End Sub
 
 ''' <summary>
@@ -175,10 +175,10 @@ Private Sub FinishPrintWork(sender As Object, e As RunWorkerCompletedEventArgs)
     ' When the completion check on e fails, the mode moves on. Otherwise the mode set by the
     ' handler that stopped the worker is kept.
     If Not e.Cancelled Then
-        _selectedMode = CType(ResourceReader.ReadInt32(5124), ControlState)
+        _printState = CType(ResourceReader.ReadInt32(5124), PrintState)
     End If
-    WriteLabelData()
-    If _selectedMode = ResourceReader.ReadInt32(5128) Then
+    UpdatePrintProgress()
+    If _printState = ResourceReader.ReadInt32(5128) Then
         btnStart.Enabled = ResourceReader.ReadInt32(5132) <> 0
         btnPause.Enabled = ResourceReader.ReadInt32(5136) <> 0
         btnCancelPrinting.Enabled = ResourceReader.ReadInt32(5140) <> 0
@@ -195,31 +195,31 @@ Private Sub ResetForm()
     ' Reset the GUI
     radPrintLabelOnly.Checked = ResourceReader.ReadInt32(5144) <> 0
     radPrintLabelAndUpdateSAP.Checked = ResourceReader.ReadInt32(5148) <> 0
-    _activeTemplate = CType(ResourceReader.ReadInt32(5152), DisplayMode)
+    _printMode = CType(ResourceReader.ReadInt32(5152), PrintMode)
     pnlSelectMode.Visible = ResourceReader.ReadInt32(5156) <> 0
     pnlSelectProduct.Visible = ResourceReader.ReadInt32(5160) <> 0
     pnlEnterQuantities.Visible = ResourceReader.ReadInt32(5164) <> 0
     pnlPrintLabels.Visible = ResourceReader.ReadInt32(5168) <> 0
-    _panelState = CType(ResourceReader.ReadInt32(5172), DisplayMode2)
-    ' SetControlStates runs while _panelState holds this temporary value, and the state is changed
+    _wizardStep = CType(ResourceReader.ReadInt32(5172), WizardStep)
+    ' SetControlStates runs while _wizardStep holds this temporary value, and the state is changed
     ' again straight after.
     SetControlStates()
-    _panelState = CType(ResourceReader.ReadInt32(5176), DisplayMode2)
+    _wizardStep = CType(ResourceReader.ReadInt32(5176), WizardStep)
 
     ' Set states to initial conditions
     _products = Nothing
     _selectedProduct = Nothing
     _selectedCertificate = Nothing
     _productionStatus = Nothing
-    _currentJob = Nothing
-    _nextJob = Nothing
-    _firstLabelCount = ResourceReader.ReadInt32(5180)
-    _endSerial = ResourceReader.ReadInt32(5184)
-    _firstStart = ResourceReader.ReadInt32(5188)
-    _columnLimit = ResourceReader.ReadInt32(5192)
-    _selectedMode = CType(ResourceReader.ReadInt32(5196), ControlState)
-    _pageIndex = ResourceReader.ReadInt32(5200)
-    _errorCount = ResourceReader.ReadInt32(5204)
+    _productLabelJob = Nothing
+    _palletLabelJob = Nothing
+    _maxProductLabelQty = ResourceReader.ReadInt32(5180)
+    _maxPalletLabelQty = ResourceReader.ReadInt32(5184)
+    _productLabelQty = ResourceReader.ReadInt32(5188)
+    _palletLabelQty = ResourceReader.ReadInt32(5192)
+    _printState = CType(ResourceReader.ReadInt32(5196), PrintState)
+    _productLabelsPrinted = ResourceReader.ReadInt32(5200)
+    _palletLabelsPrinted = ResourceReader.ReadInt32(5204)
 
     ' The product list is enabled and filled only when the check on the database manager passes.
     If _dbManager.IsOpen Then

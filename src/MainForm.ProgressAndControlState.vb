@@ -7,44 +7,45 @@ Partial Public Class MainForm
 #Region "Progress and control state handling"
 
     ''' <summary>
-    ''' Printed progress is measured against _firstStart and pending progress against _columnLimit.
+    ''' Product label progress is measured against _productLabelQty and pallet label progress against
+    ''' _palletLabelQty.
     ''' Each bar gets the same count that was used to build its text.
     ''' </summary>
-    Private Sub WriteLabelData()
-        Dim count As Integer = PrintedCount
-        Select Case _selectedMode
-            Case ControlState.First, ControlState.Second
+    Private Sub UpdatePrintProgress()
+        Dim count As Integer = ProductLabelsPrinted
+        Select Case _printState
+            Case PrintState.First, PrintState.Second
                 If count = ResourceReader.ReadInt32(5392) Then
-                    lblPrintingProductLabels.Text = _firstStart.ToString() & StringResourceReader.ReadString(27932)
-                ElseIf count < _firstStart Then
-                    lblPrintingProductLabels.Text = StringResourceReader.ReadString(28139) & count.ToString() & StringResourceReader.ReadString(28186) & _firstStart.ToString()
+                    lblPrintingProductLabels.Text = _productLabelQty.ToString() & StringResourceReader.ReadString(27932)
+                ElseIf count < _productLabelQty Then
+                    lblPrintingProductLabels.Text = StringResourceReader.ReadString(28139) & count.ToString() & StringResourceReader.ReadString(28186) & _productLabelQty.ToString()
                 Else
-                    lblPrintingProductLabels.Text = _firstStart.ToString() & StringResourceReader.ReadString(28195)
+                    lblPrintingProductLabels.Text = _productLabelQty.ToString() & StringResourceReader.ReadString(28195)
                 End If
-            Case ControlState.Third, ControlState.Fourth, ControlState.Fifth, ControlState.Sixth
+            Case PrintState.Third, PrintState.Fourth, PrintState.Fifth, PrintState.Sixth
                 If count > ResourceReader.ReadInt32(5396) Then
-                    lblPrintingProductLabels.Text = count.ToString() & StringResourceReader.ReadString(28186) & _firstStart.ToString() & StringResourceReader.ReadString(28195)
+                    lblPrintingProductLabels.Text = count.ToString() & StringResourceReader.ReadString(28186) & _productLabelQty.ToString() & StringResourceReader.ReadString(28195)
                 Else
                     lblPrintingProductLabels.Text = StringResourceReader.ReadString(28242)
                 End If
         End Select
         pgbProductLabels.Value = count
 
-        ' The same local is reused for the pending count, so the printed count is no longer
-        ' available below.
-        count = PendingCount
-        Select Case _selectedMode
-            Case ControlState.First, ControlState.Second
+        ' The same local is reused for the pallet label count, so the product label count is no
+        ' longer available below.
+        count = PalletLabelsPrinted
+        Select Case _printState
+            Case PrintState.First, PrintState.Second
                 If count = ResourceReader.ReadInt32(5400) Then
-                    lblPrintingPalletLabels.Text = _columnLimit.ToString() & StringResourceReader.ReadString(28082)
-                ElseIf count < _columnLimit Then
-                    lblPrintingPalletLabels.Text = StringResourceReader.ReadString(28293) & count.ToString() & StringResourceReader.ReadString(28186) & _columnLimit.ToString()
+                    lblPrintingPalletLabels.Text = _palletLabelQty.ToString() & StringResourceReader.ReadString(28082)
+                ElseIf count < _palletLabelQty Then
+                    lblPrintingPalletLabels.Text = StringResourceReader.ReadString(28293) & count.ToString() & StringResourceReader.ReadString(28186) & _palletLabelQty.ToString()
                 Else
-                    lblPrintingPalletLabels.Text = _columnLimit.ToString() & StringResourceReader.ReadString(28338)
+                    lblPrintingPalletLabels.Text = _palletLabelQty.ToString() & StringResourceReader.ReadString(28338)
                 End If
-            Case ControlState.Third, ControlState.Fourth, ControlState.Fifth, ControlState.Sixth
+            Case PrintState.Third, PrintState.Fourth, PrintState.Fifth, PrintState.Sixth
                 If count > ResourceReader.ReadInt32(5404) Then
-                    lblPrintingPalletLabels.Text = count.ToString() & StringResourceReader.ReadString(28186) & _columnLimit.ToString() & StringResourceReader.ReadString(28338)
+                    lblPrintingPalletLabels.Text = count.ToString() & StringResourceReader.ReadString(28186) & _palletLabelQty.ToString() & StringResourceReader.ReadString(28338)
                 Else
                     lblPrintingPalletLabels.Text = StringResourceReader.ReadString(28383)
                 End If
@@ -56,7 +57,7 @@ Partial Public Class MainForm
     ''' The refresh timer is switched before and after the dialog so it does not tick while the
     ''' options are open.
     ''' </summary>
-    Private Sub ApplyPrinterOptions()
+    Private Sub ShowOptionsDialog()
         Dim dialog As OptionsDialog = New OptionsDialog(_printerControl, ResourceReader.ReadInt32(5408) <> 0)
         Try
             tmrCheckDB.Enabled = ResourceReader.ReadInt32(5412) <> 0
@@ -80,8 +81,8 @@ Partial Public Class MainForm
     ''' leave the buttons unchanged.
     ''' </summary>
     Private Sub SetControlStates()
-        Select Case _panelState
-            Case DisplayMode2.Step0
+        Select Case _wizardStep
+            Case WizardStep.Step0
                 btnBack.Visible = ResourceReader.ReadInt32(5428) <> 0
                 btnBack.Enabled = ResourceReader.ReadInt32(5432) <> 0
                 btnNext.Visible = ResourceReader.ReadInt32(5436) <> 0
@@ -92,12 +93,12 @@ Partial Public Class MainForm
                 btnStartOver.Visible = ResourceReader.ReadInt32(5452) <> 0
                 btnClose.Visible = ResourceReader.ReadInt32(5456) <> 0
 
-            Case DisplayMode2.Step1
+            Case WizardStep.Step1
                 btnBack.Enabled = ResourceReader.ReadInt32(5460) <> 0
                 btnNext.Enabled = ResourceReader.ReadInt32(5464) <> 0
-                btnNext.Enabled = CInt(_activeTemplate) = ResourceReader.ReadInt32(5468)
+                btnNext.Enabled = CInt(_printMode) = ResourceReader.ReadInt32(5468)
 
-            Case DisplayMode2.Step2
+            Case WizardStep.Step2
                 btnBack.Enabled = ResourceReader.ReadInt32(5472) <> 0
                 Dim listFlag As Integer
                 ' AndAlso skips reading the list count when the first check on the list fails.
@@ -108,26 +109,26 @@ Partial Public Class MainForm
                 End If
                 btnNext.Enabled = listFlag <> 0
 
-            Case DisplayMode2.Step3
+            Case WizardStep.Step3
                 btnBack.Enabled = ResourceReader.ReadInt32(5488) <> 0
                 Dim inputFlag As Integer
                 ' AndAlso means the input box is checked only when the EPC box passes, and the sum
                 ' only when both boxes pass.
                 If IsValidNumericInput(txtProductionLineNum.Text, ResourceReader.ReadInt32(5492), ResourceReader.ReadInt32(5496), ResourceReader.ReadInt32(5500) <> 0) AndAlso _
                    IsValidNumericInput(txtPrintedPalletQty.Text, ResourceReader.ReadInt32(5504), ResourceReader.ReadInt32(5508), ResourceReader.ReadInt32(5512) <> 0) AndAlso _
-                   _firstStart + _columnLimit > ResourceReader.ReadInt32(5516) Then
+                   _productLabelQty + _palletLabelQty > ResourceReader.ReadInt32(5516) Then
                     inputFlag = ResourceReader.ReadInt32(5524)
                 Else
                     inputFlag = ResourceReader.ReadInt32(5520)
                 End If
                 btnNext.Enabled = inputFlag <> 0
 
-            Case DisplayMode2.Step4
+            Case WizardStep.Step4
                 btnBack.Enabled = ResourceReader.ReadInt32(5528) <> 0
                 btnNext.Enabled = ResourceReader.ReadInt32(5532) <> 0
                 ' The mode is offset so that only the first two modes in this step get the extra
                 ' button changes. Other modes keep their current states.
-                Select Case CInt(_selectedMode) - ResourceReader.ReadInt32(5536)
+                Select Case CInt(_printState) - ResourceReader.ReadInt32(5536)
                     Case 0, 1
                         btnOptions.Enabled = ResourceReader.ReadInt32(5540) <> 0
                         btnBack.Visible = ResourceReader.ReadInt32(5544) <> 0
@@ -169,13 +170,13 @@ Partial Public Class MainForm
 
             ' A Static local keeps its value between calls on this form, so the flag is
             ' initialised only on the first call.
-            Static _isWizardBusy As Boolean = ResourceReader.ReadInt32(5584) <> 0
+            Static _isLogoSent As Boolean = ResourceReader.ReadInt32(5584) <> 0
 
             ' "And" does not short-circuit, so the printer state is always read even when the flag
             ' already fails the check.
-            If _printerControl.IsConnected And (If(_isWizardBusy, 1, 0) = ResourceReader.ReadInt32(5596)) Then
+            If _printerControl.IsConnected And (If(_isLogoSent, 1, 0) = ResourceReader.ReadInt32(5596)) Then
                 _printerControl.SendZPLII(LabelCreator.GetPegDorbeviaLogoDGCmd())
-                _isWizardBusy = ResourceReader.ReadInt32(5600) <> 0
+                _isLogoSent = ResourceReader.ReadInt32(5600) <> 0
             End If
         Catch ex As Exception
             DesktopApplication.WriteLog(StringResourceReader.ReadString(31430) & ex.Message, New Object(ResourceReader.ReadInt32(5604) - 1) {})
@@ -224,7 +225,7 @@ Partial Public Class MainForm
 
 #Region "Serial numbers"
 
-    Private Function BuildSerialNumber() As String
+    Private Function BuildReaderId() As String
         Dim prefix As String = StringResourceReader.ReadString(2551)
         Dim number As Integer = My.Settings.PrintBufferMax
         Return prefix & number.ToString(StringResourceReader.ReadString(1755))
@@ -233,8 +234,8 @@ Partial Public Class MainForm
     ''' <summary>
     ''' Returns a freshly built value on every call, with no caching.
     ''' </summary>
-    Private Function GetSerialNumber() As String
-        Return BuildSerialNumber()
+    Private Function GetReaderId() As String
+        Return BuildReaderId()
     End Function
 
 #End Region

@@ -56,11 +56,11 @@ Partial Public Class MainForm
     Private Sub ResetPlaceholder()
 
     End Sub
-    Private Sub SetSearchPanelVisible()
+    Private Sub LeaveSelectModeStep()
         Me.pnlSelectMode.Visible = ResourceReader.ReadInt32(5248) <> 0
     End Sub
 
-    Private Sub RefreshProductList()
+    Private Sub EnterSelectProductStep()
 
         Me.pnlSelectProduct.Visible = ResourceReader.ReadInt32(5252) <> 0
         ' The list accepts input only while the database connection is open.
@@ -68,7 +68,7 @@ Partial Public Class MainForm
         SetControlStates()
     End Sub
 
-    Private Sub SelectProductByIndex()
+    Private Sub LeaveSelectProductStep()
         Me.pnlSelectProduct.Visible = ResourceReader.ReadInt32(5256) <> 0
         If Me.lsvProducts.SelectedIndices.Count > ResourceReader.ReadInt32(5260) Then
             Dim index As Integer = Me.lsvProducts.SelectedIndices.Item(ResourceReader.ReadInt32(5264))
@@ -85,51 +85,51 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Sub UpdateLabelDisplay()
+    Private Sub EnterQuantitiesStep()
         Me.pnlEnterQuantities.Visible = ResourceReader.ReadInt32(5268) <> 0
-        ' This must run before UpdateLabelCounts, which reads _currentJob, _nextJob,
-        ' _firstLabelCount and _endSerial.
-        BuildLabelSettings()
-        ' A product must already be chosen through SelectProductByIndex; with nothing selected
+        ' This must run before UpdateTagIdRanges, which reads _productLabelJob, _palletLabelJob,
+        ' _maxProductLabelQty and _maxPalletLabelQty.
+        BuildLabelJobs()
+        ' A product must already be chosen through LeaveSelectProductStep; with nothing selected
         ' these reads throw a NullReferenceException.
         Me.lblProductId.Text = _selectedProduct.ProductId
         Me.lblProductDescription.Text = _selectedProduct.Description
         Dim location As Integer = UserSettings.GetProductionLocation
         Me.txtProductionLineNum.Text = location.ToString()
-        Me.txtPrintedPalletQty.Enabled = CInt(_activeTemplate) = ResourceReader.ReadInt32(5272)
+        Me.txtPrintedPalletQty.Enabled = CInt(_printMode) = ResourceReader.ReadInt32(5272)
         Me.txtPrintedPalletQty.Text = _selectedProduct.MaxPerPallet.ToString()
         Me.txtProductLabelQty.Enabled = ResourceReader.ReadInt32(5276) <> 0
-        Me.txtProductLabelQty.Text = _firstStart.ToString()
-        Me.txtPalletLabelQty.Enabled = CInt(_activeTemplate) = ResourceReader.ReadInt32(5280)
-        Me.txtPalletLabelQty.Text = _columnLimit.ToString()
+        Me.txtProductLabelQty.Text = _productLabelQty.ToString()
+        Me.txtPalletLabelQty.Enabled = CInt(_printMode) = ResourceReader.ReadInt32(5280)
+        Me.txtPalletLabelQty.Text = _palletLabelQty.ToString()
         Me.txtProductLabelQty.Focus()
-        UpdateLabelCounts()
+        UpdateTagIdRanges()
         SetControlStates()
     End Sub
 
-    Private Sub BuildLabelSettings()
+    Private Sub BuildLabelJobs()
         ' Both jobs continue from the serials stored in the production status, one from the last
         ' pallet serial and one from the last case serial, so _productionStatus must be set before
         ' this runs.
-        _currentJob = New LabelJob(CType(ResourceReader.ReadInt32(5284), LabelKind), _selectedProduct, _selectedCertificate, _
+        _productLabelJob = New LabelJob(CType(ResourceReader.ReadInt32(5284), LabelKind), _selectedProduct, _selectedCertificate, _
             _productionStatus.RunDate, _productionStatus.BaseSerialNumber, _
             _productionStatus.PalletLabelCount + ResourceReader.ReadInt32(5288))
-        _nextJob = New LabelJob(CType(ResourceReader.ReadInt32(5292), LabelKind), _selectedProduct, _selectedCertificate, _
+        _palletLabelJob = New LabelJob(CType(ResourceReader.ReadInt32(5292), LabelKind), _selectedProduct, _selectedCertificate, _
             _productionStatus.RunDate, _productionStatus.BaseSerialNumber, _
             _productionStatus.ProductLabelCount + ResourceReader.ReadInt32(5296))
         ' The remainder is always below a divisor that came from an Int32, so CInt cannot overflow
         ' here.
-        _firstLabelCount = ResourceReader.ReadInt32(5300) - CInt(_currentJob.CurrentSerial Mod CULng(ResourceReader.ReadInt32(5304)))
-        _endSerial = ResourceReader.ReadInt32(5308) - CInt(_nextJob.CurrentSerial Mod CULng(ResourceReader.ReadInt32(5312)))
+        _maxProductLabelQty = ResourceReader.ReadInt32(5300) - CInt(_productLabelJob.CurrentSerial Mod CULng(ResourceReader.ReadInt32(5304)))
+        _maxPalletLabelQty = ResourceReader.ReadInt32(5308) - CInt(_palletLabelJob.CurrentSerial Mod CULng(ResourceReader.ReadInt32(5312)))
     End Sub
 
-    Private Sub UpdateLabelCounts()
-        Me.lblProductTagIdRange.Text = FormatLabelCount(_currentJob, _firstStart, _firstLabelCount)
-        Me.lblPalletTagIdRange.Text = FormatLabelCount(_nextJob, _columnLimit, _endSerial)
+    Private Sub UpdateTagIdRanges()
+        Me.lblProductTagIdRange.Text = FormatTagIdRange(_productLabelJob, _productLabelQty, _maxProductLabelQty)
+        Me.lblPalletTagIdRange.Text = FormatTagIdRange(_palletLabelJob, _palletLabelQty, _maxPalletLabelQty)
         SetControlStates()
     End Sub
 
-    Private Function FormatLabelCount(ByVal job As LabelJob, ByVal count As Integer, ByVal remaining As Integer) As String
+    Private Function FormatTagIdRange(ByVal job As LabelJob, ByVal count As Integer, ByVal remaining As Integer) As String
         Dim lastSerial As Integer
         ' The first matching case wins; any count that matches none of them falls through to the
         ' range text built below.
@@ -147,25 +147,25 @@ Partial Public Class MainForm
         Return job.Tag.ToString() & StringResourceReader.ReadString(27916) & lastSerial.ToString(StringResourceReader.ReadString(27927))
     End Function
 
-    Private Sub UpdateProgressDisplay()
+    Private Sub EnterPrintStep()
         Me.pnlPrintLabels.Visible = ResourceReader.ReadInt32(5336) <> 0
-        If CInt(_activeTemplate) = ResourceReader.ReadInt32(5340) Then
-            Me.lblPrintingProductLabels.Text = _firstStart & StringResourceReader.ReadString(27932)
+        If CInt(_printMode) = ResourceReader.ReadInt32(5340) Then
+            Me.lblPrintingProductLabels.Text = _productLabelQty & StringResourceReader.ReadString(27932)
         Else
-            Me.lblPrintingProductLabels.Text = _firstStart & StringResourceReader.ReadString(27991)
+            Me.lblPrintingProductLabels.Text = _productLabelQty & StringResourceReader.ReadString(27991)
         End If
         ' The bar rejects a Value outside Minimum..Maximum, so both bounds are set before Value.
         Me.pgbProductLabels.Minimum = ResourceReader.ReadInt32(5344)
-        Me.pgbProductLabels.Maximum = _firstStart
+        Me.pgbProductLabels.Maximum = _productLabelQty
         Me.pgbProductLabels.Value = ResourceReader.ReadInt32(5348)
         ' The second bar and its text are shown only for one template; otherwise they are hidden
         ' and keep their old values.
-        If CInt(_activeTemplate) = ResourceReader.ReadInt32(5352) Then
+        If CInt(_printMode) = ResourceReader.ReadInt32(5352) Then
             Me.lblPrintingPalletLabels.Visible = ResourceReader.ReadInt32(5356) <> 0
-            Me.lblPrintingPalletLabels.Text = _columnLimit & StringResourceReader.ReadString(28082)
+            Me.lblPrintingPalletLabels.Text = _palletLabelQty & StringResourceReader.ReadString(28082)
             Me.pgbPalletLabels.Visible = ResourceReader.ReadInt32(5360) <> 0
             Me.pgbPalletLabels.Minimum = ResourceReader.ReadInt32(5364)
-            Me.pgbPalletLabels.Maximum = _columnLimit
+            Me.pgbPalletLabels.Maximum = _palletLabelQty
             Me.pgbPalletLabels.Value = ResourceReader.ReadInt32(5368)
         Else
             Me.lblPrintingPalletLabels.Visible = ResourceReader.ReadInt32(5372) <> 0

@@ -83,17 +83,17 @@ Partial Public Class MainForm
     Private _dbManager As DBManager
     Private _printerControl As PrinterControl
 
-    Private _currentStatusText As String
-    Private _lastErrorText As String
-    Private _defaultPrinterName As String
-    Private _statusMessage As String
+    Private _sensorId As String
+    Private _readerId As String
+    Private _savedProductLabelQty As String
+    Private _savedPalletLabelQty As String
 
     ''' <summary>
     ''' CType does not check the enum value, so a number with no matching member is kept as is and
     ''' only fails where the value is compared.
     ''' </summary>
-    Private _panelState As DisplayMode2 = CType(ResourceReader.ReadInt32(5628), DisplayMode2)
-    Private _activeTemplate As DisplayMode = CType(ResourceReader.ReadInt32(5632), DisplayMode)
+    Private _wizardStep As WizardStep = CType(ResourceReader.ReadInt32(5628), WizardStep)
+    Private _printMode As PrintMode = CType(ResourceReader.ReadInt32(5632), PrintMode)
 
     ''' <summary>
     ''' These stay Nothing until a product and a run are chosen, so any reader must allow for
@@ -103,32 +103,32 @@ Partial Public Class MainForm
     Private _selectedProduct As ProductInfo = Nothing
     Private _selectedCertificate As CertOfCompInfo = Nothing
     Private _productionStatus As ProductionStatusInfo = Nothing
-    Private _currentJob As LabelJob = Nothing
-    Private _nextJob As LabelJob = Nothing
+    Private _productLabelJob As LabelJob = Nothing
+    Private _palletLabelJob As LabelJob = Nothing
     ''' <summary>
     ''' Field initializers run before the body of Sub New, so these values are set before
     ''' InitializeComponent creates any control.
     ''' </summary>
-    Private _firstLabelCount As Integer = ResourceReader.ReadInt32(5636)
-    Private _endSerial As Integer = ResourceReader.ReadInt32(5640)
-    Private _copyCount As Integer = ResourceReader.ReadInt32(5644)
-    Private _firstStart As Integer = ResourceReader.ReadInt32(5648)
-    Private _columnLimit As Integer = ResourceReader.ReadInt32(5652)
-    Private _selectedMode As ControlState = CType(ResourceReader.ReadInt32(5656), ControlState)
+    Private _maxProductLabelQty As Integer = ResourceReader.ReadInt32(5636)
+    Private _maxPalletLabelQty As Integer = ResourceReader.ReadInt32(5640)
+    Private _printedPalletQty As Integer = ResourceReader.ReadInt32(5644)
+    Private _productLabelQty As Integer = ResourceReader.ReadInt32(5648)
+    Private _palletLabelQty As Integer = ResourceReader.ReadInt32(5652)
+    Private _printState As PrintState = CType(ResourceReader.ReadInt32(5656), PrintState)
     ''' <summary>
     ''' A new object for each form, so locking on it only serializes work within this form instance.
     ''' </summary>
     Private _syncRoot As Object = New Object
-    Private _pageIndex As Integer = ResourceReader.ReadInt32(5660)
-    Private _errorCount As Integer = ResourceReader.ReadInt32(5664)
+    Private _productLabelsPrinted As Integer = ResourceReader.ReadInt32(5660)
+    Private _palletLabelsPrinted As Integer = ResourceReader.ReadInt32(5664)
     ''' <summary>
     ''' Any nonzero stored value turns this on, not just 1.
     ''' </summary>
-    Private _isSapEnabled As Boolean = ResourceReader.ReadInt32(5668) <> 0
+    Private _showPrinterState As Boolean = ResourceReader.ReadInt32(5668) <> 0
     ''' <summary>
     ''' Holds DateTime.MinValue until it is first assigned.
     ''' </summary>
-    Private _lastCheckedAt As DateTime
+    Private _printStartedAt As DateTime
 
     'native XML DateTime format string
     Public Const XMLDateTimeFormat As String = "yyyy-MM-dd\THH:mm:ss.fffzzz"
@@ -150,23 +150,23 @@ Partial Public Class MainForm
         AddHandler btnBack.Click, AddressOf HandleBack
         AddHandler btnCancel.Click, AddressOf HandleClose
         AddHandler btnClose.Click, AddressOf HandleClose
-        AddHandler btnOptions.Click, AddressOf HandleLabelTypeChanged
-        AddHandler btnStartOver.Click, AddressOf HandleRefreshView
-        AddHandler radPrintLabelOnly.CheckedChanged, AddressOf SetPrintModeOne
-        AddHandler radPrintLabelAndUpdateSAP.CheckedChanged, AddressOf SetPrintModeTwo
-        AddHandler lsvProducts.ItemSelectionChanged, AddressOf HandlePalletSelectionChanged
-        AddHandler txtProductionLineNum.TextChanged, AddressOf UpdateLabelPreview
-        AddHandler txtProductionLineNum.Leave, AddressOf IncrementSerialValue
-        AddHandler txtPrintedPalletQty.TextChanged, AddressOf RefreshPalletQuantityFields
-        AddHandler txtPrintedPalletQty.Leave, AddressOf FormatStartSerialBox
-        AddHandler txtProductLabelQty.TextChanged, AddressOf ValidateQuantityEntry
-        AddHandler txtProductLabelQty.Leave, AddressOf FormatQuantityBox
-        AddHandler txtPalletLabelQty.TextChanged, AddressOf ValidateEndSerialEntry
-        AddHandler txtPalletLabelQty.Leave, AddressOf FormatEndSerialBox
-        AddHandler lblPrintLabels.DoubleClick, AddressOf ToggleOptionGroupVisibility
-        AddHandler btnStart.Click, AddressOf HandleFormLoad2
-        AddHandler btnPause.Click, AddressOf HandleStateAdvance
-        AddHandler btnCancelPrinting.Click, AddressOf HandleStepTransition
+        AddHandler btnOptions.Click, AddressOf HandleOptions
+        AddHandler btnStartOver.Click, AddressOf HandleStartOver
+        AddHandler radPrintLabelOnly.CheckedChanged, AddressOf HandlePrintLabelOnlyChanged
+        AddHandler radPrintLabelAndUpdateSAP.CheckedChanged, AddressOf HandlePrintLabelAndUpdateSAPChanged
+        AddHandler lsvProducts.ItemSelectionChanged, AddressOf HandleProductSelectionChanged
+        AddHandler txtProductionLineNum.TextChanged, AddressOf ValidateProductionLineNum
+        AddHandler txtProductionLineNum.Leave, AddressOf FormatProductionLineNum
+        AddHandler txtPrintedPalletQty.TextChanged, AddressOf ValidatePrintedPalletQty
+        AddHandler txtPrintedPalletQty.Leave, AddressOf FormatPrintedPalletQty
+        AddHandler txtProductLabelQty.TextChanged, AddressOf ValidateProductLabelQty
+        AddHandler txtProductLabelQty.Leave, AddressOf FormatProductLabelQty
+        AddHandler txtPalletLabelQty.TextChanged, AddressOf ValidatePalletLabelQty
+        AddHandler txtPalletLabelQty.Leave, AddressOf FormatPalletLabelQty
+        AddHandler lblPrintLabels.DoubleClick, AddressOf TogglePrinterStateVisibility
+        AddHandler btnStart.Click, AddressOf HandleStartPrinting
+        AddHandler btnPause.Click, AddressOf HandlePausePrinting
+        AddHandler btnCancelPrinting.Click, AddressOf HandleCancelPrinting
         AddHandler bgwPrintLabels.DoWork, AddressOf PrintLabelsWork
         AddHandler bgwPrintLabels.ProgressChanged, AddressOf ReportPrintProgress
         AddHandler bgwPrintLabels.RunWorkerCompleted, AddressOf FinishPrintWork

@@ -7,24 +7,24 @@ Partial Public Class OptionsDialog
 
 #End Region
 
-#Region " The Label Template drop down "
+#Region " Connection and serial port tests "
 
     Private Sub TestConnection()
-        Dim Host As String = Trim(ConnectionStringTextBox.Text)
+        Dim connectionString As String = Trim(ConnectionStringTextBox.Text)
         Try
             Using objConn As SqlConnection = dbConnect()
-                dbLoadBatchList(objConn, Host)
-                dbGetLatestLabelAndBoxVersions(objConn)
+                dbOpen(objConn, connectionString)
+                dbReadProducts(objConn)
                 dbDisconnect(objConn)
             End Using
             ' Stored only after every call above succeeded; on any exception the previous
             ' connection string is kept.
-            _connectionString = Host
-            Dim myResult As MsgBoxResult = MsgBox("Label Template list refreshed", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "Refresh Label List")
+            _connectionString = connectionString
+            MsgBox("Label Template list refreshed", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "Refresh Label List")
         Catch ex1 As System.Data.SqlClient.SqlException
             MsgBox(ex1.Message, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "Switch Tracking Host")
         Catch ex2 As System.Exception
-            Dim myResult As MsgBoxResult = MsgBox(ex2.Message, MsgBoxStyle.Exclamation, "Connect")
+            MsgBox(ex2.Message, MsgBoxStyle.Exclamation, "Connect")
         End Try
     End Sub
 
@@ -32,12 +32,12 @@ Partial Public Class OptionsDialog
         Return New SqlConnection()
     End Function
 
-    Private Sub dbLoadBatchList(ByVal objConn As SqlConnection, ByVal ConnectionString As String)
+    Private Sub dbOpen(ByVal objConn As SqlConnection, ByVal ConnectionString As String)
         objConn.ConnectionString = ConnectionString
         objConn.Open()
     End Sub
 
-    Private Sub dbGetLatestLabelAndBoxVersions(ByVal objConn As SqlConnection)
+    Private Sub dbReadProducts(ByVal objConn As SqlConnection)
         Using objCmd As New SqlCommand("SELECT COUNT(*) FROM RFID.tblProducts", objConn)
             objCmd.ExecuteScalar()
         End Using
@@ -47,7 +47,7 @@ Partial Public Class OptionsDialog
         objConn.Close()
     End Sub
 
-    Private Sub RefreshPrinterStatus()
+    Private Sub TestSerialPort()
 
         ' Reset first so no earlier template's result stays on screen.
         AppSerialTestResultLabel.Text = ""
@@ -58,14 +58,14 @@ Partial Public Class OptionsDialog
         If Not AppSerialPortsComboBox.SelectedItem Is Nothing Then
 
             Try
-                Dim SQLPattern As String = Trim(CStr(AppSerialPortsComboBox.SelectedItem))
-                Dim labelTemplateName As String = Nothing
-                Dim labelSchemaVersion As String = Nothing
+                Dim portName As String = Trim(CStr(AppSerialPortsComboBox.SelectedItem))
+                Dim hostId As String = Nothing
+                Dim hostStatus As String = Nothing
 
-                If _printerControl.TestCommPort(SQLPattern, labelTemplateName, labelSchemaVersion) Then
+                If _printerControl.TestCommPort(portName, hostId, hostStatus) Then
                     AppSerialTestResultLabel.Text = "Label Template ''{0}'' for host ''{1}''"
                     AppSerialTestResultLabel.ForeColor = SystemColors.ControlText
-                    AppSerialTestResultDataLabel.Text = labelTemplateName & "uLabel v{0}" & labelSchemaVersion
+                    AppSerialTestResultDataLabel.Text = hostId & "uLabel v{0}" & hostStatus
                 Else
                     AppSerialTestResultLabel.Text = "Label Template not found"
                     AppSerialTestResultLabel.ForeColor = Color.Red

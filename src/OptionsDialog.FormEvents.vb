@@ -49,17 +49,17 @@ Partial Public Class OptionsDialog
     End Sub
 
     ''' <summary>
-    ''' Saves printer settings under the stored printer name every time the dialog closes.
+    ''' Reopens the printer port under the stored port name every time the dialog closes.
     ''' </summary>
-    Private Sub ValidateOnClose(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
-        Dim saved As Boolean = _printerControl.SetCommPort(My.Settings.AppSerialPortName)
+    Private Sub ReopenPrinterPort(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
+        _printerControl.SetCommPort(My.Settings.AppSerialPortName)
     End Sub
 
     Private Sub ShowSelectedCategory(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles OptionsTreeView.AfterSelect
         ShowPanelForNode(e.Node)
     End Sub
 
-    Private Sub ValidatePrefixInput(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LineNumTextBox.TextChanged
+    Private Sub ValidateLineNum(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LineNumTextBox.TextChanged
         ' The text is trimmed and checked against 0 and 255; bad input is only tinted pink, never
         ' blocked.
         If Not IsIntegerInRange(LineNumTextBox.Text.Trim(), 0, 255) Then

@@ -9,10 +9,10 @@ Partial Public Class OptionsDialog
 
 #Region "Events"
 
-    Private Sub ApplyFirstNumber(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LineNumTextBox.Leave
+    Private Sub FormatLineNum(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LineNumTextBox.Leave
 
         With Me
-            If (.IsIntegerInRange(Trim(LineNumTextBox.Text), C_TAG_MIN_LENGTH, C_TAG_MAX_LENGTH)) Then
+            If (.IsIntegerInRange(Trim(LineNumTextBox.Text), C_LINE_NUM_MIN, C_LINE_NUM_MAX)) Then
                 ' Rewrites a valid entry in plain form, e.g. " 007" becomes "7".
                 LineNumTextBox.Text = CInt(Trim(LineNumTextBox.Text)).ToString("")
             End If
@@ -20,31 +20,31 @@ Partial Public Class OptionsDialog
 
     End Sub
 
-    Private Sub ResetSecondNumber(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SapBelmedexPortTextBox.DoubleClick
+    Private Sub ResetSapBelmedexPort(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SapBelmedexPortTextBox.DoubleClick
 
         With Me
-            ' Text outside the single allowed value gets the default start ID, valid text gets the
-            ' next one.
-            If Not (.IsIntegerInRange(Trim(SapBelmedexPortTextBox.Text), C_ID_LENGTH, C_ID_LENGTH)) Then
-                SapBelmedexPortTextBox.Text = DefaultStartIdText()
+            ' Text outside the single allowed port gets the default port, valid text gets the saved
+            ' one.
+            If Not (.IsIntegerInRange(Trim(SapBelmedexPortTextBox.Text), C_SAP_PORT, C_SAP_PORT)) Then
+                SapBelmedexPortTextBox.Text = DefaultSapPortText()
             Else
-                SapBelmedexPortTextBox.Text = NextStartIdText()
+                SapBelmedexPortTextBox.Text = SavedSapPortText()
             End If
         End With
 
     End Sub
 
-    Private Sub ApplySecondNumber(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SapBelmedexPortTextBox.Leave
+    Private Sub FormatSapBelmedexPort(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SapBelmedexPortTextBox.Leave
 
         With Me
-            If (.IsIntegerInRange(Trim(SapBelmedexPortTextBox.Text), C_ID_LENGTH, C_ID_LENGTH)) Then
+            If (.IsIntegerInRange(Trim(SapBelmedexPortTextBox.Text), C_SAP_PORT, C_SAP_PORT)) Then
                 SapBelmedexPortTextBox.Text = CStr(CInt(Trim(SapBelmedexPortTextBox.Text)))
             End If
         End With
 
     End Sub
 
-    Private Sub UpdateAddButton(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TestConnectionStringButton.Click
+    Private Sub HandleTestConnectionString(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TestConnectionStringButton.Click
 
         TestConnectionStringButton.Enabled = False
         TestConnection()
@@ -52,10 +52,10 @@ Partial Public Class OptionsDialog
 
     End Sub
 
-    Private Sub UpdateRemoveButton(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AppTestSerialPortButton.Click
+    Private Sub HandleTestSerialPort(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AppTestSerialPortButton.Click
 
         AppTestSerialPortButton.Enabled = False
-        RefreshPrinterStatus()
+        TestSerialPort()
         AppTestSerialPortButton.Enabled = True
 
     End Sub
@@ -91,16 +91,16 @@ Partial Public Class OptionsDialog
         SapBelmedexPortTextBox.Text = CStr(My.Settings.SAPAIIPort)
 
         ConnectionStringTextBox.Text = Trim(My.Settings.DBConnectionString)
-        ' Trimmed value from load time; a changed label file is detected against this, and
+        ' Trimmed value from load time; a changed connection string is detected against this, and
         ' surrounding spaces alone don't count as a change.
         _connectionString = Trim(ConnectionStringTextBox.Text)
 
-        ' Non-string items are skipped; the first matching printer is selected, and with no match
+        ' Non-string items are skipped; the first matching port is selected, and with no match
         ' the selection is left unchanged.
         For Each item As Object In AppSerialPortsComboBox.Items
-            Dim printerName As String = TryCast(item, String)
-            If (printerName IsNot Nothing) Then
-                If (printerName = My.Settings.AppSerialPortName) Then
+            Dim portName As String = TryCast(item, String)
+            If (portName IsNot Nothing) Then
+                If (portName = My.Settings.AppSerialPortName) Then
                     AppSerialPortsComboBox.SelectedItem = item
                     Exit Sub
                 End If
@@ -112,16 +112,16 @@ Partial Public Class OptionsDialog
     Private Function ValidateInputs() As Boolean
         ' verify input
         With Me
-            If Not (.IsIntegerInRange(Trim(LineNumTextBox.Text), C_TAG_MIN_LENGTH, C_TAG_MAX_LENGTH)) Then
-                Dim reply As MsgBoxResult = MsgBox(My.Resources.Options_ErrPar_MsgBox_Length, MsgBoxStyle.Exclamation)
+            If Not (.IsIntegerInRange(Trim(LineNumTextBox.Text), C_LINE_NUM_MIN, C_LINE_NUM_MAX)) Then
+                MsgBox(My.Resources.Options_ErrPar_MsgBox_Length, MsgBoxStyle.Exclamation)
                 OptionsTreeView.SelectedNode = OptionsTreeView.Nodes("TreeView_Options_Tab_General")
                 LineNumTextBox.Select()
                 Return (False)
             End If
         End With
         With Me
-            If Not (.IsIntegerInRange(Trim(SapBelmedexPortTextBox.Text), C_ID_LENGTH, C_ID_LENGTH)) Then
-                Dim reply As MsgBoxResult = MsgBox(My.Resources.Options_ErrPar_MsgBox_StartID, MsgBoxStyle.Exclamation)
+            If Not (.IsIntegerInRange(Trim(SapBelmedexPortTextBox.Text), C_SAP_PORT, C_SAP_PORT)) Then
+                MsgBox(My.Resources.Options_ErrPar_MsgBox_StartID, MsgBoxStyle.Exclamation)
                 OptionsTreeView.SelectedNode = OptionsTreeView.Nodes("TreeView_Options_Tab_General")
                 SapBelmedexPortTextBox.Select()
                 Return (False)
@@ -130,8 +130,8 @@ Partial Public Class OptionsDialog
 
         ' ask for confirmation when the value was changed
         If (Trim(ConnectionStringTextBox.Text) <> _connectionString) Then
-            ' Any answer other than No keeps the dialog open on the label file field, so only No
-            ' lets the changed file be saved.
+            ' Any answer other than No keeps the dialog open on the connection string field, so
+            ' only No lets the changed connection string be saved.
             If (CInt(MsgBox(My.Resources.Options_ErrPar_MsgBox_PrefixCount, MsgBoxStyle.YesNo, My.Resources.Options_ErrPar_MsgBox_PrefixCount_Title)) <> MsgBoxResult.No) Then
                 OptionsTreeView.SelectedNode = OptionsTreeView.Nodes("TreeView_Options_Tab_General")
                 ConnectionStringTextBox.Select()
@@ -152,7 +152,7 @@ Partial Public Class OptionsDialog
         My.Settings.SAPAIIPort = CInt(SapBelmedexPortTextBox.Text)
 
         My.Settings.DBConnectionString = Trim(ConnectionStringTextBox.Text)
-        ' With no printer selected the stored default printer is cleared.
+        ' With no port selected the stored port name is cleared.
         If (AppSerialPortsComboBox.SelectedItem IsNot Nothing) Then
             My.Settings.AppSerialPortName = CStr(AppSerialPortsComboBox.SelectedItem)
         Else

@@ -53,10 +53,10 @@ End Module
 ''' </summary>
 Public Module FormatChecker
     ' Line number range.
-    Public Const C_TAG_MIN_LENGTH As Integer = 0
-    Public Const C_TAG_MAX_LENGTH As Integer = 99
+    Public Const C_LINE_NUM_MIN As Integer = 0
+    Public Const C_LINE_NUM_MAX As Integer = 99
     ' The one SAP port the dialog accepts.
-    Public Const C_ID_LENGTH As Integer = 8001
+    Public Const C_SAP_PORT As Integer = 8001
     Public Const C_ENABLED As Boolean = True
     Public Const C_DISABLED As Boolean = False
 
@@ -71,11 +71,11 @@ Public Module FormatChecker
         Return False
     End Function
 
-    Public Function DefaultStartIdText() As String
-        Return CStr(C_ID_LENGTH)
+    Public Function DefaultSapPortText() As String
+        Return CStr(C_SAP_PORT)
     End Function
 
-    Public Function NextStartIdText() As String
+    Public Function SavedSapPortText() As String
         Return CStr(My.Settings.SAPAIIPort)
     End Function
 End Module

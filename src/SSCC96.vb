@@ -145,7 +145,7 @@ Public Class SSCC96
             Dim CompanyPrefixText As String
             ' Company prefix digits plus serial digits always total 17. For example, a 7-digit
             ' prefix leaves 10 serial digits.
-            Dim SerialLength As Integer = 17 - CompanyPrefixLength
+            Dim SerialLength As Integer = TagIDLength - CompanyPrefixLength
             Dim SerialText As String
             ' Zero-padding keeps the digit count, which is what carries the partition. For
             ' example, prefix 614141 at length 7 prints as "0614141".
@@ -219,13 +219,13 @@ Public Class SSCC96
         Get
             ' Company prefix and serial reference share 58 bits. For example, partition 5
             ' leaves 58 - 24 = 34 serial bits.
-            Return (58 - CompanyPrefixBits(mPartitionValue))
+            Return (SSCC96Length - CompanyPrefixBits(mPartitionValue))
         End Get
     End Property
 
     Public ReadOnly Property SerialReferenceLength() As Integer
         Get
-            Return (17 - CompanyPrefixDigits(mPartitionValue))
+            Return (TagIDLength - CompanyPrefixDigits(mPartitionValue))
         End Get
     End Property
 
@@ -249,7 +249,7 @@ Public Class SSCC96
     Public ReadOnly Property EPCPureIdString() As String
         Get
             Dim CPLength As Integer = CompanyPrefixLength
-            Dim SerialLength As Integer = 17 - CompanyPrefixLength
+            Dim SerialLength As Integer = TagIDLength - CompanyPrefixLength
             ' Both fields are zero-padded to their partition's digit count, so the prefix
             ' length in the text identifies the partition.
             Return URIPureIdPrefix + CompanyPrefix.ToString("D" + CPLength.ToString()) + "." + SerialReference.ToString("D" + SerialLength.ToString())
@@ -259,7 +259,7 @@ Public Class SSCC96
     Public ReadOnly Property EPCTagDataString() As String
         Get
             Dim CPLength As Integer = CompanyPrefixLength
-            Dim SerialLength As Integer = 17 - CompanyPrefixLength
+            Dim SerialLength As Integer = TagIDLength - CompanyPrefixLength
             ' Output looks like "2.0614141.1234567890": filter, 7-digit prefix, then 10-digit
             ' serial.
             Return FilterValue.ToString() + "." + CompanyPrefix.ToString("D" + CPLength.ToString()) + "." + SerialReference.ToString("D" + SerialLength.ToString())
@@ -466,7 +466,7 @@ Public Class SSCC96
         If partitionValue > MaxPartitionValue Then partitionValue = MaxPartitionValue
         ' For example, partition 0 leaves 18 bits, a maximum of 262143. Partition 6 leaves 38
         ' bits, 274877906943, which equals MaxSerialNumberValue.
-        Dim numBits As Integer = 58 - CompanyPrefixBits(partitionValue)
+        Dim numBits As Integer = SSCC96Length - CompanyPrefixBits(partitionValue)
         Return CULng((CULng(1) << numBits) - 1)
     End Function
 

@@ -321,7 +321,7 @@ Public Class DBManager
                 ' The table has more columns than these four (product, line name, pallet, tag),
                 ' so they are named; the others stay NULL.
                 sResults = String.Format("INSERT INTO RFID.tblShippingStatus (LineId, ShipDate, NextShipCount, UpdateTime) VALUES ({0}, NULL, {1}, '{2}')", LineNum, Count, DateTime.Now.ToString())
-                Dim res As Int32 = Me.ExecuteSqlNonQuery(sResults)
+                Me.ExecuteSqlNonQuery(sResults)
             Catch ex As Exception
                 EventLogger.LogEvent("DB UpdateShippingStatus error: " & ex.Message)
             End Try
@@ -332,7 +332,7 @@ Public Class DBManager
         Dim sResults As String
         Try
             sResults = "INSERT INTO RFID.tblTagActivity VALUES (@p0,@p1,@p2,@p3,@p4,@p5)"
-            Dim res As Int32 = ExecuteSqlNonQuery(sResults, SGTIN96Value.ToString(), SGTIN96Value.GTINValue.ToString(), SensorId, ReaderId, ObsId, DateTime.Now.ToString())
+            ExecuteSqlNonQuery(sResults, SGTIN96Value.ToString(), SGTIN96Value.GTINValue.ToString(), SensorId, ReaderId, ObsId, DateTime.Now.ToString())
         Catch ex As Exception
             EventLogger.LogEvent("DB Error logging tag activity: " & ex.Message)
         End Try
@@ -356,7 +356,7 @@ Public Class DBManager
                 sResults = "INSERT INTO RFID.tblTagStatus VALUES (@p0, @p1, @p2, NULL, @p3)"
                 ' UpdateTime is written as DateTime.Now.ToString() in the current culture, and
                 ' LookupTagStatus parses it back the same way.
-                Dim res As Int32 = Me.ExecuteSqlNonQuery(sResults, SGTIN96Value.ToString(), SGTIN96Value.GTINValue.ToString(), ReaderId, DateTime.Now.ToString())
+                Me.ExecuteSqlNonQuery(sResults, SGTIN96Value.ToString(), SGTIN96Value.GTINValue.ToString(), ReaderId, DateTime.Now.ToString())
             Catch ex As Exception
                 EventLogger.LogEvent("DB UpdateTagStatus error: " & ex.Message)
             End Try
@@ -375,7 +375,7 @@ Public Class DBManager
         If CommandCompleted = False Then
             Try
                 sResults = "INSERT INTO RFID.tblTagStatus VALUES (@p0, @p1, @p2, @p3, @p4)"
-                Dim res As Int32 = Me.ExecuteSqlNonQuery(sResults, SGTIN96Value.ToString(), SGTIN96Value.GTINValue.ToString(), ReaderId, PalletId, DateTime.Now.ToString())
+                Me.ExecuteSqlNonQuery(sResults, SGTIN96Value.ToString(), SGTIN96Value.GTINValue.ToString(), ReaderId, PalletId, DateTime.Now.ToString())
             Catch ex As Exception
                 EventLogger.LogEvent("DB UpdateTagStatus error: " & ex.Message)
             End Try
@@ -387,7 +387,7 @@ Public Class DBManager
             ' Updates every shipping row with this pallet id. If none matches, nothing is
             ' inserted.
             Dim sResults As String = "UPDATE RFID.tblShippingStatus SET RFIDTag = @p1 WHERE PalletId=@p0"
-            Dim res As Int32 = Me.ExecuteSqlNonQuery(sResults, PalletId, PalletSGTIN96Value.ToString())
+            Me.ExecuteSqlNonQuery(sResults, PalletId, PalletSGTIN96Value.ToString())
         Catch ex As Exception
             EventLogger.LogEvent("DB UpdateTagStatus error: " & ex.Message)
         End Try
@@ -438,13 +438,13 @@ Public Class DBManager
         Dim sResults As String
         Try
             sResults = "INSERT INTO RFID.tblSAPPost VALUES (@p0,@p1,@p2,@p3,@p4,@p5)"
-            Dim res As Int32 = ExecuteSqlNonQuery(sResults, _
-                                                  PostInfo.SensorId, _
-                                                  PostInfo.ReaderId, _
-                                                  PostInfo.ObsId, _
-                                                  PostInfo.TimeStamp, _
-                                                  EncInstanceData, _
-                                                  PostInfo.StatusCode)
+            ExecuteSqlNonQuery(sResults, _
+                               PostInfo.SensorId, _
+                               PostInfo.ReaderId, _
+                               PostInfo.ObsId, _
+                               PostInfo.TimeStamp, _
+                               EncInstanceData, _
+                               PostInfo.StatusCode)
         Catch ex As Exception
             EventLogger.LogEvent("DB Error logging SAP Post: " & ex.Message)
         End Try

@@ -49,7 +49,7 @@ Partial Public Class MainForm
         Else
             txtProductionLineNum.BackColor = Color.White
             ' Only a valid entry is converted; an invalid one leaves the label as it was.
-            Dim isDefaultCount As Boolean = (If(CInt(CLng(txtProductionLineNum.Text)) = My.Settings.LineNum, 1, 0) = ResourceReader.ReadInt32(4840))
+            Dim isDefaultCount As Boolean = (If(CInt(txtProductionLineNum.Text) = My.Settings.LineNum, 1, 0) = ResourceReader.ReadInt32(4840))
             lblProductionLineNumChanged.Text = StringResourceReader.ReadString(27510) & My.Settings.LineNum.ToString(StringResourceReader.ReadString(1755)) & StringResourceReader.ReadString(27551)
             lblProductionLineNumChanged.Visible = isDefaultCount
         End If
@@ -81,7 +81,7 @@ Partial Public Class MainForm
             _printedPalletQty = ResourceReader.ReadInt32(4868)
         Else
             txtPrintedPalletQty.BackColor = Color.White
-            _printedPalletQty = CInt(CLng(txtPrintedPalletQty.Text))
+            _printedPalletQty = CInt(txtPrintedPalletQty.Text)
         End If
 
         ' The match is turned into 1 or 0 and compared with a stored value, so whether a match
@@ -129,7 +129,7 @@ Partial Public Class MainForm
             _productLabelQty = ResourceReader.ReadInt32(4928)
         Else
             txtProductLabelQty.BackColor = Color.White
-            _productLabelQty = CInt(CLng(txtProductLabelQty.Text))
+            _productLabelQty = CInt(txtProductLabelQty.Text)
         End If
         UpdateTagIdRanges()
 
@@ -138,7 +138,7 @@ Partial Public Class MainForm
     Private Sub FormatProductLabelQty(ByVal sender As Object, ByVal e As System.EventArgs)
 
         If IsValidNumericInput(Trim(txtProductLabelQty.Text), ResourceReader.ReadInt32(4932), _maxProductLabelQty, ResourceReader.ReadInt32(4936) <> 0) Then
-            txtProductLabelQty.Text = CInt(CLng(Trim(txtProductLabelQty.Text))).ToString()
+            txtProductLabelQty.Text = CInt(Trim(txtProductLabelQty.Text)).ToString()
         End If
         UpdateTagIdRanges()
 
@@ -152,7 +152,7 @@ Partial Public Class MainForm
             _palletLabelQty = ResourceReader.ReadInt32(4948)
         Else
             txtPalletLabelQty.BackColor = Color.White
-            _palletLabelQty = CInt(CLng(txtPalletLabelQty.Text))
+            _palletLabelQty = CInt(txtPalletLabelQty.Text)
         End If
         UpdateTagIdRanges()
 
@@ -161,7 +161,7 @@ Partial Public Class MainForm
     Private Sub FormatPalletLabelQty(ByVal sender As Object, ByVal e As System.EventArgs)
 
         If IsValidNumericInput(Trim(txtPalletLabelQty.Text), ResourceReader.ReadInt32(4952), _maxPalletLabelQty, ResourceReader.ReadInt32(4956) <> 0) Then
-            txtPalletLabelQty.Text = CInt(CLng(Trim(txtPalletLabelQty.Text))).ToString()
+            txtPalletLabelQty.Text = CInt(Trim(txtPalletLabelQty.Text)).ToString()
         End If
         UpdateTagIdRanges()
 

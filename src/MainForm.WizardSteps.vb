@@ -17,8 +17,7 @@ Partial Public Class MainForm
 
         Dim item As ProductInfo
         For Each item In _products
-            Dim productListViewItem As ListViewItem
-            productListViewItem = lsvProducts.Items.Add(New ListViewItem(New String() {item.ProductId, item.Description}))
+            lsvProducts.Items.Add(New ListViewItem(New String() {item.ProductId, item.Description}))
             If Not _selectedProduct Is Nothing Then
                 ' Matching is by ProductId rather than by position, so a product that was chosen
                 ' earlier is selected again after the list reloads.
@@ -94,8 +93,7 @@ Partial Public Class MainForm
         ' these reads throw a NullReferenceException.
         Me.lblProductId.Text = _selectedProduct.ProductId
         Me.lblProductDescription.Text = _selectedProduct.Description
-        Dim location As Integer = UserSettings.GetProductionLocation
-        Me.txtProductionLineNum.Text = location.ToString()
+        Me.txtProductionLineNum.Text = UserSettings.GetProductionLocation.ToString()
         Me.txtPrintedPalletQty.Enabled = CInt(_printMode) = ResourceReader.ReadInt32(5272)
         Me.txtPrintedPalletQty.Text = _selectedProduct.MaxPerPallet.ToString()
         Me.txtProductLabelQty.Enabled = ResourceReader.ReadInt32(5276) <> 0

@@ -666,7 +666,6 @@
             ' returns Nothing.
             Return New SGTIN96(HexString)
         Catch ex As System.Exception
-            Dim exc As System.Exception = ex
             Return Nothing
         End Try
     End Function

@@ -308,7 +308,7 @@ Public Class ZebraComm
         Dim ReplyAvailable As AutoResetEvent = TryCast(state, AutoResetEvent)
         If (ReplyAvailable IsNot Nothing) Then
 
-            Dim signaled = ReplyAvailable.Set()
+            ReplyAvailable.Set()
 
         End If
 
@@ -418,7 +418,7 @@ Public Class ZebraComm
         ' one is always kept. The queue is locked, as the caller's thread clears and reads it.
         SyncLock mQueue
             If (mQueue.Count >= ResourceReader.ReadInt32(9676)) Then
-                Dim discarded = mQueue.Dequeue()
+                mQueue.Dequeue()
             End If
 
             mQueue.Enqueue(message)
@@ -468,7 +468,7 @@ Public Class ZebraComm
             ' Oldest bytes are dropped before each add, so the window never grows past its
             ' configured size.
             While (mQueue.Count > ResourceReader.ReadInt32(9716))
-                Dim discarded = mQueue.Dequeue()
+                mQueue.Dequeue()
 
             End While
 

@@ -94,9 +94,8 @@ Friend NotInheritable Class DesktopApplication
 
 
     Protected Overrides Function OnUnhandledException(ByVal e As Microsoft.VisualBasic.ApplicationServices.UnhandledExceptionEventArgs) As Boolean
-        Dim MBRet As DialogResult
         WriteLog("DoCmd: OnUnhandledException")
-        MBRet = MessageBox.Show("DoCmd: OnUnhandledException" & vbCrLf & e.Exception.Message, "Unhandled Exception", MessageBoxButtons.OKCancel, MessageBoxIcon.Error)
+        MessageBox.Show("DoCmd: OnUnhandledException" & vbCrLf & e.Exception.Message, "Unhandled Exception", MessageBoxButtons.OKCancel, MessageBoxIcon.Error)
         OnUnhandledException = MyBase.OnUnhandledException(e)
         WriteLog("DoCmd: OnUnhandledException")
     End Function
@@ -154,7 +153,6 @@ Friend NotInheritable Class DesktopApplication
     Private Shared Sub WriteLogFile(ByVal LogFolder As String, ByVal FilePrefix As String, ByVal LogTime As Date, ByVal LogText As String)
         Dim FileName As String
         Dim LogLine As String
-        Dim ex As Exception
 
         Try
             ' One file per calendar day; LogTime is captured once, so the file name and the line
@@ -169,7 +167,7 @@ Friend NotInheritable Class DesktopApplication
             End If
 
             If Not Directory.Exists(LogFolder) Then
-                Dim DirInfo As DirectoryInfo = Directory.CreateDirectory(LogFolder)
+                Directory.CreateDirectory(LogFolder)
             End If
 
             ' A static local is created once for all calls, so every thread locks the same object
@@ -181,7 +179,6 @@ Friend NotInheritable Class DesktopApplication
                 Return
             End SyncLock
         Catch LogEx As Exception
-            ex = LogEx
         End Try
     End Sub
 

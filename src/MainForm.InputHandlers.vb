@@ -49,9 +49,9 @@ Partial Public Class MainForm
         Else
             txtProductionLineNum.BackColor = Color.White
             ' Only a valid entry is converted; an invalid one leaves the label as it was.
-            Dim isDefaultCount As Boolean = (If(CInt(txtProductionLineNum.Text) = My.Settings.LineNum, 1, 0) = ResourceReader.ReadInt32(4840))
+            Dim isLineNumChanged As Boolean = (If(CInt(txtProductionLineNum.Text) = My.Settings.LineNum, 1, 0) = ResourceReader.ReadInt32(4840))
             lblProductionLineNumChanged.Text = StringResourceReader.ReadString(27510) & My.Settings.LineNum.ToString(StringResourceReader.ReadString(1755)) & StringResourceReader.ReadString(27551)
-            lblProductionLineNumChanged.Visible = isDefaultCount
+            lblProductionLineNumChanged.Visible = isLineNumChanged
         End If
 
         ' Counts are refreshed even when the entry is invalid, so they always follow the latest

@@ -31,9 +31,9 @@ Partial Public Class OptionsDialog
         For Each portName In portNames
             AppSerialPortsComboBox.Items.Add(portName)
         Next
-        ' Drops the tree node whose key matches EmailNotificationPanel's name; RemoveByKey does nothing if no
-        ' such node exists.
-        OptionsTreeView.Nodes.RemoveByKey("" & EmailNotificationPanel.Name.Substring(0))
+        ' Drops the tree node whose key matches EmailNotificationPanel's name; RemoveByKey does
+        ' nothing if no such node exists.
+        OptionsTreeView.Nodes.RemoveByKey(EmailNotificationPanel.Name)
 
         ' Hides every panel so only the one for the selected node becomes visible.
         For Each o In OptionsPanel.Controls

@@ -181,7 +181,7 @@ Partial Public Class OptionsDialog
                 panel.Show()
                 _currentPanel = panel
 
-                OptionNameLabel.Text = node.Text & ""
+                OptionNameLabel.Text = node.Text
             End If
         End If
 
